@@ -1,0 +1,4 @@
+Partial Class frmVersaTab
+    Inherits System.Windows.Forms.Form
+
+End Class
