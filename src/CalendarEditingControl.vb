@@ -149,3 +149,58 @@ Class CalendarEditingControl
     End Sub
 
 End Class
+
+''' <summary>
+''' Grid column whose cells hold a time of day and are edited with CalendarEditingControl.
+''' </summary>
+Public Class CalendarColumn
+    Inherits DataGridViewColumn
+
+    Public Sub New()
+        MyBase.New(New CalendarCell())
+    End Sub
+
+End Class
+
+''' <summary>
+''' A time-of-day cell: shows its Date value as short time and hands it to the editing control.
+''' </summary>
+Public Class CalendarCell
+    Inherits DataGridViewTextBoxCell
+
+    Public Sub New()
+        Me.Style.Format = "t"
+    End Sub
+
+    Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object,
+                                                  ByVal dataGridViewCellStyle As DataGridViewCellStyle)
+        MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+        Dim ctl As CalendarEditingControl = CType(DataGridView.EditingControl, CalendarEditingControl)
+        If TypeOf Me.Value Is DateTime Then
+            ctl.Value = CType(Me.Value, DateTime)
+        ElseIf Me.Value IsNot Nothing AndAlso IsDate(Me.Value) Then
+            ctl.Value = CDate(Me.Value)
+        Else
+            ctl.Value = CType(Me.DefaultNewRowValue, DateTime)
+        End If
+    End Sub
+
+    Public Overrides ReadOnly Property EditType() As Type
+        Get
+            Return GetType(CalendarEditingControl)
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ValueType() As Type
+        Get
+            Return GetType(DateTime)
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property DefaultNewRowValue() As Object
+        Get
+            Return DateTime.Now
+        End Get
+    End Property
+
+End Class

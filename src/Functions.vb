@@ -7,14 +7,6 @@ Imports System.Xml
 
 Public Module Functions
 
-    Public Declare Function GetTickCount Lib "kernel32" () As Long
-    Private Declare Function GetPrivateProfileString Lib "kernel32.dll" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As _
-    String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, _
-    ByVal lpFileName As String) As Integer
-
-    Declare Function WritePrivateProfileString Lib "kernel32.dll" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As _
-    String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-
     Public Function CheckIfRunning(ByVal sProcess As String) As Boolean
         CheckIfRunning = Process.GetProcessesByName(sProcess).Count > 0
     End Function
@@ -743,7 +735,7 @@ Public Module Functions
             ReadFileToDataGrid = iCtr
         End If
     End Function
-    Public Function ReadMemoToDataGrid(ByVal sMemo As String, ByRef Grid As DataGridView, ByVal iColToExclude As Integer, ByVal bNeedToSkipHeader As Boolean) As Integer
+    Public Function ReadMemoToDataGrid(ByVal sMemo As String, ByRef Grid As DataGridView, Optional ByVal iColToExclude As Integer = -1, Optional ByVal bNeedToSkipHeader As Boolean = False) As Integer
 
         Dim iCtr As Integer = 0
         Grid.Rows.Clear()
@@ -1537,7 +1529,7 @@ Public Module Functions
         End Try
     End Function
 
-    Public Function LoadArrayFromPage(ByVal Page As String, ByRef myList As System.Collections.ArrayList, ByVal dNeedToSkipHeader As Boolean) As Integer
+    Public Function LoadArrayFromPage(ByVal Page As String, ByRef myList As System.Collections.ArrayList, Optional ByVal dNeedToSkipHeader As Boolean = False) As Integer
 
         ' This checks to see if we are running locally and if the current event has been set to local.
         ' If so, we will get the file from the local disk
@@ -1828,7 +1820,7 @@ Public Module Functions
         Next
         Return myReturnArray
     End Function
-    Public Sub SortArrayListByFieldValueLowToHigh(ByRef myList As ArrayList, ByVal iFieldNum As Integer, ByVal sSeperator As String)
+    Public Sub SortArrayListByFieldValueLowToHigh(ByRef myList As ArrayList, ByVal iFieldNum As Integer, Optional ByVal sSeperator As String = ",")
         Dim iCtr, iCtr2, jCtr As Integer, sTemp As String = ""
         Dim mySplit() As String, mySplit3() As String
         If myList.Count <= 1 Then Exit Sub

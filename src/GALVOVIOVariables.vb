@@ -146,6 +146,17 @@ Module GALVOVIOVariables
         OLECMDEXECOPT_SHOWHELP = 3
     End Enum
     ''' <summary>
+    ''' The values of myEventData.LeagueType: 1 is a slope-index league, 2 a quota league. eLeagueType is
+    ''' the same number under the name the VersaTab page uses.
+    ''' </summary>
+    Public Enum LeagueTypes
+        Slope = 1
+        Quota = 2
+    End Enum
+    Public Enum eLeagueType
+        eMatchPlay = 1
+    End Enum
+    ''' <summary>
     ''' A key press needs two calls: one with KEYEVENTF_KEYDOWN and then one with KEYEVENTF_KEYUP,
     ''' or Windows treats the key as still held down.
     ''' </summary>

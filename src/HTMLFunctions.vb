@@ -28,7 +28,7 @@ Module HTMLFunctions
     End Function
 
     Function HTMLStartPrintableTable(ByVal sBorder As String, ByVal sJustify As String, _
-                                ByVal bAddPageBreak As Boolean, bBold As Boolean, _
+                                ByVal bAddPageBreak As Boolean, Optional bBold As Boolean = True, _
                                 Optional bCollapse As Boolean = False, Optional sTableWidth As String = "") As String
 
         Dim s As String
@@ -63,7 +63,7 @@ Module HTMLFunctions
         HTMLStartPrintableTable = s
     End Function
 
-    Function HTMLBlankLine(ByVal sHeight As String) As String
+    Function HTMLBlankLine(Optional ByVal sHeight As String = "0") As String
         Dim s As String
         s = "<tr><td height=""" & sHeight & """>&nbsp;</td></tr>" & vbCr
         HTMLBlankLine = s
@@ -154,7 +154,7 @@ Module HTMLFunctions
     End Function
 
     Function HTMLCellSpanNoEndRow(ByVal sColsJust As String, ByVal sText As String, _
-                    ByVal sHeight As String, iSkipCell As Integer) As String
+                    Optional ByVal sHeight As String = "0", Optional iSkipCell As Integer = 0) As String
         '-- same as CellSpan except does not end the row
         Dim s As String
         Dim n As Integer
@@ -240,7 +240,7 @@ Module HTMLFunctions
     End Function
 
     Function HTMLCellSpan(ByVal sColsJust As String, ByVal sText As String, _
-                    ByVal sHeight As String, iSkipCell As Integer) As String
+                    Optional ByVal sHeight As String = "30", Optional iSkipCell As Integer = 0) As String
         '-- same as CellSpan except sTextStringAndJust will be saved in a row of HTML cells
         '   the text strings must be separated by "|"
         '   if the cell needs to have special justification then append the text string with a "~"
@@ -286,7 +286,7 @@ Module HTMLFunctions
     End Function
 
     Function HTMLStartRowCellSpan(ByVal sColsJust As String, ByVal sText As String, _
-                    ByVal sHeight As String, iSkipCell As Integer, _
+                    ByVal sHeight As String, Optional iSkipCell As Integer = 0, _
                     Optional ByVal sColor As String = "transparent", Optional sID As String = "") As String
         '-- same as CellSpan except sTextStringAndJust will be saved in a row of HTML cells
         '   the text strings must be separated by "|"
@@ -339,7 +339,7 @@ Module HTMLFunctions
     End Function
 
     Function HTMLStartRowOfCells(ByVal sTextStringsAndJust As String, _
-                            ByVal sHeight As String, iSkipCell As Integer) As String
+                            Optional ByVal sHeight As String = "0", Optional iSkipCell As Integer = 0) As String
         '-- start a row, put in sTextStringAndJust will be saved in a row of HTML cells
         '-- unlimited number of row cells
         '   the text strings must be separated by "|"
@@ -486,7 +486,7 @@ Module HTMLFunctions
         HTMLAppendCell = s
     End Function
 
-    Function HTMLAppendCells(ByVal sTextStringsAndJust As String, iSkipCell As Integer) As String
+    Function HTMLAppendCells(ByVal sTextStringsAndJust As String, Optional iSkipCell As Integer = 0) As String
         '-- append a row of HTML cells to the table
         '   this function MUST be called after a call to HTMLStartRowOval
         '   the text strings must be separated by "|"

@@ -16,7 +16,6 @@ Partial Module ReportRoutines
             Dim bIsGuest As Boolean = False
             Dim y As Integer = 0
             Dim z As Integer = 0
-            Dim memberlist As String = myEventData.MemberList
 
             Dim tempmember As New ArrayList
             ' Get the member list for this date

@@ -42,7 +42,7 @@ Module UpdateDataBaseFunctions
             sendWriter.WriteStartElement("course")
 
             Dim iPtr = 0
-            For Each val In sSplit
+            For Each val As String In sSplit
                 ' Attributes are named by position (a0, a1, a2 and so on), so a value holding a
                 ' comma shifts every later attribute by one. iPtr supplies the index; the loop
                 ' variable itself is not read.
@@ -728,7 +728,7 @@ Module UpdateDataBaseFunctions
             sendWriter.WriteStartElement("tee")
 
             Dim iPtr = 0
-            For Each val In sSplit
+            For Each val As String In sSplit
                 sendWriter.WriteAttributeString("a" & iPtr, Trim(sSplit(iPtr)))
                 iPtr += 1
             Next
@@ -818,7 +818,7 @@ Module UpdateDataBaseFunctions
             sendWriter.WriteStartElement("tee")
 
             Dim iPtr = 0
-            For Each val In sSplit
+            For Each val As String In sSplit
                 sendWriter.WriteAttributeString("a" & iPtr, Trim(sSplit(iPtr)))
                 iPtr += 1
             Next

@@ -362,7 +362,7 @@ Public Class frmDataTransfer
                     ' Points at the other league for one read only, and is restored on the next
                     ' line.
                     sWebsitePath = sAccessableLeagueSite
-                    LoadArrayFromPage("/GetMemberData.asp?membernumber=" + sMemberNumber, FromMemberNumber)
+                    LoadArrayFromPage("/GetMemberData.asp?membernumber=" + sMemberNumber, FromMemberNumber, True)
                     sWebsitePath = sMyLeagueSite
 
                     'looks like we got it so add the member

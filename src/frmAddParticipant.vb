@@ -1,0 +1,3 @@
+Public Class frmAddParticipant
+    Inherits Form
+End Class

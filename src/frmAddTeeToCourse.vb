@@ -1,0 +1,3 @@
+Public Class frmAddTeeToCourse
+    Inherits Form
+End Class

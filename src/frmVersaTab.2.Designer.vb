@@ -1,4 +1,0 @@
-Partial Class frmVersaTab
-    Inherits System.Windows.Forms.Form
-
-End Class
