@@ -1,0 +1,123 @@
+Imports System.Collections.Generic
+Imports System.IO
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs the tests' forms on one UI thread with a message loop, answers the modal dialogs the jobs open
+''' as a user would, and starts the main window on the Demo League of the league-site stand-in.
+''' </summary>
+Public Module Support
+    Public Const DemoCode As String = "DEMO-2026"
+    Public Const DemoSite As String = "http://www.leaguehost.example/sites/demoleague"
+    ''' <summary>The text of every message box shown during the current Ui call.</summary>
+    Public Messages As New List(Of String)
+    Private uiHost As Control
+    Private ReadOnly handlers As New List(Of Func(Of Form, Boolean))
+    Private ReadOnly seen As New Dictionary(Of Form, Date)
+
+    ''' <summary>Runs act on the UI thread and rethrows what it throws; then forgets unused answers.</summary>
+    Public Sub Ui(ByVal act As Action)
+        If uiHost Is Nothing Then StartUiThread()
+        Dim err As Exception = Nothing
+        uiHost.Invoke(New Action(Sub()
+                                 Messages.Clear()
+                                 Try
+                                     act()
+                                 Catch ex As Exception
+                                     err = ex
+                                 Finally
+                                     handlers.Clear()
+                                 End Try
+                             End Sub))
+        If err IsNot Nothing Then Throw New Exception(err.ToString(), err)
+    End Sub
+
+    Private Sub StartUiThread()
+        Dim ready As New Threading.ManualResetEvent(False)
+        Dim t As New Threading.Thread(Sub()
+                                          uiHost = New Control()
+                                          Dim h As IntPtr = uiHost.Handle
+                                          Dim watch As New Timer With {.Interval = 150}
+                                          AddHandler watch.Tick, AddressOf Watch_Tick
+                                          watch.Start()
+                                          ready.Set()
+                                          Application.Run()
+                                      End Sub)
+        t.SetApartmentState(Threading.ApartmentState.STA)
+        t.IsBackground = True
+        t.Start()
+        ready.WaitOne()
+    End Sub
+
+    ''' <summary>Answers the next modal form of type T with act, as the user would.</summary>
+    Public Sub OnModal(Of T As Form)(ByVal act As Action(Of T))
+        handlers.Add(Function(f As Form)
+                         If Not TypeOf f Is T Then Return False
+                         act(CType(f, T))
+                         Return True
+                     End Function)
+    End Sub
+
+    ''' <summary>Answers the next message box with its button of that text (OK, Yes, No or Cancel).</summary>
+    Public Sub AnswerMB(ByVal sButton As String)
+        OnModal(Of frmMyMsgBox)(Sub(f) f.Controls.OfType(Of Button).First(Function(b) b.Text = sButton).PerformClick())
+    End Sub
+
+    ' Hands each new modal form to the first answer that takes it. A message box nobody answers is
+    ' closed with its OK or No after a while so that no test hangs; its text stays in Messages.
+    Private Sub Watch_Tick(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Modal OrElse Not f.Visible Then Continue For
+            If Not seen.ContainsKey(f) Then
+                seen(f) = Now
+                If TypeOf f Is frmMyMsgBox Then Messages.Add(CType(f, frmMyMsgBox).TextBox1.Text)
+            End If
+            Dim h As Func(Of Form, Boolean) = handlers.FirstOrDefault(Function(x) x(f))
+            If h IsNot Nothing Then
+                handlers.Remove(h)
+            ElseIf (Now - seen(f)).TotalSeconds > 3 Then
+                Dim b As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(x) x.Visible AndAlso (x.Text = "OK" Or x.Text = "No"))
+                If b IsNot Nothing Then b.PerformClick() Else f.Close()
+            End If
+            Exit For
+        Next
+    End Sub
+
+    ''' <summary>Pumps the UI thread's messages for a while (pages load and note windows close).</summary>
+    Public Sub Pump(ByVal iMilliseconds As Integer)
+        Dim t As Date = Now.AddMilliseconds(iMilliseconds)
+        While Now < t
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    ''' <summary>
+    ''' The main window on the Demo League, started once: the league's ini is written as frmSetup writes
+    ''' it after a quick setup, then frmMain loads the league and builds its tabs. Call on the UI thread.
+    ''' </summary>
+    Public Function Main() As frmMain
+        Dim f As frmMain = MyProject.Forms.frmMain
+        If Not f.Visible Then
+            Dim sFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\GarraRo\"
+            If GetIniSettingNoCreate(sFolder & "GarraRo.ini", "CurrentLeague", "Name") = "NOT_FOUND" Then
+                WriteIniSetting(DemoCode, sFolder & "Demo League.ini", "Settings", "AccessCode")
+                WriteIniSetting(DemoSite, sFolder & "Demo League.ini", "Settings", "WebAddress")
+                WriteIniSetting("Demo League", sFolder & "GarraRo.ini", "CurrentLeague", "Name")
+                WriteIniSetting("Demo League", sFolder & "GarraRo.ini", "Leagues", "1")
+            End If
+            f.Show()
+            Pump(500)
+        End If
+        Return f
+    End Function
+
+    ''' <summary>Rows of a league table, read through the program's own client.</summary>
+    Public Function Rows(ByVal sSQL As String) As ArrayList
+        Dim myList As New ArrayList
+        LoadArrayFromTable(sSQL, myList)
+        Return myList
+    End Function
+
+End Module
