@@ -986,7 +986,7 @@ Public Class FrmCreatePairings
             frmVersaTab.iIndex = DataGridView3.CurrentCell.RowIndex
         End If
 
-        If frmMain.ToolStripStatusLabel3.Text <> "Tees None" Then
+        If frmMain.ToolStripStatusLabel3.Text <> "Tees - None" Then
             ' When a game is already chosen, the dialog is skipped and the previous iSelection is
             ' used.
             If Not bGameSelected Then
@@ -1138,7 +1138,7 @@ Public Class FrmCreatePairings
         Else
             sScoreCardText = sScoreCardText & HTMLInsertPageBreakH6()
         End If
-        If frmMain.ToolStripStatusLabel3.Text <> "Tees None" Then 'there are tees for this venue
+        If frmMain.ToolStripStatusLabel3.Text <> "Tees - None" Then 'there are tees for this venue
             bCreatedOwnPairings = True
             frmSelectGame.ShowInTaskbar = False
             frmSelectGame.bEditMode = False

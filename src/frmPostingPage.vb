@@ -105,7 +105,7 @@ Public Class frmPostingPage
                     If Convert.ToDateTime(DateTimePicker1.Text).ToLongDateString = Convert.ToDateTime(sFields(1)).ToLongDateString Then
                         CI = cmbCourses.SelectedItem
                         If sFields(3) = CI.ID Then
-                            myFutureEvent.ID = CI.ID
+                            myFutureEvent.ID = sFields(0)
                             If myFutureEventList.Count > 0 Then SetFutureEvent(myFutureEventList, myFutureEvent.ID)
                         End If
                     End If
@@ -1089,9 +1089,10 @@ Public Class frmPostingPage
         Else
             DataGridView1.Rows.Clear()
             Dim cboCourse As DataGridViewComboBoxColumn
-            cboCourse = DataGridView1.Columns("Course")
+            cboCourse = TryCast(DataGridView1.Columns("Course"), DataGridViewComboBoxColumn)
             myEventData.LastCourseName = cc.Name
             myEventData.LastCourseNum = cc.ID
+            If cboCourse IsNot Nothing Then ' the Course column is a text column (ResetColumnsAndRows)
             cboCourse.Items.Clear()
             Dim [paramArray]() As String
             Dim str() As String
@@ -1101,6 +1102,7 @@ Public Class frmPostingPage
                 [paramArray] = Split(str(lp), ",")
                 cboCourse.Items.Add([paramArray](2))
             Next
+            End If
             ResetForMiscPosting()
             SetTeesInGrid(listCurrentTees)
         End If

@@ -325,7 +325,7 @@ Partial Public Class frmVersaTab
     End Sub
 
 
-    Private Sub DataGridView4_CellValidating(ByVal sender As Object, ByVal e As DataGridViewCellValidatingEventArgs)
+    Private Sub DataGridView4_CellValidating(ByVal sender As Object, ByVal e As DataGridViewCellValidatingEventArgs) Handles DataGridView4.CellValidating
         Dim dgv As DataGridView = CType(sender, DataGridView)
         If TypeOf (dgv.Columns((e.ColumnIndex))) Is DataGridViewComboBoxColumn Then
             Dim cbo As DataGridViewComboBoxColumn = CType(dgv.Columns((e.ColumnIndex)), DataGridViewComboBoxColumn)

@@ -441,7 +441,7 @@ Partial Public Class frmVersaTab
 
             If chkPlayingOrder.Checked = False Then
                 If DataGridView1.SelectedRows.Count >= 1 Then
-                    ImportFutureEvent(Val(DataGridView1.CurrentRow.Cells("EventCourse").Value))
+                    ImportFutureEvent(Val(DataGridView1.CurrentRow.Cells("ID").Value))
                 End If
 
             Else
