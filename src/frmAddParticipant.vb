@@ -1,3 +1,29 @@
+''' <summary>
+''' Lists the league's members for the posting page. OK adds a "member,last,first" entry to
+''' ParticipantList for each one chosen; the posting page then adds those rows to its grid.
+''' </summary>
 Public Class frmAddParticipant
-    Inherits Form
+    ''' <summary>
+    ''' The GetMembers rows, "member,last,first", in the order the list box shows them.
+    ''' </summary>
+    Private myMembers As New ArrayList
+
+    Private Sub frmAddParticipant_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+        If Not Me.Visible Then Exit Sub
+        LoadArrayFromPage("/GetMembers.asp?", myMembers)
+        ListBox1.Items.Clear()
+        For Each sMember As String In myMembers
+            Dim sField() As String = Split(sMember, ",")
+            ListBox1.Items.Add(Trim(sField(1)) & ", " & Trim(sField(2)))
+        Next
+    End Sub
+
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        ' An entry already waiting in the list is not added twice, because the posting page removes
+        ' only one copy of each row it already holds.
+        For Each i As Integer In ListBox1.SelectedIndices
+            If Not ParticipantList.Contains(myMembers(i)) Then ParticipantList.Add(myMembers(i))
+        Next
+        Me.DialogResult = Windows.Forms.DialogResult.OK
+    End Sub
 End Class
