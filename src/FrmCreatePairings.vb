@@ -386,10 +386,10 @@ Public Class FrmCreatePairings
 
             Call UpdateCourses(Me.cmbCourses, Me.cmbCourses.Text)
             DateTimePicker1.CustomFormat = "MM/dd/yyyy"
-            DateTimePicker1.Text = myEventData.NextDate
+            DateTimePicker1.Value = DateTime.Parse(myEventData.NextDate)
             DateTimePicker2.Format = DateTimePickerFormat.Custom
             DateTimePicker2.CustomFormat = "h:mm tt"
-            DateTimePicker2.Text = myEventData.FirstTime
+            DateTimePicker2.Value = DateTime.Parse(myEventData.FirstTime)
             Me.cmbCourses.Text = myEventData.NextCourseName
             ' With several flights, the numbered buttons are used and the toolbar, which holds the
             ' single-sheet create, is disabled. CboFlights_SelectedIndexChanged sets the same
@@ -1519,9 +1519,9 @@ Public Class FrmCreatePairings
                     End If
                 End If
 
-                DateTimePicker1.Text = myFutureEvent.EventDate
+                DateTimePicker1.Value = DateTime.Parse(myFutureEvent.EventDate)
                 cmbNumOfTimes.Text = myFutureEvent.TeeTimes.ToString
-                DateTimePicker2.Text = myFutureEvent.EventTime
+                DateTimePicker2.Value = DateTime.Parse(myFutureEvent.EventTime)
 
                 Dim iRoster As New ArrayList
                 Dim counter As Integer

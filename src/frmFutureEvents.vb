@@ -346,7 +346,7 @@ Public Class frmFutureEvents
                 CBOTimes.SelectedItem = "0"
             End If
             tbNote.Text = DataGridView1.CurrentRow.Cells("Note").Value.ToString
-            DateTimePicker1.Text = DataGridView1.CurrentRow.Cells("EventTime").Value.ToString
+            DateTimePicker1.Value = DateTime.Parse(DataGridView1.CurrentRow.Cells("EventTime").Value.ToString)
             '
             UpdateGuestList()
             '

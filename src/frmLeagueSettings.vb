@@ -92,7 +92,7 @@ Public Class frmLeagueSettings
             iLeagueType = myEventData.LeagueType
             cmbUsableScores.Text = myEventData.UseableScores
             cmbMaxScores.Text = myEventData.MaxScores
-            DateTimePicker1.Text = myEventData.Fiscal
+            DateTimePicker1.Value = DateTime.Parse(myEventData.Fiscal)
             chk9Hole.Checked = myEventData.NineHoleLeague
             chkPersonal.Checked = myEventData.UsePersonalHdcp
             chkAlwaysRandom.Checked = myEventData.AllRandom

@@ -72,7 +72,7 @@ Public Class frmMatchPlay
             WaitCursor.SetCursorAllForms(Cursors.WaitCursor)
             ' This date is the "not chosen" marker. CheckButton compares the picker text with the
             ' same string, which matches only because of the "MM/dd/yyyy" custom format.
-            DateTimePicker1.Text = "01/01/2000"
+            DateTimePicker1.Value = DateTime.Parse("01/01/2000")
             cmbMatchResult.Items.Clear()
             cmbMatchResult.Items.Add("")
             cmbMatchResult.Items.Add("Won")

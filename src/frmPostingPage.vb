@@ -84,11 +84,11 @@ Public Class frmPostingPage
     Private Sub UpdateEvent()
         Try
             If bIsMiscPosting Then
-                DateTimePicker1.Text = Today
+                DateTimePicker1.Value = DateTime.Parse(Today)
                 If cmbCourses.Items.Count > 0 Then cmbCourses.SelectedIndex = 0
             Else
                 FunctionsProprietary.SelectCourseInCombo(cmbCourses, myEventData.NextCourseName, CI)
-                DateTimePicker1.Text = CStr(myEventData.NextDate)
+                DateTimePicker1.Value = DateTime.Parse(CStr(myEventData.NextDate))
             End If
             Dim sFields() As String
             For i As Integer = 0 To myFutureEventList.Count - 1       ' convert to backwards compatability

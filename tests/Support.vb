@@ -52,9 +52,11 @@ Public Module Support
 
     ''' <summary>Answers the next modal form of type T with act, as the user would.</summary>
     Public Sub OnModal(Of T As Form)(ByVal act As Action(Of T))
+        ' The answer is posted, not run in the timer's tick, so that the timer goes on ticking for
+        ' the dialogs that this answer opens.
         handlers.Add(Function(f As Form)
                          If Not TypeOf f Is T Then Return False
-                         act(CType(f, T))
+                         uiHost.BeginInvoke(New Action(Sub() act(CType(f, T))))
                          Return True
                      End Function)
     End Sub
@@ -67,7 +69,7 @@ Public Module Support
     ' Hands each new modal form to the first answer that takes it. A message box nobody answers is
     ' closed with its OK or No after a while so that no test hangs; its text stays in Messages.
     Private Sub Watch_Tick(ByVal sender As Object, ByVal e As EventArgs)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
             If Not f.Modal OrElse Not f.Visible Then Continue For
             If Not seen.ContainsKey(f) Then
                 seen(f) = Now
@@ -76,9 +78,10 @@ Public Module Support
             Dim h As Func(Of Form, Boolean) = handlers.FirstOrDefault(Function(x) x(f))
             If h IsNot Nothing Then
                 handlers.Remove(h)
-            ElseIf (Now - seen(f)).TotalSeconds > 3 Then
+            ElseIf seen(f) < Now.AddSeconds(-3) Then
                 Dim b As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(x) x.Visible AndAlso (x.Text = "OK" Or x.Text = "No"))
-                If b IsNot Nothing Then b.PerformClick() Else f.Close()
+                seen(f) = Date.MaxValue
+                uiHost.BeginInvoke(New Action(Sub() If b IsNot Nothing Then b.PerformClick() Else f.Close()))
             End If
             Exit For
         Next
@@ -99,6 +102,11 @@ Public Module Support
     ''' </summary>
     Public Function Main() As frmMain
         Dim f As frmMain = MyProject.Forms.frmMain
+        If f.Visible AndAlso sCurrentLeague <> "Demo League" Then
+            f.Close()
+            Pump(300)
+            f = MyProject.Forms.frmMain
+        End If
         If Not f.Visible Then
             Dim sFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\GarraRo\"
             If GetIniSettingNoCreate(sFolder & "GarraRo.ini", "CurrentLeague", "Name") = "NOT_FOUND" Then

@@ -48,10 +48,12 @@ Module Pages
 
     ' Pages posting XML in `data`: name -> {element, attribute that must be present, SQL run once per such element with its attributes}.
     Private ReadOnly XmlWrites As New Dictionary(Of String, String())(StringComparer.OrdinalIgnoreCase) From {
-        {"UpdateCourse", {"course", "a0", "UPDATE Courses SET CourseName = @a1 WHERE ID = @a0"}},
+        {"UpdateCourse", {"course", "a0", "UPDATE Courses SET CourseName = @a1 WHERE ID = @a0; " &
+            "INSERT INTO Courses (CourseName) SELECT @a1 FROM DUAL WHERE @a0 = '0'"}},
         {"UpdateTee", {"tee", "a0", "UPDATE TeesToCourses SET CourseRating = @a1, SlopeRating = @a2, Tee = @a3, CourseID = COALESCE(@a4, CourseID), " &
             "Yardages = IF(COALESCE(@a5, '0') = '0', Yardages, @a5), Handicaps = IF(COALESCE(@a6, '0') = '0', Handicaps, @a6), " &
-            "Pars = IF(COALESCE(@a7, '0') = '0', Pars, @a7) WHERE ID = @a0"}},
+            "Pars = IF(COALESCE(@a7, '0') = '0', Pars, @a7) WHERE ID = @a0; " &
+            "INSERT INTO TeesToCourses (CourseRating, SlopeRating, Tee, CourseID) SELECT @a1, @a2, @a3, @a4 FROM DUAL WHERE @a0 = '0'"}},
         {"UpdateTeeCardData", {"tee", "a0", "UPDATE TeesToCourses SET Yardages = @a1, Handicaps = @a2 WHERE ID = @a0"}},
         {"UpdateHandicaps", {"handicap", "membernumber", "UPDATE PersonalData SET SlopeIndex = @hdcp, USGA = COALESCE(@usga, USGA) WHERE MemberNumber = @membernumber"}},
         {"UpdateACRs", {"acrs", "membernumber", "INSERT INTO ACRs (MemberNumber, ACR) VALUES (@membernumber, COALESCE(@acr, 0)) ON DUPLICATE KEY UPDATE ACR = VALUES(ACR)"}},
