@@ -10,7 +10,7 @@ if [ "$1" = test ]; then
   dotnet build tests -nologo -v q || exit 1
   bash stubs/LeagueSite/start.sh --fresh || exit 1
   log=$(mktemp)
-  eval "XDG_DATA_HOME=$(mktemp -d) $PROXY $XVFB dotnet test tests --no-build" 2>&1 | tee "$log"
+  eval "XDG_DATA_HOME=$(mktemp -d) $PROXY $XVFB dotnet test tests --no-build ${*:2}" 2>&1 | tee "$log"
   rc=${PIPESTATUS[0]}
   bash stubs/LeagueSite/stop.sh
   line=$(grep -E '^(Passed|Failed)!' "$log" | tail -1)
