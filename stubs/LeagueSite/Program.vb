@@ -114,6 +114,7 @@ Module Program
         resp.ContentType = mime & "; charset=utf-8"
         resp.Headers("Cache-Control") = "no-cache"
         resp.KeepAlive = False   ' each answer ends its connection, so a caller that never closes a response holds no pooled connection
+        resp.Headers("Proxy-Connection") = "close"   ' Mono's client reached through http_proxy reads this header, not Connection
         resp.ContentLength64 = bytes.Length
         resp.OutputStream.Write(bytes, 0, bytes.Length)
         resp.OutputStream.Close()
