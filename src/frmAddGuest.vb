@@ -151,7 +151,7 @@ Public Class frmAddGuest
             Me.txtDate.Visible = True
 
 
-            Me.txtDate.Text = myEventData.NextDate
+            Me.txtDate.Text = Convert.ToDateTime(myEventData.NextDate).ToLongDateString & "-"
             Dim strings As String()
             If Me.txtDate.Text.Contains("-") Then
                 strings = Split(Me.txtDate.Text, "-")

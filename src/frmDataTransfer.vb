@@ -112,8 +112,8 @@ Public Class frmDataTransfer
                 sMyData = sMemberData.Item(i).Split("|"c)
                 Dim NameNumber As New MemberNumName
                 NameNumber.MemberNumber = CInt(sMyData(0))
-                NameNumber.LastName = sMyData(1)
-                NameNumber.FirstName = sMyData(2)
+                NameNumber.LastName = sMyData(2)
+                NameNumber.FirstName = sMyData(1)
                 cmbOtherMembers.Items.Add(NameNumber)
 
             Next
