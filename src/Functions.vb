@@ -1109,7 +1109,7 @@ Public Module Functions
             End If
         End If
         If sSaveFile.Length > 0 And bSaveDocuments = True Then
-            If sFile.StartsWith("DataFiles/") Then WriteTextStringToFile((sWriteToPath & sCurrentLeague.Replace(" ", "") & "\SavedFiles\" & Today.ToShortDateString & " " & sFile.Replace("DataFiles/", "")).Replace("/", "_"), sSaveFile)
+            If sFile.StartsWith("DataFiles/") Then WriteTextStringToFile(sWriteToPath & sCurrentLeague.Replace(" ", "") & "\SavedFiles\" & (Today.ToShortDateString & " " & sFile.Replace("DataFiles/", "")).Replace("/", "_"), sSaveFile)
         End If
     End Function
 

@@ -83,6 +83,11 @@ Namespace Global.System.Windows.Forms
 
         Public Sub Navigate(ByVal urlString As String)
             Dim bBack As Boolean = CanGoBack, bForward As Boolean = CanGoForward
+            ' The same address again is a reload, as in the browser: no new history entry.
+            If historyIndex >= 0 AndAlso history(historyIndex) = urlString Then
+                LoadUrl(urlString)
+                Return
+            End If
             history.RemoveRange(historyIndex + 1, history.Count - historyIndex - 1)
             history.Add(urlString)
             historyIndex = history.Count - 1
