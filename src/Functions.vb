@@ -1025,7 +1025,7 @@ Public Module Functions
             For intColCounter = 0 To DataGridView.Columns.Count - 2
                 strline += DataGridView.Rows(intRowCounter).Cells(intColCounter).Value & ","
             Next
-            strline += DataGridView.Rows(intRowCounter).Cells(intColCounter).Value
+            strline &= DataGridView.Rows(intRowCounter).Cells(intColCounter).Value
             MyList.Add(strline)
         Next
 

@@ -7,7 +7,10 @@ Public Class JobsViewing
     Private Shared Function AddMemberWithRound(ByVal sFirst As String, ByVal sLast As String, ByVal iScore As Integer, Optional ByVal iMember As Integer = 0) As Integer
         Main()
         Dim members As List(Of String) = Rows("SELECT MemberNumber FROM PersonalData").Cast(Of String).ToList()
-        If iMember = 0 Then iMember = members.Count + 100
+        If iMember = 0 Then
+            iMember = 100
+            While members.Contains(CStr(iMember)) : iMember += 1 : End While
+        End If
         If Not members.Contains(CStr(iMember)) Then
             SendSQL("demoleague", "INSERT INTO PersonalData (MemberNumber, FirstName, LastName, PlayingStatus, Tee) VALUES (" & iMember & ", '" & sFirst & "', '" & sLast & "', 'Yes', 'White')")
         End If
@@ -71,6 +74,105 @@ Public Class JobsViewing
         Assert.Equal(shown(1), shown(3))        ' forward to the handicaps
         Assert.Equal(File.ReadAllText(sSaved), shown(4))
         Assert.Contains("Viewmore", shown(4))
+    End Sub
+
+    <Fact>
+    Public Sub Job25_ViewerPrintsTheShownDocumentAndAutoPrintPrintsTheChosenCopies()
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString())
+        Environment.SetEnvironmentVariable("GARRARO_PRINT_DIR", sDir)
+        Dim standings As String = ""
+        Ui(Sub()
+               AddMemberWithRound("Petra", "Printwell", 91)
+               Main().UpdateSiteNoMatchPlay()
+               Main().TabControl1.SelectTab("CreateTeeTimes")
+               Dim v As frmViewer = MyProject.Forms.frmViewer
+               v.StandingsToolStripMenuItem1.PerformClick() : Pump(300)
+               standings = v.WebBrowser1.DocumentText
+               v.PrintToolStripButton.PerformClick()
+               ' Auto-print, as the viewer offers it after sending the tee sheet: two rosters only.
+               OnModal(Of frmAutoPrint)(Sub(a)
+                                            For Each r As DataGridViewRow In a.DataGridView1.Rows
+                                                r.Cells("Print").Value = (r.Cells(0).Value = "Roster")
+                                                If r.Cells(0).Value = "Roster" Then r.Cells("Copies").Value = "2"
+                                            Next
+                                            a.Button1.PerformClick()
+                                        End Sub)
+               MyProject.Forms.frmAutoPrint.sCallingTab = "Viewer"
+               MyProject.Forms.frmAutoPrint.ShowDialog()
+           End Sub)
+        Dim printed As List(Of String) = Directory.GetFiles(sDir).OrderBy(Function(f) f).Select(Function(f) File.ReadAllText(f)).ToList()
+        Assert.Equal(3, printed.Count)
+        Assert.Contains("Standings", standings)
+        Assert.Equal(standings, printed(0))
+        Assert.Contains("Roster as of", printed(1))
+        Assert.Contains("Printwell", printed(1))
+        Assert.Equal(printed(1), printed(2))
+        Assert.Equal("Roster,2,True", GetIniSetting("", sIniFileName, "AutoPrintSettings", "2"))
+    End Sub
+
+    <Fact>
+    Public Sub Job26_VersaTabAdminMessageIsStoredOnTheSite()
+        Dim sNote As String = "Course closed Monday, carts path only " & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Dim stored As New ArrayList
+        Ui(Sub()
+               LeagueSettings(True, False)
+               Main().TabControl1.SelectTab("VersaTab")
+               Pump(300)
+               Dim vt As frmVersaTab = MyProject.Forms.frmVersaTab
+               vt.AdminMsg.Focus()
+               vt.AdminMsg.Text = sNote
+               vt.DataGridView1.Focus()
+               Pump(200)
+               stored = Rows("SELECT AdminNote FROM LeagueInfo WHERE ID = 1")
+               LeagueSettings(False, False)
+           End Sub)
+        Assert.Equal(sNote, stored(0))
+    End Sub
+
+    <Fact>
+    Public Sub Job27_ScoreGraphPlotsTheMembersScoresFromTheSite()
+        Dim onSite As New List(Of Double), plotted As New List(Of Double)
+        Ui(Sub()
+               AddMemberWithRound("Gary", "Graphson", 84, 1)
+               AddMemberWithRound("Gary", "Graphson", 79, 1)
+               Dim scores As New ArrayList
+               LoadArrayFromPage("/GetPlayerScores.asp?membernumber=1", scores, True)
+               onSite = scores.Cast(Of String).Select(Function(r) CDbl(Split(r, ",")(2))).ToList()
+               OnModal(Of frmGraph)(Sub(g)
+                                        plotted = g.Chart1.Series("Series1").Points.Select(Function(p) p.YValue).ToList()
+                                        g.Close()
+                                    End Sub)
+               Main().ScoreGraphToolStripMenuItem.PerformClick()
+           End Sub)
+        Assert.Contains(84.0, onSite)
+        Assert.Contains(79.0, onSite)
+        Assert.Equal(onSite, plotted)
+    End Sub
+
+    <Fact>
+    Public Sub Job28_WelcomeShowsALeaguePhoto()
+        ' The photos sit beside the program; under the test host the program's folder is the host's.
+        Dim sPictures As String = Path.Combine(Application.StartupPath, "Pictures")
+        Dim bCopied As Boolean = Not Directory.Exists(sPictures)
+        If bCopied Then
+            Directory.CreateDirectory(sPictures)
+            For Each f As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Pictures"))
+                File.Copy(f, Path.Combine(sPictures, Path.GetFileName(f)))
+            Next
+        End If
+        Dim size As Drawing.Size
+        Try
+            Ui(Sub()
+                   OnModal(Of frmPicture)(Sub(p)
+                                              If p.BackgroundImage IsNot Nothing Then size = p.BackgroundImage.Size
+                                              p.Close()
+                                          End Sub)
+                   Main().WelcomeToolStripMenuItem.PerformClick()
+               End Sub)
+        Finally
+            If bCopied Then Directory.Delete(sPictures, True)
+        End Try
+        Assert.Equal(New Drawing.Size(320, 240), size)
     End Sub
 
 End Class
