@@ -1251,7 +1251,7 @@ ErrHandler:
                 sPlayer = sTemp(0) & "| " & Format(dtemp, "0.0") & "| " & sTemp(2)
             End If
         Else
-            dtemp = Val(Trim(sTemp(1))) + 0.5
+            dtemp = Int(Val(Trim(sTemp(1))) + 0.5)
             If sTemp.Length = 2 Then
                 sPlayer = sTemp(0) & "| " & CInt(dtemp)
             ElseIf sTemp.Length = 3 Then
