@@ -57,7 +57,7 @@ Public Module Functions
                     If arySplitString(iPos) <> "" Then
                         If sTees = "" Then
                             sTees = arySplitString(iPos)
-                        ElseIf Not sTees.Contains(arySplitString(iPos)) Then
+                        ElseIf Array.IndexOf(Split(sTees, ","), arySplitString(iPos)) < 0 Then
                             sTees = sTees & "," & arySplitString(iPos)
                         End If
                     End If
@@ -82,7 +82,7 @@ Public Module Functions
                         For iCtr2 = 0 To aryTotal.Length - 1
                             arySplitString = Split(myList(iCtr), sDelimeter)
                             If aryTotal(iCtr2) IsNot Nothing Then
-                                If aryTotal(iCtr2).Contains(arySplitString(iPos)) Then
+                                If Split(aryTotal(iCtr2), ",")(1) = arySplitString(iPos) Then
                                     ' Is the same tee, add one to the upper double
                                     aryTemp = Split(aryTotal(iCtr2), ",")
                                     aryTemp(0) = CInt(aryTemp(0) + 1)

@@ -53,12 +53,15 @@ Public Class RulesTests
     End Sub
 
     <Fact>
-    Public Sub MajorityTeeIsTheMostPlayedAndTheLaterCourseTeeOnATie()
+    Public Sub MajorityTeeIsTheMostPlayedOneAndTheLaterCourseTeeOnATie()
         Dim tees As New ArrayList From {"1,118,69.8,White,1", "2,125,71.6,Blue,1"}
         Dim most As New ArrayList From {"Ann|10.0|White", "Bob|12.0|Blue", "Cy|8.0|White", "Di|9.0|", "Ed|7.0|White"}
         Dim tie As New ArrayList From {"Ann|10.0|White", "Bob|12.0|Blue", "Cy|8.0|Blue", "Ed|7.0|White"}
         Assert.Equal("White", GetMajorityTeeFromList(most, 2, "|", tees))
         Assert.Equal("Blue", GetMajorityTeeFromList(tie, 2, "|", tees))
+        ' A tee whose name holds another's is still a tee of its own.
+        Dim inName As New ArrayList From {"Ann|10.0|Blue Senior", "Bob|12.0|Blue", "Cy|8.0|Blue"}
+        Assert.Equal("Blue", GetMajorityTeeFromList(inName, 2, "|", tees))
     End Sub
 
     <Fact>
