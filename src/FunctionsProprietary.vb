@@ -27,7 +27,7 @@ Module FunctionsProprietary
             sRet = ""
             If mylist.Count >= 1 Then sRet = mylist(0)
         End If
-        If IsNumeric(sRet) And Int(sRet) > 4 And Int(sRet) < 26 Then
+        If IsNumeric(sRet) AndAlso Int(sRet) > 4 And Int(sRet) < 26 Then
             Return True
         Else
             Return False
@@ -1251,7 +1251,7 @@ ErrHandler:
                 sPlayer = sTemp(0) & "| " & Format(dtemp, "0.0") & "| " & sTemp(2)
             End If
         Else
-            dtemp = Val(Trim(sTemp(1))) + 0.5
+            dtemp = Int(Val(Trim(sTemp(1))) + 0.5)
             If sTemp.Length = 2 Then
                 sPlayer = sTemp(0) & "| " & CInt(dtemp)
             ElseIf sTemp.Length = 3 Then
