@@ -1,16 +1,16 @@
 #!/bin/bash
 # Builds GarraRo and starts it against the league web site stand-in (stubs/LeagueSite);
-# "bash run.sh test" runs every test instead and prints "N passed, N failed".
+# "bash run.sh test [dotnet test options]" runs the tests instead and prints "N passed, N failed".
 set -o pipefail
 cd "$(dirname "$0")"
 dotnet build src -nologo -v q || exit 1
-PROXY="http_proxy=http://127.0.0.1:${LEAGUESITE_PORT:-8080} MONO_IOMAP=all"
-XVFB=""; [ -z "$DISPLAY" ] && XVFB="xvfb-run -a -s '-screen 0 1280x1024x24'"
+[ "$1" = test ] && { dotnet build tests -nologo -v q || exit 1; }
+export http_proxy=http://127.0.0.1:${LEAGUESITE_PORT:-8080} MONO_IOMAP=all
+display() { if [ -z "$DISPLAY" ]; then xvfb-run -a -s "-screen 0 1280x1024x24" "$@"; else "$@"; fi; }
 if [ "$1" = test ]; then
-  dotnet build tests -nologo -v q || exit 1
   bash stubs/LeagueSite/start.sh --fresh || exit 1
   log=$(mktemp)
-  eval "XDG_DATA_HOME=$(mktemp -d) $PROXY $XVFB dotnet test tests --no-build ${*:2}" 2>&1 | tee "$log"
+  XDG_DATA_HOME=$(mktemp -d) display dotnet test tests --no-build "${@:2}" 2>&1 | tee "$log"
   rc=${PIPESTATUS[0]}
   bash stubs/LeagueSite/stop.sh
   line=$(grep -E '^(Passed|Failed)!' "$log" | tail -1)
@@ -20,5 +20,5 @@ if [ "$1" = test ]; then
   exit $rc
 fi
 bash stubs/LeagueSite/start.sh || exit 1
-eval "$PROXY $XVFB mono src/bin/Debug/net48/GarraRo.exe"
+display mono src/bin/Debug/net48/GarraRo.exe
 bash stubs/LeagueSite/stop.sh
