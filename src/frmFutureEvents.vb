@@ -52,7 +52,7 @@ Public Class frmFutureEvents
         'Fill Each Combo
         Dim sCourses() As String
         Dim myCourseList As New ArrayList
-        LoadArrayFromPage("/GetCourses.asp?", myCourseList, True)
+        LoadArrayFromPage("/GetCourses.asp?", myCourseList, False)
         sCourses = CType(myCourseList.ToArray(GetType(String)), String())
 
         cmbCourses.Items.Clear()
@@ -185,6 +185,7 @@ Public Class frmFutureEvents
                 myFutureEventList(iCtr) = myFutureEventList(iCtr) & "|"
             End If
             sTheEvent = Split(CStr(myFutureEventList(iCtr)), "|")
+            ReDim Preserve sTheEvent(Math.Min(6, UBound(sTheEvent)))   ' SavedOrder (8th) has no column
             If (sTheEvent(1) <> "" And sTheEvent.Length >= 7) Then
                 sTheEvent(1) = Convert.ToDateTime(sTheEvent(1)).ToLongDateString
                 sTheEvent(4) = Convert.ToDateTime(sTheEvent(4)).ToShortTimeString
@@ -531,13 +532,13 @@ Public Class frmFutureEvents
                     If myMemNum > 0 Then
                         sArray(5) = CStr(alHcap(CInt(myMemNum)))
                     End If
-                    DataGridView2.Rows.Add(sArray)
+                    DataGridView2.Rows.Add(sArray.Take(5).ToArray())     ' Mono refuses values past the last column
                     bFoundMember = True
                     iParticipatingMembers = iParticipatingMembers + 1
                 End If
             Next
             If bFoundMember = False Then
-                DataGridView3.Rows.Add(sArray)
+                DataGridView3.Rows.Add(sArray.Take(3).ToArray())
                 iNonParticipatingMembers = iNonParticipatingMembers + 1
             End If
         Next

@@ -97,8 +97,22 @@ Public Class frmImportCourses
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         If DataGridView1.SelectedRows.Count > 0 Then
-            For Each Course As Object In DataGridView1.SelectedRows
+            ' Each course and its tees are added with ID 0 (new rows); the new IDs are the highest.
+            Dim myTees As New ArrayList, myID As New ArrayList
+            GALVOVIOVariables.sWebsitePath = "http://www.leaguehost.example/sites/courses"
+            Call Functions.LoadArrayFromTable("SELECT CourseID, CourseRating, SlopeRating, Tee, Yardages, Handicaps FROM Tees", myTees)
+            GALVOVIOVariables.sWebsitePath = Functions.GetIniSetting("No String", GALVOVIOVariables.sIniFileName, "Settings", "WebAddress")
+            For Each Course As DataGridViewRow In DataGridView1.SelectedRows
+                If Not UpdateCourseData("0," & Course.Cells("Name").Value) Then Exit Sub
+                Functions.LoadArrayFromTable("SELECT MAX(ID) FROM Courses", myID)
+                Dim sCourseID As String = myID(0)
+                For Each t As String() In From s As String In myTees Let a = Split(s, "|") Where a(0) = Course.Cells("ID").Value Select a
+                    UpdateTeeData("0," & t(1) & "," & t(2) & "," & t(3) & "," & sCourseID)
+                    Functions.LoadArrayFromTable("SELECT MAX(ID) FROM TeesToCourses", myID)
+                    UpdateTeeCardData(myID(0) & "," & t(4) & "," & t(5))
+                Next
             Next
+            GALVOVIOVariables.bCoursesChanged = True
         End If
 
     End Sub
