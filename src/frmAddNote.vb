@@ -9,8 +9,11 @@ Public Class frmAddNote
 
         sNoteToAdd = FormatEventString(Trim(TextBox1.Text))
         ' Replaces the note as it was when the dialog opened, in both cached score card strings.
-        sScoreCardText = sScoreCardText.Replace(sOrigNote, sNoteToAdd)
-        sSavedScoreCards = sSavedScoreCards.Replace(sOrigNote, sNoteToAdd)
+        ' A sheet's first note has no old text to replace (Replace throws on "").
+        If sOrigNote <> "" Then
+            sScoreCardText = sScoreCardText.Replace(sOrigNote, sNoteToAdd)
+            sSavedScoreCards = sSavedScoreCards.Replace(sOrigNote, sNoteToAdd)
+        End If
         Me.DialogResult = DialogResult.Yes
         Me.Close()
     End Sub

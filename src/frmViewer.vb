@@ -722,8 +722,8 @@ Public Class frmViewer
                             WebBrowser1.DocumentText = sNewHTML
                             BufferUploadTextToFile("DataFiles/TeeTimes.html", sNewHTML, True)
 
+                            ' NavigateToScoreCards waits for the page itself.
                             NavigateToScoreCards()
-                            WaitForPageLoad(10)
                             If pageready = 2 Then
                                 MB("GALVOVIO could not connect with the Score Card sheet. You may need to Regenerate Score Cards!", False, 0)
                                 Exit Sub

@@ -1,0 +1,166 @@
+''' <summary>Jobs 16-18: create, publish and edit the tee sheet and its score cards.</summary>
+Public Class JobsTeeSheets
+
+    ' Eight members with handicaps 2, 4 ... 16: the quarters of the handicap order are 1-2, 3-4, 5-6, 7-8.
+    Private Shared ReadOnly sLast() As String = {"Ash", "Birch", "Cedar", "Dogwood", "Elm", "Fir", "Gum", "Hazel"}
+
+    ''' <summary>Adds the eight members through the Add Member dialog (once), sets their handicaps and signs them all up.</summary>
+    Private Shared Sub SignUpEight(ByVal m As frmMain)
+        If Rows("Select MemberNumber From PersonalData Where LastName = 'Hazel'").Count = 0 OrElse Rows("Select MemberNumber From PersonalData Where LastName = 'Hazel'")(0) = "NoData" Then
+            For i As Integer = 0 To 7
+                AnswerMB("OK")
+            Next
+            OnModal(Of frmAddMember)(Sub(f)
+                                         For i As Integer = 0 To 7
+                                             f.txtLast.Text = sLast(i)
+                                             f.txtFirst.Text = "Tom"
+                                             f.txtHdcp.Text = CStr(2 * (i + 1))
+                                             f.cmbTee.Text = "White"
+                                             f.btnAdd.PerformClick()
+                                         Next
+                                         f.Close()
+                                     End Sub)
+            m.AddMemberToolStripMenuItem.PerformClick()
+        End If
+        Dim hdcps As New ArrayList, who(7) As Member
+        For i As Integer = 0 To 7
+            Dim sNum As String = Split(Rows("Select MemberNumber From PersonalData Where LastName = '" & sLast(i) & "'")(0), ",")(0)
+            hdcps.Add(sNum & "," & (2 * (i + 1)) & ",0")
+            who(i).membernumber = sNum : who(i).playingstatus = "Yes" : who(i).tee = "White"
+        Next
+        UpdateHandicaps(hdcps)
+        UpdatePlayingStatus(who, 8)
+    End Sub
+
+    ''' <summary>Creates a random ABCD tee sheet for the eight on the Create Tee Times page, as a four-man game.</summary>
+    Private Shared Function CreateSheet(ByVal m As frmMain) As frmViewer
+        SignUpEight(m)
+        m.TabControl1.SelectTab("CreateTeeTimes")
+        Pump(300)
+        bGameSelected = False
+        AnswerMB("OK")     ' "not yet Added any 4 Person Games"
+        OnModal(Of frmSelectGame)(Sub(g)
+                                      g.RadioButton4.Checked = True
+                                      g.cmbGames.Text = "Four Man Scramble - 100% Handicaps"
+                                      g.Button1.PerformClick()
+                                  End Sub)
+        Dim v As frmViewer = MyProject.Forms.frmViewer
+        v.ToolStripButton4.PerformClick()
+        Pump(300)
+        Return v
+    End Function
+
+    ''' <summary>Sends the displayed sheet, keeping the sign-up and printing nothing.</summary>
+    Private Shared Sub Send(ByVal v As frmViewer)
+        AnswerMB("No")     ' set all players' playing status to No?
+        AnswerMB("No")     ' print?
+        v.ToolStripButton1.PerformClick()
+        Pump(300)
+    End Sub
+
+    <Fact>
+    Public Sub Job16_TeeSheetListsEverySignedUpPlayerInABCDGroupsAndByHandFromPairings()
+        Dim sSheet As String = "", sCards As String = "", sHand As String = "", sHandCards As String = ""
+        Ui(Sub()
+               Dim m As frmMain = Main()
+               Dim v As frmViewer = CreateSheet(m)
+               sSheet = v.WebBrowser1.DocumentText
+               sCards = sScoreCardText
+               ' By hand: the sign-up into the pairings grid, each player placed in the next open slot.
+               AnswerMB("No")   ' update the new tee times to the site before leaving?
+               m.TabControl1.SelectTab("NextEvent")
+               Pump(300)
+               Dim p As FrmCreatePairings = MyProject.Forms.FrmCreatePairings
+               p.ToolStripButton2.PerformClick()
+               While p.DataGridView1.Rows.Count > 0
+                   p.DataGridView1.CurrentCell = p.DataGridView1.Rows(0).Cells(1)
+                   p.btnAdd.PerformClick()
+               End While
+               p.ToolStripButton1.PerformClick()
+               Pump(300)
+               sHand = v.WebBrowser1.DocumentText
+               sHandCards = sScoreCardText
+           End Sub)
+        Dim groups() As String = Split(sSheet, ">Time ")
+        Assert.Equal(3, groups.Length)                        ' two foursomes
+        For Each g As String In groups.Skip(1)
+            ' Each group takes one player from each quarter of the handicap order.
+            For q As Integer = 0 To 3
+                Assert.True(g.Contains(sLast(2 * q) & ", Tom") Xor g.Contains(sLast(2 * q + 1) & ", Tom"), "quarter " & q & " in " & g)
+            Next
+        Next
+        Assert.Contains("Four Man Scramble - 100% Handicaps", sSheet)
+        ' The pairings keep the grid's order: the first four at the first time.
+        Assert.Matches("Time 1 [^<]*<.*Ash, Tom.*Dogwood, Tom.*Time 2 .*Elm, Tom.*Hazel, Tom", sHand)
+        For Each s As String In sLast
+            Assert.Contains(">" & s & ", Tom", sCards)
+            Assert.Contains(">" & s & ", Tom", sHandCards)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Job17_SendPublishesTheSheetAndCardsAndSavedDataMakesThemAgain()
+        Dim sSheet As String = "", sCards As String = "", sTeeTimes As String = "", sCardPage As String = "", sAgain As String = "", sPrevious As String = ""
+        Ui(Sub()
+               Dim v As frmViewer = CreateSheet(Main())
+               sSheet = v.WebBrowser1.DocumentText
+               sCards = sScoreCardText
+               Send(v)
+               sTeeTimes = ReadPageHTMLToString("/Datafiles/TeeTimes.html")
+               sCardPage = ReadPageHTMLToString("/Datafiles/ScoreCards.html")
+               ' As after a restart: the event data is read again, and the sheet sent again remakes the cards from it.
+               sScoreCardText = "" : GetEventData(myEventData)
+               AnswerMB("Yes")   ' not generated a new sheet since the last: send anyway?
+               v.ToolStripButton1.PerformClick()
+               Pump(300)
+               sAgain = ReadPageHTMLToString("/Datafiles/ScoreCards.html")
+               ' The sign-up saved by the send makes a new sheet.
+               v.ToolStripButton5.PerformClick()
+               Pump(300)
+               sPrevious = v.WebBrowser1.DocumentText
+           End Sub)
+        For Each s As String In sLast
+            Assert.Contains(s & ", Tom", sTeeTimes)
+            Assert.Contains(s & ", Tom", sCardPage)
+            Assert.Contains(s & ", Tom", sPrevious)
+        Next
+        Assert.Equal(sCards, sCardPage)
+        Assert.Equal(sCardPage, sAgain)
+    End Sub
+
+    <Fact>
+    Public Sub Job18_NoteTimesAndGameEditedOnTheSentSheetReachTheSite()
+        Dim sShown As String = "", sTeeTimes As String = "", sCardPage As String = ""
+        Ui(Sub()
+               Dim v As frmViewer = CreateSheet(Main())
+               Send(v)
+               OnModal(Of frmAddNote)(Sub(f)
+                                          f.TextBox1.Text = "Carts path only"
+                                          f.Button1.PerformClick()
+                                      End Sub)
+               v.ToolStripButton9.PerformClick()
+               Pump(300)
+               OnModal(Of frmEditTeeTimes)(Sub(f)
+                                               f.ComboBox1.SelectedItem = "10"
+                                               f.btnUpdate.PerformClick()
+                                           End Sub)
+               v.ToolStripButton11.PerformClick()
+               Pump(300)
+               sShown = v.WebBrowser1.DocumentText
+               OnModal(Of frmSelectGame)(Sub(g)
+                                             g.RadioButton4.Checked = True
+                                             g.cmbGames.Text = "Four Man Best Ball - 90% Handicaps"
+                                             g.Button1.PerformClick()
+                                         End Sub)
+               v.btnChangeGame.PerformClick()
+               Pump(500)
+               sTeeTimes = ReadPageHTMLToString("/Datafiles/TeeTimes.html")
+               sCardPage = ReadPageHTMLToString("/Datafiles/ScoreCards.html")
+           End Sub)
+        Assert.Contains("Time 2 " & #8:10:00 AM#.ToShortTimeString & " <", sShown)   ' the interval set to 10 minutes
+        Assert.Contains("Carts path only", sTeeTimes)
+        Assert.Contains("Four Man Best Ball - 90% Handicaps", sTeeTimes)
+        Assert.Contains("Four Man Best Ball - 90% Handicaps", sCardPage)
+    End Sub
+
+End Class
