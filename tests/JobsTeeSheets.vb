@@ -163,4 +163,29 @@ Public Class JobsTeeSheets
         Assert.Contains("Four Man Best Ball - 90% Handicaps", sCardPage)
     End Sub
 
+    <Fact>
+    Public Sub Job17_VersaTabReplacesTheSiteSheetWithTheNotYetCreatedNotice()
+        Dim sPage As String = ""
+        Ui(Sub()
+               Dim m As frmMain = Main()
+               WriteIniSetting("True", sIniFileName, "Settings", "UseVersaTab")
+               Try
+                   m.Close()
+                   Pump(300)
+                   m = Main()
+                   m.TabControl1.SelectTab("VersaTab")
+                   Pump(300)
+                   AnswerMB("Yes")   ' overwrite the current tee sheet?
+                   MyProject.Forms.frmVersaTab.ToolStripDeleteBtn.PerformClick()
+                   Pump(300)
+                   sPage = ReadPageHTMLToString("/Datafiles/TeeTimes.html")
+               Finally
+                   WriteIniSetting("False", sIniFileName, "Settings", "UseVersaTab")
+                   m.Close()
+                   Pump(300)
+               End Try
+           End Sub)
+        Assert.Contains("Tee Sheet for " & myEventData.NextDate & " at Home Course not yet created", sPage)
+    End Sub
+
 End Class
