@@ -10,13 +10,12 @@ display() { if [ -z "$DISPLAY" ]; then xvfb-run -a -s "-screen 0 1280x1024x24" "
 if [ "$1" = test ]; then
   bash stubs/LeagueSite/start.sh --fresh || exit 1
   log=$(mktemp)
-  XDG_DATA_HOME=$(mktemp -d) display dotnet test tests --no-build "${@:2}" 2>&1 | tee "$log"
+  XDG_DATA_HOME=$(mktemp -d) display dotnet test tests --no-build --logger "console;verbosity=normal" --blame-hang-timeout 5m --blame-hang-dump-type none "${@:2}" 2>&1 | tee "$log"
   rc=${PIPESTATUS[0]}
   bash stubs/LeagueSite/stop.sh
-  line=$(grep -E '^(Passed|Failed)!' "$log" | tail -1)
-  p=$(sed -nE 's/.*Passed: *([0-9]+).*/\1/p' <<<"$line"); f=$(sed -nE 's/.*Failed: *([0-9]+).*/\1/p' <<<"$line")
-  echo "${p:-0} passed, ${f:-0} failed"
-  [ -n "$line" ] || rc=1
+  p=$(grep -cE '^\s+Passed ' "$log"); f=$(grep -cE '^\s+Failed ' "$log")
+  echo "$p passed, $f failed"
+  [ "$p" -gt 0 ] && ! grep -q "Test Run Aborted" "$log" || rc=1
   exit $rc
 fi
 bash stubs/LeagueSite/start.sh || exit 1

@@ -35,6 +35,7 @@ Public Module Support
 
     Private Sub StartUiThread()
         Dim ready As New Threading.ManualResetEvent(False)
+        Net.ServicePointManager.DefaultConnectionLimit = 64    ' as the program's App.config sets it
         Dim t As New Threading.Thread(Sub()
                                           uiHost = New Control()
                                           Dim h As IntPtr = uiHost.Handle
@@ -69,6 +70,9 @@ Public Module Support
     ' Hands each new modal form to the first answer that takes it. A message box nobody answers is
     ' closed with its OK or No after a while so that no test hangs; its text stays in Messages.
     Private Sub Watch_Tick(ByVal sender As Object, ByVal e As EventArgs)
+        For Each k As Form In seen.Keys.Where(Function(x) Not x.Visible).ToList()
+            seen.Remove(k)      ' a default instance shown again counts as new
+        Next
         For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
             If Not f.Modal OrElse Not f.Visible Then Continue For
             If Not seen.ContainsKey(f) Then
