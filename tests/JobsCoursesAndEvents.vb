@@ -116,9 +116,9 @@ Public Class JobsCoursesAndEvents
                      Rows("SELECT Tee, CourseRating, SlopeRating, Yardages, Handicaps FROM TeesToCourses WHERE CourseID = " & sID & " ORDER BY ID").Cast(Of String))
     End Sub
 
-    ' Three active members, 901 to 903, for the jobs that pick members (a job's precondition).
+    ' Three active members, 501 to 503, for the jobs that pick members (a job's precondition).
     Private Shared Sub AddMembers()
-        For Each m In {"901,'Ann','Able'", "902,'Bob','Baker'", "903,'Cy','Cole'"}
+        For Each m In {"501,'Ann','Able'", "502,'Bob','Baker'", "503,'Cy','Cole'"}
             SendSQL(sCurrentLeague, "INSERT INTO PersonalData (MemberNumber, FirstName, LastName, Tee, SlopeIndex) SELECT " & m & ", 'White', 12.4 FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM PersonalData WHERE MemberNumber = " & m.Split(","c)(0) & ")")
         Next
     End Sub
@@ -138,11 +138,11 @@ Public Class JobsCoursesAndEvents
                        f.cboEvents.Text = "Job12 Cup"
                        f.txtDate.Text = "6/1/2026"
                        f.txtFormat.Text = "Scramble"
-                       Tick(f.lstParticipants, 902)
+                       Tick(f.lstParticipants, 502)
                        f.btnUpdate.PerformClick()        ' refused: no committee member
-                       Tick(f.lstMembers, 901)
+                       Tick(f.lstMembers, 501)
                        f.btnUpdate.PerformClick()        ' added
-                       Tick(f.lstDeclined, 903)
+                       Tick(f.lstDeclined, 503)
                        f.txtFormat.Text = "Best Ball"
                        f.btnUpdate.PerformClick()        ' updated
                        f.btnDuplicate.PerformClick()
@@ -152,7 +152,7 @@ Public Class JobsCoursesAndEvents
                Main().SpecialEventsToolStripMenuItem.PerformClick()
            End Sub)
         Assert.Equal({"You Need to Select at least one Committee Member", "Event Job12 Cup added", "Event Job12 Cup updated", "Event Job12 Cup added"}, Messages)
-        Assert.Equal({"Job12 Cup|6/1/2026|Best Ball|902|903|0|901", "Job12 Cup|6/1/2026|Best Ball|||0|901"},
+        Assert.Equal({"Job12 Cup|6/1/2026|Best Ball|502|503|0|501", "Job12 Cup|6/1/2026|Best Ball|||0|501"},
                      Col("SELECT CONCAT_WS('|', EventName, EventDate, EventFormat, Participants, Declined, Completed, Committee) FROM SpecialEvents ORDER BY ID"))
     End Sub
 

@@ -29,6 +29,7 @@ Public Class JobsTeeSheets
             who(i).membernumber = sNum : who(i).playingstatus = "Yes" : who(i).tee = "White"
         Next
         UpdateHandicaps(hdcps)
+        SendSQL("demoleague", "UPDATE PersonalData SET PlayingStatus = 'No'")    ' only the eight play
         UpdatePlayingStatus(who, 8)
     End Sub
 

@@ -21,22 +21,22 @@ Public Class RulesTests
         Ui(Sub()
                Main()
                Dim saved As EventData = myEventData
-               SendSQL(League, "DELETE FROM RoundData WHERE MemberNumber = 9601")
-               SendSQL(League, "INSERT INTO PersonalData (MemberNumber, FirstName, LastName, Tee) VALUES (9601, 'Hal', 'Rulesf', 'White')")
+               SendSQL(League, "DELETE FROM RoundData WHERE MemberNumber = 601")
+               SendSQL(League, "INSERT INTO PersonalData (MemberNumber, FirstName, LastName, Tee) VALUES (601, 'Hal', 'Rulesf', 'White')")
                ' Oldest first; differentials (score - 70.5) at slope 113: 6.5 18.5 10.5 14.5 12.5 16.5
                Dim scores As Integer() = {77, 89, 81, 85, 83, 87}
                For i As Integer = 0 To 5
-                   SendSQL(League, "INSERT INTO RoundData (MemberNumber, RoundDate, Score, SlopeRating, CourseRating) VALUES (9601, '2020-01-0" & (i + 1) & "', " & scores(i) & ", 70.5, 113)")
+                   SendSQL(League, "INSERT INTO RoundData (MemberNumber, RoundDate, Score, SlopeRating, CourseRating) VALUES (601, '2020-01-0" & (i + 1) & "', " & scores(i) & ", 70.5, 113)")
                Next
                myEventData.LeagueType = 1 : myEventData.MaxScores = 5 : myEventData.UseableScores = 10
                bUseGNewWorldHandicap = False
                GetACRs(sPlayerACRs)
                ComputeHandicaps(myList)
-               acr = sPlayerACRs(9601)
+               acr = sPlayerACRs(601)
                myEventData = saved
            End Sub)
         ' The last 5 give 2 usable (10.5, 12.5); the new form takes 1 of all 6 (the oldest, 6.5).
-        Assert.Contains("9601,11.5,6.5", myList.Cast(Of String))
+        Assert.Contains("601,11.5,6.5", myList.Cast(Of String))
         Assert.Equal("70.50", acr)
     End Sub
 
@@ -69,12 +69,12 @@ Public Class RulesTests
         Dim listTees As New ArrayList
         Ui(Sub()
                Main()
-               SendSQL(League, "INSERT INTO PersonalData (MemberNumber, FirstName, LastName, Tee) VALUES (9611, 'Ina', 'Rulesf', 'Blue'), (9612, 'Jo', 'Rulesf', '')")
+               SendSQL(League, "INSERT INTO PersonalData (MemberNumber, FirstName, LastName, Tee) VALUES (611, 'Ina', 'Rulesf', 'Blue'), (612, 'Jo', 'Rulesf', '')")
                LoadArrayFromPage("/GetMembersTees.asp?", listTees, False)
            End Sub)
-        Assert.Equal("Blue", GetMemberTee(" 9611", listTees))
-        Assert.Equal("", GetMemberTee("9612", listTees))
-        Assert.Equal("", GetMemberTee("961", listTees))
+        Assert.Equal("Blue", GetMemberTee(" 611", listTees))
+        Assert.Equal("", GetMemberTee("612", listTees))
+        Assert.Equal("", GetMemberTee("61", listTees))
     End Sub
 
     <Fact>

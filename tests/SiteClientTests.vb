@@ -23,15 +23,15 @@ Public Class SiteClientTests
         Dim sLine As String = "", data As ArrayList = Nothing
         Ui(Sub()
                Main()
-               SendSQL(myEventData.LeagueName.Replace(" ", "").ToLower, "DELETE FROM PersonalData WHERE MemberNumber = 9621")
-               SendSQL(myEventData.LeagueName.Replace(" ", "").ToLower, "INSERT INTO PersonalData (MemberNumber, FirstName, LastName, Tee) VALUES (9621, 'Ada', 'Clientf', 'White')")
+               SendSQL(myEventData.LeagueName.Replace(" ", "").ToLower, "DELETE FROM PersonalData WHERE MemberNumber = 621")
+               SendSQL(myEventData.LeagueName.Replace(" ", "").ToLower, "INSERT INTO PersonalData (MemberNumber, FirstName, LastName, Tee) VALUES (621, 'Ada', 'Clientf', 'White')")
                Dim all As New ArrayList
                LoadArrayFromPage("/GetAllPersonalData.asp?", all, True)
-               sLine = all.Cast(Of String).First(Function(l) l.StartsWith("9621|"))
+               sLine = all.Cast(Of String).First(Function(l) l.StartsWith("621|"))
                Dim f As String() = sLine.Split("|"c)
                f(8) = "Springfield" : f(23) = "Blue"
                UpdatePersonalData(String.Join("|", f))
-               data = Rows("SELECT FirstName, City, Tee FROM PersonalData WHERE MemberNumber = 9621")
+               data = Rows("SELECT FirstName, City, Tee FROM PersonalData WHERE MemberNumber = 621")
            End Sub)
         Assert.Equal(31, sLine.Split("|"c).Length)
         Assert.Equal({"Ada|Springfield|Blue"}, data.ToArray())
