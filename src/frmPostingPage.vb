@@ -1435,7 +1435,7 @@ Public Class frmPostingPage
                             ' Empty cells from column 4 on become "0", so Val and the posting
                             ' routines see numbers. An empty member number, name or tee (columns 0
                             ' to 3) blocks posting with the bad-value message.
-                            If String.IsNullOrEmpty(DataGridView1.Rows(iRow).Cells(iCol).Value.ToString) Then
+                            If String.IsNullOrEmpty(CStr(DataGridView1.Rows(iRow).Cells(iCol).Value)) Then
                                 If iCol >= 4 Then
                                     DataGridView1.Rows(iRow).Cells(iCol).Value = "0"
                                 Else

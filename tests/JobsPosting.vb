@@ -1,0 +1,100 @@
+''' <summary>Jobs 19-23: posting a round, saved posting data, score corrections, match play, site pages.</summary>
+Public Class JobsPosting
+
+    ''' <summary>The members the posting jobs need, added through Add Member (tee White), and a second course whose only tee is Red.</summary>
+    Private Shared ReadOnly Names As String() = {"Palmer,Arnold", "Player,Gary", "Snead,Sam"}
+
+    ' Adds the members that are not there yet, as the user does from the menu.
+    Private Shared Sub AddMembers(ByVal f As frmMain)
+        Dim have As ArrayList = Rows("SELECT LastName FROM PersonalData")
+        Dim todo = Names.Where(Function(n) Not have.Contains(n.Split(","c)(0))).ToList()
+        If todo.Count = 0 Then Exit Sub
+        OnModal(Of frmAddMember)(Sub(m)
+                                     For Each n As String In todo
+                                         m.txtLast.Text = n.Split(","c)(0)
+                                         m.txtFirst.Text = n.Split(","c)(1)
+                                         m.cmbTee.SelectedItem = "White"
+                                         m.txtHdcp.Text = "10"
+                                         m.btnAdd.PerformClick()
+                                     Next
+                                     m.Close()
+                                 End Sub)
+        For Each n As String In todo
+            AnswerMB("OK")
+        Next
+        f.AddMemberToolStripMenuItem.PerformClick()
+        If Not Rows("SELECT CourseName FROM Courses").Contains("Lake Course") Then
+            SendSQL("demoleague", "INSERT INTO Courses (CourseName) VALUES ('Lake Course')")
+            SendSQL("demoleague", "INSERT INTO TeesToCourses (CourseRating, SlopeRating, Tee, CourseID) SELECT 120, 70.5, 'Red', ID FROM Courses WHERE CourseName = 'Lake Course'")
+        End If
+    End Sub
+
+    ' Types a pool's size into its red box in the accounting grid, as the user does.
+    Private Shared Sub TypePoolSize(ByVal pp As frmPostingPage, ByVal iPool As Integer, ByVal sSize As String)
+        pp.DataGridView2.CurrentCell = pp.DataGridView2.Rows(iPool).Cells("PoolSize")
+        pp.DataGridView2.BeginEdit(True)
+        pp.DataGridView2.EditingControl.Text = sSize
+        pp.DataGridView2.EndEdit()
+    End Sub
+
+    ' The Post Results page with the pools Skins and CTP, on the Lake Course, for the date.
+    Private Shared Function PostingPage(ByVal f As frmMain, ByVal dDate As Date) As frmPostingPage
+        AddMembers(f)
+        myPools.P(0).used = True : myPools.P(0).name = "Skins"
+        myPools.P(1).used = True : myPools.P(1).name = "CTP"
+        SavePools(myPools)
+        bPostingsNeedsRefreshed = True
+        f.TabControl1.SelectTab("PostResults")
+        Pump(300)
+        Dim pp As frmPostingPage = MyProject.Forms.frmPostingPage
+        pp.cmbCourses.SelectedItem = pp.cmbCourses.Items.Cast(Of CourseInfo).First(Function(c) c.Name = "Lake Course")
+        pp.DateTimePicker1.Value = dDate
+        Return pp
+    End Function
+
+    ' Adds every member with the "+" button and fills in each one's score and Skins winnings.
+    Private Shared Sub FillGrid(ByVal pp As frmPostingPage, ByVal sScores As String())
+        OnModal(Of frmAddParticipant)(Sub(a)
+                                          For i As Integer = 0 To a.ListBox1.Items.Count - 1
+                                              a.ListBox1.SetSelected(i, True)
+                                          Next
+                                          a.btnOK.PerformClick()
+                                      End Sub)
+        pp.ToolStripButton3.PerformClick()
+        For Each r As DataGridViewRow In pp.DataGridView1.Rows
+            Dim v As String() = sScores(Array.IndexOf(Names, r.Cells("LastName").Value & "," & r.Cells("FirstName").Value)).Split("/"c)
+            r.Cells("Score").Value = v(0) : r.Cells(7).Value = v(1)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Job19_PostingStoresScoresAndUpdatesThePages()
+        Dim dDay As Date = Today.AddDays(-1)
+        Dim pools As New List(Of String), tees As String = "", dPot As Double, sTab As String = ""
+        Ui(Sub()
+               Dim f As frmMain = Main()
+               Dim pp As frmPostingPage = PostingPage(f, dDay)
+               dPot = myEventData.Pot
+               FillGrid(pp, {"85/10", "90/5", "95/0"})
+               tees = String.Join(",", pp.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Tee").Value))
+               TypePoolSize(pp, 0, "20")       ' Skins: 20 in the pool, 15 won, 5 to the pot
+               For Each r As DataGridViewRow In pp.DataGridView2.Rows
+                   If r.Visible Then pools.Add(String.Join(";", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value))))
+               Next
+               AnswerMB("Yes")                 ' compute and update the site pages
+               pp.ToolStripButton4.PerformClick()
+               sTab = f.TabControl1.SelectedTab.Name
+               dPot = myEventData.Pot - dPot
+           End Sub)
+        Assert.Equal("Red,Red,Red", tees)    ' the members' White is not at the Lake Course: its one tee
+        Assert.Equal({"Skins;20;15;5", "CTP;0;0;0", "Totals;$20.00;$15.00;$5.00"}, pools.ToArray())
+        Assert.Equal(5.0, dPot)
+        Assert.Equal("NextEvent", sTab)
+        Dim sDay As String = dDay.ToString("yyyy-MM-dd")
+        Assert.Equal({"Palmer|85|23|10", "Player|90|18|5", "Snead|95|13|0"},
+                     Rows("SELECT p.LastName, r.Score, r.Points, r.P1 FROM RoundData r JOIN PersonalData p ON p.MemberNumber = r.MemberNumber JOIN Courses c ON c.ID = r.CourseID WHERE c.CourseName = 'Lake Course' AND r.RoundDate = '" & sDay & "' ORDER BY p.LastName").ToArray())
+        Assert.Equal(Today.AddDays(6), CDate(Rows("SELECT NextEventDate FROM EventData")(0)))
+        Assert.Contains("Snead", ReadPageHTMLToString("/Datafiles/Handicaps.html"))
+    End Sub
+
+End Class
