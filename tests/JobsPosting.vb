@@ -97,4 +97,57 @@ Public Class JobsPosting
         Assert.Contains("Snead", ReadPageHTMLToString("/Datafiles/Handicaps.html"))
     End Sub
 
+    <Fact>
+    Public Sub Job20_SavedPostingGridIsRestoredAfterARestart()
+        Dim saved As String = "", restored As String = "", sPool As String = ""
+        Ui(Sub()
+               Dim f As frmMain = Main()
+               Dim pp As frmPostingPage = PostingPage(f, Today.AddDays(-2))
+               FillGrid(pp, {"81/4", "82/0", "83/0"})
+               TypePoolSize(pp, 0, "12")
+               saved = GridText(pp.DataGridView1)
+               AnswerMB("Yes")                 ' leaving the page: save the posting data
+               f.TabControl1.SelectTab("DataEditor")
+               f.Close()                       ' the saved data goes to the site with the event data
+               Pump(300)
+               AnswerMB("Yes")                 ' the posting page offers the saved data as it loads: import it
+               f = Main()
+               f.TabControl1.SelectTab("PostResults")
+               pp = MyProject.Forms.frmPostingPage
+               restored = GridText(pp.DataGridView1)
+               sPool = CStr(pp.DataGridView2.Rows(0).Cells("PoolSize").Value)
+           End Sub)
+        Assert.Contains(Messages, Function(m) m.Contains("You have Saved Data"))
+        Assert.Contains("|81|4|", saved)
+        Assert.Equal(saved, restored)
+        Assert.Equal("12", sPool)
+    End Sub
+
+    ' Each row's member, tee, score and winnings.
+    Private Shared Function GridText(ByVal g As DataGridView) As String
+        Return String.Join(";", g.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells(0).Value, r.Cells("Tee").Value, r.Cells("Score").Value, r.Cells(7).Value, "")))
+    End Function
+
+    <Fact>
+    Public Sub Job23_UpdateDocumentsUploadsHandicapsRosterResultsAndStandings()
+        Dim pages As New Dictionary(Of String, String)
+        Ui(Sub()
+               Dim f As frmMain = Main()
+               AddMembers(f)
+               Dim sDay As String = CDate(myEventData.LastDate).ToString("yyyy-MM-dd")
+               SendSQL("demoleague", "INSERT INTO RoundData (MemberNumber, RoundDate, Score, Points, SlopeRating, CourseRating, CourseID, P1) SELECT MemberNumber, '" & sDay & "', 77, 31, 69.8, 118, 1, 12.5 FROM PersonalData WHERE LastName = 'Snead'")
+               For Each pg In {"Handicaps", "Roster", "Results", "Standings"}
+                   BufferUploadTextToFile("DataFiles/" & pg & ".html", "old", False)
+               Next
+               f.UpdateDocumentsToolStripMenuItem.PerformClick()
+           End Sub)
+        For Each pg In {"Handicaps", "Roster", "Results", "Standings"}
+            pages(pg) = ReadPageHTMLToString("/Datafiles/" & pg & ".html")
+            Assert.Contains("Snead", pages(pg))
+        Next
+        Assert.Contains("Palmer", pages("Roster"))
+        Assert.Contains("77", pages("Results"))
+        Assert.Contains("12.5", pages("Standings"))
+    End Sub
+
 End Class
