@@ -1,7 +1,7 @@
 ''' <summary>Jobs 19-23: posting a round, saved posting data, score corrections, match play, site pages.</summary>
 Public Class JobsPosting
 
-    ''' <summary>The members the posting jobs need, added through Add Member (tee White), and a second course whose only tee is Red.</summary>
+    ''' <summary>The members the posting jobs need, added through Add Member (tee White), and a second course with the tees Red and Yellow.</summary>
     Private Shared ReadOnly Names As String() = {"Palmer,Arnold", "Player,Gary", "Snead,Sam"}
 
     ' Adds the members that are not there yet, as the user does from the menu.
@@ -25,7 +25,7 @@ Public Class JobsPosting
         f.AddMemberToolStripMenuItem.PerformClick()
         If Not Rows("SELECT CourseName FROM Courses").Contains("Lake Course") Then
             SendSQL("demoleague", "INSERT INTO Courses (CourseName) VALUES ('Lake Course')")
-            SendSQL("demoleague", "INSERT INTO TeesToCourses (CourseRating, SlopeRating, Tee, CourseID) SELECT 120, 70.5, 'Red', ID FROM Courses WHERE CourseName = 'Lake Course'")
+            SendSQL("demoleague", "INSERT INTO TeesToCourses (CourseRating, SlopeRating, Tee, CourseID) SELECT 120, 70.5, 'Red', ID FROM Courses WHERE CourseName = 'Lake Course' UNION SELECT 126, 72.1, 'Yellow', ID FROM Courses WHERE CourseName = 'Lake Course'")
         End If
     End Sub
 
@@ -52,13 +52,17 @@ Public Class JobsPosting
         Return pp
     End Function
 
-    ' Adds every member with the "+" button and fills in each one's score and Skins winnings.
+    ' Adds every member with the "+" button, picks the majority tee, and fills in each one's score and Skins winnings.
     Private Shared Sub FillGrid(ByVal pp As frmPostingPage, ByVal sScores As String())
         OnModal(Of frmAddParticipant)(Sub(a)
                                           For i As Integer = 0 To a.ListBox1.Items.Count - 1
                                               a.ListBox1.SetSelected(i, True)
                                           Next
                                           a.btnOK.PerformClick()
+                                      End Sub)
+        OnModal(Of frmGetMajorityTee)(Sub(t)           ' no member's tee is at the Lake Course
+                                          t.cmbTees.SelectedItem = "Red"
+                                          t.Button1.PerformClick()
                                       End Sub)
         pp.ToolStripButton3.PerformClick()
         For Each r As DataGridViewRow In pp.DataGridView1.Rows
@@ -86,7 +90,7 @@ Public Class JobsPosting
                sTab = f.TabControl1.SelectedTab.Name
                dPot = myEventData.Pot - dPot
            End Sub)
-        Assert.Equal("Red,Red,Red", tees)    ' the members' White is not at the Lake Course: its one tee
+        Assert.Equal("Red,Red,Red", tees)    ' the majority tee picked
         Assert.Equal({"Skins;20;15;5", "CTP;0;0;0", "Totals;$20.00;$15.00;$5.00"}, pools.ToArray())
         Assert.Equal(5.0, dPot)
         Assert.Equal("NextEvent", sTab)
@@ -148,6 +152,43 @@ Public Class JobsPosting
         Assert.Contains("Palmer", pages("Roster"))
         Assert.Contains("77", pages("Results"))
         Assert.Contains("12.5", pages("Standings"))
+    End Sub
+
+    <Fact>
+    Public Sub Job21_CorrectingAndDeletingScoresRecomputesTheHandicap()
+        Dim sDel As String = "Delete From RoundData Where MemberNumber In (Select MemberNumber From PersonalData Where LastName = 'Player')"
+        Dim sIndex As String = "SELECT SlopeIndex FROM PersonalData WHERE LastName = 'Player'"
+        Dim after As String = ""
+        Ui(Sub()
+               Dim f As frmMain = Main()
+               AddMembers(f)
+               SendSQL("demoleague", sDel)
+               For d As Integer = 1 To 5
+                   SendSQL("demoleague", "INSERT INTO RoundData (MemberNumber, RoundDate, Score, Points, SlopeRating, CourseRating, CourseID) SELECT MemberNumber, '2026-0" & d & "-01', 90, 18, 69.8, 118, 1 FROM PersonalData WHERE LastName = 'Player'")
+               Next
+               SendSQL("demoleague", "UPDATE PersonalData SET SlopeIndex = 0 WHERE LastName = 'Player'")
+               bDataEditorNeedsRefreshed = True
+               f.TabControl1.SelectTab("DataEditor")
+               Dim de As frmDataEditor = MyProject.Forms.frmDataEditor
+               Dim m As DataGridViewRow = de.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("LastName").Value) = "Player")
+               de.DataGridView1.CurrentCell = m.Cells("LastName")     ' the member's row, as a click on it selects it
+               m.Selected = True
+               Dim g As DataGridView = de.DataGridView2
+               g.CurrentCell = g.Rows(0).Cells("Score")        ' correct the first score: 90 -> 70
+               g.BeginEdit(True)
+               g.EditingControl.Text = "70"
+               g.EndEdit()
+               after = Rows(sIndex)(0)
+               g.ClearSelection()
+               g.Rows(1).Selected = True                       ' and delete the second
+               AnswerMB("Yes")
+               GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New KeyEventArgs(Keys.Delete)})
+           End Sub)
+        Dim scores As ArrayList = Rows("SELECT Score FROM RoundData WHERE MemberNumber In (Select MemberNumber From PersonalData Where LastName = 'Player') ORDER BY Score")
+        Assert.Equal({"70", "90", "90", "90"}, scores.ToArray())
+        ' Five 90s from 69.8/118 give differentials of 19.3; with one 70 (0.2) the index falls well below.
+        Assert.InRange(CDbl(after), 0.1, 15.0)
+        Assert.Contains(Messages, Function(m) m.Contains("Delete this Score"))
     End Sub
 
 End Class
