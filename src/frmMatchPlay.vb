@@ -324,13 +324,13 @@ Public Class frmMatchPlay
             ' opponents. For example, "3 Up" and "Won" stored for member 1 are stored as "3 Dn"
             ' and "Lost" for member 2.
             bReturn = PostMatchPlayMatch(GALVOVIOGetMemberNumber2 & "," & cmbEvent.Text & "," & DateTimePicker1.Text & "," & lblScore.Text & "," & sP2T2String & "," & cmbFormat.Text & "," & GALVOVIOGetMemberNumber1 & "," & sP2T1String & "," & lblEventResult.Text & "," & lblMatchResult.Text)
+            bDataChanged = True
             If cmbFormat.Text <> "Individual Match Play" Then
                 ' In team formats each partner gets a copy of their teammate's record, with
                 ' partner and member swapped. That way each of the four players has one record
                 ' from their own side.
                 bReturn = PostMatchPlayMatch(sP2T1String & "," & cmbEvent.Text & "," & DateTimePicker1.Text & "," & cmbScore.Text & "," & GALVOVIOGetMemberNumber1 & "," & cmbFormat.Text & "," & GALVOVIOGetMemberNumber2 & "," & sP2T2String & "," & cmbEventResult.Text & "," & cmbMatchResult.Text)
                 bReturn = PostMatchPlayMatch(sP2T2String & "," & cmbEvent.Text & "," & DateTimePicker1.Text & "," & lblScore.Text & "," & GALVOVIOGetMemberNumber2 & "," & cmbFormat.Text & "," & GALVOVIOGetMemberNumber1 & "," & sP2T1String & "," & lblEventResult.Text & "," & lblMatchResult.Text)
-                bDataChanged = True
             End If
             If bReturn Then
                 FillMainDataGrid()

@@ -92,7 +92,7 @@ Public Class JobsPosting
            End Sub)
         Assert.Equal("Red,Red,Red", tees)    ' the majority tee picked
         Assert.Equal({"Skins;20;15;5", "CTP;0;0;0", "Totals;$20.00;$15.00;$5.00"}, pools.ToArray())
-        Assert.Equal(5.0, dPot)
+        Assert.True(dPot = 5, String.Join(" / ", Messages))
         Assert.Equal("NextEvent", sTab)
         Dim sDay As String = dDay.ToString("yyyy-MM-dd")
         Assert.Equal({"Palmer|85|23|10", "Player|90|18|5", "Snead|95|13|0"},
@@ -147,7 +147,7 @@ Public Class JobsPosting
            End Sub)
         For Each pg In {"Handicaps", "Roster", "Results", "Standings"}
             pages(pg) = ReadPageHTMLToString("/Datafiles/" & pg & ".html")
-            Assert.Contains("Snead", pages(pg))
+            Assert.True(pages(pg).Contains("Snead"), pg & " not uploaded: " & String.Join(" / ", Messages))
         Next
         Assert.Contains("Palmer", pages("Roster"))
         Assert.Contains("77", pages("Results"))
@@ -189,6 +189,55 @@ Public Class JobsPosting
         ' Five 90s from 69.8/118 give differentials of 19.3; with one 70 (0.2) the index falls well below.
         Assert.InRange(CDbl(after), 0.1, 15.0)
         Assert.Contains(Messages, Function(m) m.Contains("Delete this Score"))
+    End Sub
+
+    <Fact>
+    Public Sub Job22_MatchPlayResultsArePostedEditedDeletedAndReported()
+        Dim reports As New List(Of String)
+        Ui(Sub()
+               Dim f As frmMain = Main()
+               AddMembers(f)
+               SendSQL("demoleague", "DELETE FROM TournamentData")
+               f.TabControl1.SelectTab("MatchPlay")
+               Dim mp As frmMatchPlay = MyProject.Forms.frmMatchPlay
+               Dim m = Function(sLast As String) mp.cmbP1T1.Items.OfType(Of MemberNumName).First(Function(x) x.LastName = sLast)
+               mp.cmbEvent.Text = "Club Match"
+               mp.DateTimePicker1.Value = Today
+               mp.cmbFormat.SelectedItem = "Individual Match Play"
+               mp.cmbP1T1.SelectedItem = m("Palmer")
+               mp.cmbP1T2.SelectedItem = mp.cmbP1T2.Items.OfType(Of MemberNumName).First(Function(x) x.LastName = "Player")
+               mp.cmbScore.SelectedItem = "3&2"
+               mp.cmbMatchResult.SelectedItem = "Won"
+               mp.cmbEventResult.SelectedItem = "Won"
+               mp.btnPost.PerformClick()     ' an individual match: Palmer beat Player 3&2
+               AnswerMB("Yes")                 ' leaving: update the match play reports
+               f.TabControl1.SelectTab("DataEditor")
+               reports.Add(ReadPageHTMLToString("/Datafiles/MatchPlayShortReport.html"))
+               f.TabControl1.SelectTab("MatchPlay")
+               Dim g As DataGridView = mp.DataGridView1
+               g.CurrentCell = g.Rows(0).Cells("Score")         ' Palmer's record: 3&2 -> 4&3
+               g.BeginEdit(True)
+               g.EditingControl.Text = "4&3"
+               g.EndEdit()
+               g.ClearSelection()
+               g.CurrentCell = g.Rows(1).Cells("Score")
+               g.Rows(1).Selected = True                        ' Player's record is deleted
+               AnswerMB("Yes")
+               ' Mono's grid removes a row on Delete without raising UserDeletingRow, so it is raised as .NET's does.
+               Dim e As New DataGridViewRowCancelEventArgs(g.Rows(1))
+               GetType(DataGridView).GetMethod("OnUserDeletingRow", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {e})
+               If Not e.Cancel Then g.Rows.RemoveAt(1)
+               AnswerMB("Yes")
+               f.TabControl1.SelectTab("DataEditor")
+               reports.Add(ReadPageHTMLToString("/Datafiles/MatchPlayLongReport.html"))
+           End Sub)
+        Assert.Equal(2, Messages.Where(Function(x) x.StartsWith("Do you want to update the Match Play Reports")).Count())
+        Assert.Contains("Are you sure you want to Delete this Record?", Messages)
+        Assert.Contains("Palmer, Arnold", reports(0))     ' the short report after the post alone
+        Assert.Contains("1-0-0", reports(0))
+        Assert.Equal({"1|Club Match|4&3|Won"}, Rows("SELECT Member, Event, Score, RoundResult FROM TournamentData").ToArray())
+        Assert.Contains(">4&3<", reports(1))
+        Assert.DoesNotContain(">3&2<", reports(1))
     End Sub
 
 End Class
