@@ -1,0 +1,243 @@
+''' <summary>Jobs 19-23: posting a round, saved posting data, score corrections, match play, site pages.</summary>
+Public Class JobsPosting
+
+    ''' <summary>The members the posting jobs need, added through Add Member (tee White), and a second course with the tees Red and Yellow.</summary>
+    Private Shared ReadOnly Names As String() = {"Palmer,Arnold", "Player,Gary", "Snead,Sam"}
+
+    ' Adds the members that are not there yet, as the user does from the menu.
+    Private Shared Sub AddMembers(ByVal f As frmMain)
+        Dim have As ArrayList = Rows("SELECT LastName FROM PersonalData")
+        Dim todo = Names.Where(Function(n) Not have.Contains(n.Split(","c)(0))).ToList()
+        If todo.Count = 0 Then Exit Sub
+        OnModal(Of frmAddMember)(Sub(m)
+                                     For Each n As String In todo
+                                         m.txtLast.Text = n.Split(","c)(0)
+                                         m.txtFirst.Text = n.Split(","c)(1)
+                                         m.cmbTee.SelectedItem = "White"
+                                         m.txtHdcp.Text = "10"
+                                         m.btnAdd.PerformClick()
+                                     Next
+                                     m.Close()
+                                 End Sub)
+        For Each n As String In todo
+            AnswerMB("OK")
+        Next
+        f.AddMemberToolStripMenuItem.PerformClick()
+        If Not Rows("SELECT CourseName FROM Courses").Contains("Lake Course") Then
+            SendSQL("demoleague", "INSERT INTO Courses (CourseName) VALUES ('Lake Course')")
+            SendSQL("demoleague", "INSERT INTO TeesToCourses (CourseRating, SlopeRating, Tee, CourseID) SELECT 120, 70.5, 'Red', ID FROM Courses WHERE CourseName = 'Lake Course' UNION SELECT 126, 72.1, 'Yellow', ID FROM Courses WHERE CourseName = 'Lake Course'")
+        End If
+    End Sub
+
+    ' Types a pool's size into its red box in the accounting grid, as the user does.
+    Private Shared Sub TypePoolSize(ByVal pp As frmPostingPage, ByVal iPool As Integer, ByVal sSize As String)
+        pp.DataGridView2.CurrentCell = pp.DataGridView2.Rows(iPool).Cells("PoolSize")
+        pp.DataGridView2.BeginEdit(True)
+        pp.DataGridView2.EditingControl.Text = sSize
+        pp.DataGridView2.EndEdit()
+    End Sub
+
+    ' The Post Results page with the pools Skins and CTP, on the Lake Course, for the date.
+    Private Shared Function PostingPage(ByVal f As frmMain, ByVal dDate As Date) As frmPostingPage
+        AddMembers(f)
+        myPools.P(0).used = True : myPools.P(0).name = "Skins"
+        myPools.P(1).used = True : myPools.P(1).name = "CTP"
+        SavePools(myPools)
+        bPostingsNeedsRefreshed = True
+        f.TabControl1.SelectTab("PostResults")
+        Pump(300)
+        Dim pp As frmPostingPage = MyProject.Forms.frmPostingPage
+        pp.cmbCourses.SelectedItem = pp.cmbCourses.Items.Cast(Of CourseInfo).First(Function(c) c.Name = "Lake Course")
+        pp.DateTimePicker1.Value = dDate
+        Return pp
+    End Function
+
+    ' Adds every member with the "+" button, picks the majority tee, and fills in each one's score and Skins winnings.
+    Private Shared Sub FillGrid(ByVal pp As frmPostingPage, ByVal sScores As String())
+        OnModal(Of frmAddParticipant)(Sub(a)
+                                          For i As Integer = 0 To a.ListBox1.Items.Count - 1
+                                              a.ListBox1.SetSelected(i, True)
+                                          Next
+                                          a.btnOK.PerformClick()
+                                      End Sub)
+        OnModal(Of frmGetMajorityTee)(Sub(t)           ' no member's tee is at the Lake Course
+                                          t.cmbTees.SelectedItem = "Red"
+                                          t.Button1.PerformClick()
+                                      End Sub)
+        pp.ToolStripButton3.PerformClick()
+        For Each r As DataGridViewRow In pp.DataGridView1.Rows
+            Dim v As String() = sScores(Array.IndexOf(Names, r.Cells("LastName").Value & "," & r.Cells("FirstName").Value)).Split("/"c)
+            r.Cells("Score").Value = v(0) : r.Cells(7).Value = v(1)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Job19_PostingStoresScoresAndUpdatesThePages()
+        Dim dDay As Date = Today.AddDays(-1)
+        Dim pools As New List(Of String), tees As String = "", dPot As Double, sTab As String = ""
+        Ui(Sub()
+               Dim f As frmMain = Main()
+               Dim pp As frmPostingPage = PostingPage(f, dDay)
+               dPot = myEventData.Pot
+               FillGrid(pp, {"85/10", "90/5", "95/0"})
+               tees = String.Join(",", pp.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Tee").Value))
+               TypePoolSize(pp, 0, "20")       ' Skins: 20 in the pool, 15 won, 5 to the pot
+               For Each r As DataGridViewRow In pp.DataGridView2.Rows
+                   If r.Visible Then pools.Add(String.Join(";", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value))))
+               Next
+               AnswerMB("Yes")                 ' compute and update the site pages
+               pp.ToolStripButton4.PerformClick()
+               sTab = f.TabControl1.SelectedTab.Name
+               dPot = myEventData.Pot - dPot
+           End Sub)
+        Assert.Equal("Red,Red,Red", tees)    ' the majority tee picked
+        Assert.Equal({"Skins;20;15;5", "CTP;0;0;0", "Totals;$20.00;$15.00;$5.00"}, pools.ToArray())
+        Assert.True(dPot = 5, String.Join(" / ", Messages))
+        Assert.Equal("NextEvent", sTab)
+        Dim sDay As String = dDay.ToString("yyyy-MM-dd")
+        Assert.Equal({"Palmer|85|23|10", "Player|90|18|5", "Snead|95|13|0"},
+                     Rows("SELECT p.LastName, r.Score, r.Points, r.P1 FROM RoundData r JOIN PersonalData p ON p.MemberNumber = r.MemberNumber JOIN Courses c ON c.ID = r.CourseID WHERE c.CourseName = 'Lake Course' AND r.RoundDate = '" & sDay & "' ORDER BY p.LastName").ToArray())
+        Assert.Equal(Today.AddDays(6), CDate(Rows("SELECT NextEventDate FROM EventData")(0)))
+        Assert.Contains("Snead", ReadPageHTMLToString("/Datafiles/Handicaps.html"))
+    End Sub
+
+    <Fact>
+    Public Sub Job20_SavedPostingGridIsRestoredAfterARestart()
+        Dim saved As String = "", restored As String = "", sPool As String = ""
+        Ui(Sub()
+               Dim f As frmMain = Main()
+               Dim pp As frmPostingPage = PostingPage(f, Today.AddDays(-2))
+               FillGrid(pp, {"81/4", "82/0", "83/0"})
+               TypePoolSize(pp, 0, "12")
+               saved = GridText(pp.DataGridView1)
+               AnswerMB("Yes")                 ' leaving the page: save the posting data
+               f.TabControl1.SelectTab("DataEditor")
+               f.Close()                       ' the saved data goes to the site with the event data
+               Pump(300)
+               AnswerMB("Yes")                 ' the posting page offers the saved data as it loads: import it
+               f = Main()
+               f.TabControl1.SelectTab("PostResults")
+               pp = MyProject.Forms.frmPostingPage
+               restored = GridText(pp.DataGridView1)
+               sPool = CStr(pp.DataGridView2.Rows(0).Cells("PoolSize").Value)
+           End Sub)
+        Assert.Contains(Messages, Function(m) m.Contains("You have Saved Data"))
+        Assert.Contains("|81|4|", saved)
+        Assert.Equal(saved, restored)
+        Assert.Equal("12", sPool)
+    End Sub
+
+    ' Each row's member, tee, score and winnings.
+    Private Shared Function GridText(ByVal g As DataGridView) As String
+        Return String.Join(";", g.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells(0).Value, r.Cells("Tee").Value, r.Cells("Score").Value, r.Cells(7).Value, "")))
+    End Function
+
+    <Fact>
+    Public Sub Job23_UpdateDocumentsUploadsHandicapsRosterResultsAndStandings()
+        Dim pages As New Dictionary(Of String, String)
+        Ui(Sub()
+               Dim f As frmMain = Main()
+               AddMembers(f)
+               Dim sDay As String = CDate(myEventData.LastDate).ToString("yyyy-MM-dd")
+               SendSQL("demoleague", "INSERT INTO RoundData (MemberNumber, RoundDate, Score, Points, SlopeRating, CourseRating, CourseID, P1) SELECT MemberNumber, '" & sDay & "', 77, 31, 69.8, 118, 1, 12.5 FROM PersonalData WHERE LastName = 'Snead'")
+               For Each pg In {"Handicaps", "Roster", "Results", "Standings"}
+                   BufferUploadTextToFile("DataFiles/" & pg & ".html", "old", False)
+               Next
+               f.UpdateDocumentsToolStripMenuItem.PerformClick()
+           End Sub)
+        For Each pg In {"Handicaps", "Roster", "Results", "Standings"}
+            pages(pg) = ReadPageHTMLToString("/Datafiles/" & pg & ".html")
+            Assert.True(pages(pg).Contains("Snead"), pg & " not uploaded: " & String.Join(" / ", Messages))
+        Next
+        Assert.Contains("Palmer", pages("Roster"))
+        Assert.Contains("77", pages("Results"))
+        Assert.Contains("12.5", pages("Standings"))
+    End Sub
+
+    <Fact>
+    Public Sub Job21_CorrectingAndDeletingScoresRecomputesTheHandicap()
+        Dim sDel As String = "Delete From RoundData Where MemberNumber In (Select MemberNumber From PersonalData Where LastName = 'Player')"
+        Dim sIndex As String = "SELECT SlopeIndex FROM PersonalData WHERE LastName = 'Player'"
+        Dim after As String = ""
+        Ui(Sub()
+               Dim f As frmMain = Main()
+               AddMembers(f)
+               SendSQL("demoleague", sDel)
+               For d As Integer = 1 To 5
+                   SendSQL("demoleague", "INSERT INTO RoundData (MemberNumber, RoundDate, Score, Points, SlopeRating, CourseRating, CourseID) SELECT MemberNumber, '2026-0" & d & "-01', 90, 18, 69.8, 118, 1 FROM PersonalData WHERE LastName = 'Player'")
+               Next
+               SendSQL("demoleague", "UPDATE PersonalData SET SlopeIndex = 0 WHERE LastName = 'Player'")
+               bDataEditorNeedsRefreshed = True
+               f.TabControl1.SelectTab("DataEditor")
+               Dim de As frmDataEditor = MyProject.Forms.frmDataEditor
+               Dim m As DataGridViewRow = de.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("LastName").Value) = "Player")
+               de.DataGridView1.CurrentCell = m.Cells("LastName")     ' the member's row, as a click on it selects it
+               m.Selected = True
+               Dim g As DataGridView = de.DataGridView2
+               g.CurrentCell = g.Rows(0).Cells("Score")        ' correct the first score: 90 -> 70
+               g.BeginEdit(True)
+               g.EditingControl.Text = "70"
+               g.EndEdit()
+               after = Rows(sIndex)(0)
+               g.ClearSelection()
+               g.Rows(1).Selected = True                       ' and delete the second
+               AnswerMB("Yes")
+               GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New KeyEventArgs(Keys.Delete)})
+           End Sub)
+        Dim scores As ArrayList = Rows("SELECT Score FROM RoundData WHERE MemberNumber In (Select MemberNumber From PersonalData Where LastName = 'Player') ORDER BY Score")
+        Assert.Equal({"70", "90", "90", "90"}, scores.ToArray())
+        ' Five 90s from 69.8/118 give differentials of 19.3; with one 70 (0.2) the index falls well below.
+        Assert.InRange(CDbl(after), 0.1, 15.0)
+        Assert.Contains(Messages, Function(m) m.Contains("Delete this Score"))
+    End Sub
+
+    <Fact>
+    Public Sub Job22_MatchPlayResultsArePostedEditedDeletedAndReported()
+        Dim reports As New List(Of String)
+        Ui(Sub()
+               Dim f As frmMain = Main()
+               AddMembers(f)
+               SendSQL("demoleague", "DELETE FROM TournamentData")
+               f.TabControl1.SelectTab("MatchPlay")
+               Dim mp As frmMatchPlay = MyProject.Forms.frmMatchPlay
+               Dim m = Function(sLast As String) mp.cmbP1T1.Items.OfType(Of MemberNumName).First(Function(x) x.LastName = sLast)
+               mp.cmbEvent.Text = "Club Match"
+               mp.DateTimePicker1.Value = Today
+               mp.cmbFormat.SelectedItem = "Individual Match Play"
+               mp.cmbP1T1.SelectedItem = m("Palmer")
+               mp.cmbP1T2.SelectedItem = mp.cmbP1T2.Items.OfType(Of MemberNumName).First(Function(x) x.LastName = "Player")
+               mp.cmbScore.SelectedItem = "3&2"
+               mp.cmbMatchResult.SelectedItem = "Won"
+               mp.cmbEventResult.SelectedItem = "Won"
+               mp.btnPost.PerformClick()     ' an individual match: Palmer beat Player 3&2
+               AnswerMB("Yes")                 ' leaving: update the match play reports
+               f.TabControl1.SelectTab("DataEditor")
+               reports.Add(ReadPageHTMLToString("/Datafiles/MatchPlayShortReport.html"))
+               f.TabControl1.SelectTab("MatchPlay")
+               Dim g As DataGridView = mp.DataGridView1
+               g.CurrentCell = g.Rows(0).Cells("Score")         ' Palmer's record: 3&2 -> 4&3
+               g.BeginEdit(True)
+               g.EditingControl.Text = "4&3"
+               g.EndEdit()
+               g.ClearSelection()
+               g.CurrentCell = g.Rows(1).Cells("Score")
+               g.Rows(1).Selected = True                        ' Player's record is deleted
+               AnswerMB("Yes")
+               ' Mono's grid removes a row on Delete without raising UserDeletingRow, so it is raised as .NET's does.
+               Dim e As New DataGridViewRowCancelEventArgs(g.Rows(1))
+               GetType(DataGridView).GetMethod("OnUserDeletingRow", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {e})
+               If Not e.Cancel Then g.Rows.RemoveAt(1)
+               AnswerMB("Yes")
+               f.TabControl1.SelectTab("DataEditor")
+               reports.Add(ReadPageHTMLToString("/Datafiles/MatchPlayLongReport.html"))
+           End Sub)
+        Assert.Equal(2, Messages.Where(Function(x) x.StartsWith("Do you want to update the Match Play Reports")).Count())
+        Assert.Contains("Are you sure you want to Delete this Record?", Messages)
+        Assert.Contains("Palmer, Arnold", reports(0))     ' the short report after the post alone
+        Assert.Contains("1-0-0", reports(0))
+        Assert.Equal({"1|Club Match|4&3|Won"}, Rows("SELECT Member, Event, Score, RoundResult FROM TournamentData").ToArray())
+        Assert.Contains(">4&3<", reports(1))
+        Assert.DoesNotContain(">3&2<", reports(1))
+    End Sub
+
+End Class
