@@ -1,6 +1,7 @@
 #!/bin/bash
 # Builds GarraRo and starts it against the league web site stand-in (stubs/LeagueSite);
-# "bash run.sh test [dotnet test options]" runs the tests instead and prints "N passed, N failed".
+# "bash run.sh test" runs every test class on a fresh stand-in and prints "N passed, N failed";
+# "bash run.sh test OPTIONS" runs once with those dotnet test options (e.g. --filter).
 set -o pipefail
 cd "$(dirname "$0")"
 dotnet build src -nologo -v q || exit 1
@@ -8,10 +9,19 @@ dotnet build src -nologo -v q || exit 1
 export http_proxy=http://127.0.0.1:${LEAGUESITE_PORT:-8080} MONO_IOMAP=all
 display() { if [ -z "$DISPLAY" ]; then xvfb-run -a -s "-screen 0 1280x1024x24" "$@"; else "$@"; fi; }
 if [ "$1" = test ]; then
-  bash stubs/LeagueSite/start.sh --fresh || exit 1
-  log=$(mktemp)
-  XDG_DATA_HOME=$(mktemp -d) display dotnet test tests --no-build --logger "console;verbosity=normal" --blame-hang-timeout 5m --blame-hang-dump-type none "${@:2}" 2>&1 | tee "$log"
-  rc=${PIPESTATUS[0]}
+  log=$(mktemp); rc=0
+  testrun() {
+    bash stubs/LeagueSite/start.sh --fresh >/dev/null || exit 1
+    XDG_DATA_HOME=$(mktemp -d) display dotnet test tests --no-build --logger "console;verbosity=normal" \
+      --blame-hang-timeout 5m --blame-hang-dump-type none "$@" 2>&1 | tee -a "$log"
+    [ ${PIPESTATUS[0]} -eq 0 ] || rc=1
+  }
+  if [ $# -gt 1 ]; then testrun "${@:2}"; else
+    # Each class starts from new league databases, as its jobs would on a league of its own.
+    for c in $(grep -l "<Fact>" tests/*.vb | xargs sed -nE 's/^Public Class (\w+).*/\1/p'); do
+      testrun --filter "FullyQualifiedName~GarraRo.Tests.$c."
+    done
+  fi
   bash stubs/LeagueSite/stop.sh
   p=$(grep -cE '^\s+Passed ' "$log"); f=$(grep -cE '^\s+Failed ' "$log")
   echo "$p passed, $f failed"

@@ -6,6 +6,7 @@ Public Class JobsPosting
 
     ' Adds the members that are not there yet, as the user does from the menu.
     Private Shared Sub AddMembers(ByVal f As frmMain)
+        SendSQL("demoleague", "UPDATE PersonalData SET PlayingStatus = 'No'")    ' nobody signed up: the tests add who posts
         Dim have As ArrayList = Rows("SELECT LastName FROM PersonalData")
         Dim todo = Names.Where(Function(n) Not have.Contains(n.Split(","c)(0))).ToList()
         If todo.Count = 0 Then Exit Sub

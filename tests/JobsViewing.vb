@@ -12,7 +12,7 @@ Public Class JobsViewing
             While members.Contains(CStr(iMember)) : iMember += 1 : End While
         End If
         If Not members.Contains(CStr(iMember)) Then
-            SendSQL("demoleague", "INSERT INTO PersonalData (MemberNumber, FirstName, LastName, PlayingStatus, Tee) VALUES (" & iMember & ", '" & sFirst & "', '" & sLast & "', 'Yes', 'White')")
+            SendSQL("demoleague", "INSERT INTO PersonalData (MemberNumber, FirstName, LastName, PlayingStatus, Tee) VALUES (" & iMember & ", '" & sFirst & "', '" & sLast & "', 'No', 'White')")
         End If
         SendSQL("demoleague", "INSERT INTO RoundData (MemberNumber, RoundDate, Score, SlopeRating, CourseRating, CourseID) VALUES (" & iMember & ", '" & Today.AddDays(-iScore).ToString("yyyy-MM-dd") & "', " & iScore & ", 71.2, 128, 1)")
         Return iMember

@@ -83,9 +83,13 @@ Public Module Support
             If h IsNot Nothing Then
                 handlers.Remove(h)
             ElseIf seen(f) < Now.AddSeconds(-3) Then
+                ' OK or No first; a dialog that stays open after that is cancelled, then closed.
                 Dim b As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(x) x.Visible AndAlso (x.Text = "OK" Or x.Text = "No"))
-                seen(f) = Date.MaxValue
-                uiHost.BeginInvoke(New Action(Sub() If b IsNot Nothing Then b.PerformClick() Else f.Close()))
+                If seen(f) < Now.AddSeconds(-6) Then b = f.Controls.OfType(Of Button).FirstOrDefault(Function(x) x.Visible AndAlso x.Text = "Cancel")
+                Dim bClose As Boolean = b Is Nothing OrElse seen(f) < Now.AddSeconds(-9)
+                Console.WriteLine("Unanswered " & f.GetType().Name & " '" & f.Text & "': " & If(bClose, "closed", b.Text))
+                If bClose Then seen(f) = Now
+                uiHost.BeginInvoke(New Action(Sub() If bClose Then f.Close() Else b.PerformClick()))
             End If
             Exit For
         Next
