@@ -359,7 +359,7 @@ Public Class frmFutureEvents
     Public Sub UpdateGuestList()
         Dim alGuests As New ArrayList
         If myEventData.UseFutureEvents Then
-            LoadArrayFromPage("/GetGuestsByEventID.asp?eventid=" & myFutureEvent.ID.ToString, alGuests, False)
+            LoadArrayFromPage("/GetGuestsByEventID.asp?eventid=" & DataGridView1.CurrentRow.Cells("ID").Value.ToString, alGuests, False)
         Else
             LoadArrayFromPage("/GetGuests.asp?rounddate=" & Convert.ToDateTime(myFutureEvent.EventDate).ToString("yyyy-MM-dd"), alGuests, False)
         End If

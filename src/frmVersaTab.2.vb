@@ -172,7 +172,9 @@ Partial Public Class frmVersaTab
                             Exit For
                         End If
                     Next
-                    DataGridView1.Rows.Add(mya)
+                    Dim myRow As New DataGridViewRow      ' values set before the add: Mono's Rows.Add(values) selects the row while still empty
+                    myRow.CreateCells(DataGridView1, mya)
+                    DataGridView1.Rows.Add(myRow)
                 End If
             Next
             DataGridView1.Columns("EventTime").DisplayIndex = 3
@@ -329,7 +331,7 @@ Partial Public Class frmVersaTab
             End If
 
             tbNote.Text = DataGridView1.CurrentRow.Cells("Note").Value.ToString
-            DateTimePicker1.Text = DataGridView1.CurrentRow.Cells("EventTime").Value.ToString
+            DateTimePicker1.Value = DateTime.Parse(DataGridView1.CurrentRow.Cells("EventTime").Value.ToString)
 
             If DataGridView1.SelectedRows.Count = 1 Then
                 ImportFutureEvent(DataGridView1.CurrentRow.Cells("ID").Value)

@@ -241,7 +241,7 @@ Partial Public Class frmVersaTab
             Next
 
             If bAdded = False Then
-                DataGridView3.Rows.Add(sChildArray)
+                DataGridView3.Rows.Add(sChildArray.Take(3).ToArray())     ' Mono refuses values past the last column
                 iNotPart = iNotPart + 1
             End If
 

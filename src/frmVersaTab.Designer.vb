@@ -190,6 +190,7 @@ Partial Class frmVersaTab
         Me.DataGridView5.RowHeadersDefaultCellStyle = DataGridViewCellStyle3
         Me.DataGridView5.RowHeadersVisible = False
         Me.DataGridView5.RowTemplate.Height = 24
+        Me.DataGridView5.ScrollBars = System.Windows.Forms.ScrollBars.None   ' sized to its rows by ArrangeControls; under Mono its scroll bars otherwise repaint without end
         Me.DataGridView5.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.DataGridView5.Size = New System.Drawing.Size(129, 60)
         Me.DataGridView5.TabIndex = 0

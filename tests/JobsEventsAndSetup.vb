@@ -1,0 +1,106 @@
+''' <summary>Jobs 13-15: scheduled events, setting up the next event, flights and pools.</summary>
+Public Class JobsEventsAndSetup
+
+    ' The rows of a one-column query, as strings.
+    Private Shared Function Col(ByVal sSQL As String) As List(Of String)
+        Return Rows(sSQL).Cast(Of String).ToList()
+    End Function
+
+    ' Three active members, 901 to 903, for the jobs that pick members (a job's precondition).
+    Private Shared Sub AddMembers()
+        For Each m In {"901,'Ann','Able'", "902,'Bob','Baker'", "903,'Cy','Cole'"}
+            SendSQL(sCurrentLeague, "INSERT INTO PersonalData (MemberNumber, FirstName, LastName, Tee, SlopeIndex, eMail1) SELECT " & m & ", 'White', 12.4, 'm@example.com' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM PersonalData WHERE MemberNumber = " & m.Split(","c)(0) & ")")
+        Next
+    End Sub
+
+    ' Selects the grid row whose cell in that column holds the value, as a click on it would.
+    Private Shared Sub Pick(ByVal g As DataGridView, ByVal sColumn As String, ByVal sValue As String)
+        Dim r As DataGridViewRow = g.Rows.Cast(Of DataGridViewRow).First(Function(x) Convert.ToString(x.Cells(sColumn).Value).Trim() = sValue)
+        g.CurrentCell = r.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+        g.ClearSelection()
+        r.Selected = True
+    End Sub
+
+    ' Scheduled events on (the league's setting) and the main window reopened with or without VersaTab.
+    Private Shared Sub ScheduledEvents(ByVal bOn As Boolean, ByVal bVersa As Boolean)
+        myEventData.UseFutureEvents = bOn
+        UpdateEventData()
+        WriteIniSetting(bVersa, sIniFileName, "Settings", "UseVersaTab")
+        Main().Close()
+        Pump(300)
+        If bOn Then Main()
+    End Sub
+
+    ' The number of new-event e-mails in the stand-in's outbox, and the last one.
+    Private Shared Function Outbox() As String()
+        Dim sDir As String = IO.Path.Combine(Environment.GetEnvironmentVariable("LEAGUESITE_DATA"), "outbox")
+        Dim files As String() = If(IO.Directory.Exists(sDir), IO.Directory.GetFiles(sDir).OrderBy(Function(x) x).ToArray(), {})
+        Return {CStr(files.Length), If(files.Length = 0, "", IO.File.ReadAllText(files.Last()))}
+    End Function
+
+    ' Adds the event on the scheduled-events page f (frmFutureEvents or frmVersaTab) with the e-mail,
+    ' gives it a guest, adds member 902 with the Blue tee through frmAddTeeAndStatus, removes him from
+    ' the participants grid, changes the note and deletes the event; r gets what the site holds.
+    Private Shared Sub RunEvent(ByVal f As Object, ByVal sDate As Date, ByVal participants As DataGridView, ByVal guests As Func(Of String), ByVal r As List(Of String))
+        Dim c As Func(Of String, Object) = Function(n) CType(f, Form).Controls.Find(n, True)(0)   ' the page's control of that name
+        c("DateTimePicker2").Value = sDate
+        c("cmbCourses").SelectedIndex = c("cmbCourses").FindStringExact("Home Course")
+        c("CBOTimes").Text = "5"
+        c("tbNote").Text = "Bring water"
+        AnswerMB("Yes")                           ' e-mail the members
+        c("Button1").PerformClick()
+        Dim sID As String = Col("SELECT ID FROM FutureEvents WHERE EventDate = '" & sDate.ToString("yyyy-MM-dd") & "'").Single()
+        r.Add(Col("SELECT CONCAT_WS('|', EventCourse, TeeTimes, Note, EventData) FROM FutureEvents WHERE ID = " & sID).Single())
+        SendSQL(sCurrentLeague, "INSERT INTO Guests (FirstName, LastName, MemberNumber, EventID) VALUES ('Gus', 'Guest', 902, " & sID & ")")
+        f.FillEventsGrid()
+        Pick(c("DataGridView1"), "ID", sID)
+        Pick(c("DataGridView3"), "MemberNumber", "902")
+        OnModal(Of frmAddTeeAndStatus)(Sub(d)
+                                           d.cmbTees.Text = "Blue"
+                                           d.cmbStatus.Text = "Yes"
+                                           d.btnOK.PerformClick()
+                                       End Sub)
+        c("ButtonAddMember").PerformClick()
+        r.Add(Col("SELECT EventData FROM FutureEvents WHERE ID = " & sID).Single())
+        Pick(c("DataGridView1"), "ID", sID)
+        r.Add(guests())                           ' with his host in the event
+        Pick(participants, "MemberNumber", "902")
+        c("ButtonRemoveMember").PerformClick()
+        r.Add(Col("SELECT EventData FROM FutureEvents WHERE ID = " & sID).Single())
+        Pick(c("DataGridView1"), "ID", sID)
+        c("tbNote").Text = "Bring hats"
+        AnswerMB("Yes")
+        c("Button3").PerformClick()
+        r.Add(Col("SELECT Note FROM FutureEvents WHERE ID = " & sID).Single())
+        Pick(c("DataGridView1"), "ID", sID)
+        AnswerMB("Yes")
+        AnswerMB("OK")                            ' tell the members
+        f.DeleteEvent()
+        r.Add(Col("SELECT ID FROM FutureEvents WHERE ID = " & sID).Single())
+    End Sub
+
+    <Fact>
+    Public Sub Job13_ScheduledEventIsAddedMailedFilledUpdatedAndDeleted()
+        Dim r As New List(Of String), v As New List(Of String)
+        Dim iMails As Integer = CInt(Outbox()(0))
+        Ui(Sub()
+               Main()
+               AddMembers()                          ' before the page reads its member list
+               ScheduledEvents(True, False)
+               Main().TabControl1.SelectTab("FutureEvents")
+               Dim f As frmFutureEvents = MyProject.Forms.frmFutureEvents
+               RunEvent(f, #7/4/2030#, f.DataGridView2, Function() f.tsGuestList.Text, r)
+               ScheduledEvents(True, True)
+               Main().TabControl1.SelectTab("VersaTab")
+               Dim t As frmVersaTab = MyProject.Forms.frmVersaTab
+               RunEvent(t, #8/1/2030#, t.DataGridView4, Function() t.tsGuestCbo.Text, v)
+               ScheduledEvents(False, False)
+           End Sub)
+        Assert.Equal({"1|5|Bring water|NoData", "902_Blue_Yes", "Guest List (1)", "NoData", "Bring hats", "NoData"}, r)
+        Assert.Equal({"1|5|Bring water|NoData", "902_Blue_Yes", "Guest List (1)", "NoData", "Bring hats", "NoData"}, v)
+        Assert.Equal(CStr(iMails + 2), Outbox()(0))
+        Assert.Contains("There was a New Event at Home Course on 2030-08-01", Outbox()(1))
+        Assert.Contains("m@example.com", Outbox()(1))
+    End Sub
+
+End Class
