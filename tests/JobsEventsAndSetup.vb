@@ -103,4 +103,50 @@ Public Class JobsEventsAndSetup
         Assert.Contains("m@example.com", Outbox()(1))
     End Sub
 
+    <Fact>
+    Public Sub Job14_NextEventIsSetUpWithAGameAddedAndAnotherDeleted()
+        Dim r As New List(Of String)
+        Ui(Sub()
+               Main()
+               AddMembers()
+               UpdateCourseData("0,Job14 Links")
+               UpdateTeeData("0,119,70.5,Gold," & Col("SELECT ID FROM Courses WHERE CourseName = 'Job14 Links'").Single())
+               SendSQL(sCurrentLeague, "INSERT INTO Games (Format, TeamSize) VALUES ('Job14 Old Game', 2)")
+               SendSQL(sCurrentLeague, "UPDATE PersonalData SET PlayingStatus = 'Yes' WHERE MemberNumber IN (901, 902)")   ' signed up
+               Dim saved As String() = {myEventData.NextCourseName, myEventData.NextDate, myEventData.FirstTime, myEventData.Times, GetIniSetting("", sIniFileName, "Settings", "SelectedGame")}
+               Main().Close()
+               Pump(300)
+               Main().TabControl1.SelectTab("NextEvent")
+               Dim p As FrmCreatePairings = MyProject.Forms.FrmCreatePairings
+               p.cmbCourses.SelectedIndex = p.cmbCourses.FindStringExact("Job14 Links")
+               p.DateTimePicker1.Value = #9/5/2030#
+               p.DateTimePicker2.Value = #9/5/2030 7:30:00 AM#
+               p.cmbNumOfTimes.Text = "6"
+               p.btnAdd.PerformClick()
+               p.btnAdd.PerformClick()
+               OnModal(Of frmSelectGame)(Sub(g)
+                                             g.RadioButton2.Checked = True
+                                             g.cmbGames.Text = "Job14 Old Game"
+                                             AnswerMB("Yes")
+                                             g.tsBtnCut.PerformClick()
+                                             g.cmbGames.Text = "Job14 Scramble"
+                                             g.cmbA.Text = "90%"
+                                             g.cmbB.Text = "85%"
+                                             g.Button1.PerformClick()
+                                         End Sub)
+               p.ToolStripButton1.PerformClick()
+               Pump(300)
+               r.Add(Col("SELECT CONCAT_WS('|', NextEventDate, NextEventCourse, FirstTeeTime, NumberOfTeeTimes) FROM EventData").Single())
+               r.Add(String.Join(";", Col("SELECT CONCAT_WS('|', Format, TeamSize) FROM Games WHERE Format LIKE 'Job14%'")))
+               r.Add(Hdcps.A & " " & Hdcps.B & " " & GetIniSetting("", sIniFileName, "Settings", "SelectedGame"))
+               SendSQL(sCurrentLeague, "UPDATE PersonalData SET PlayingStatus = 'No' WHERE MemberNumber IN (901, 902)")
+               Main().TabControl1.SelectTab("NextEvent")
+               p.cmbCourses.SelectedIndex = p.cmbCourses.FindStringExact(saved(0))
+               myEventData.NextDate = saved(1) : myEventData.FirstTime = saved(2) : myEventData.Times = saved(3)
+               UpdateEventData()
+               WriteIniSetting(saved(4), sIniFileName, "Settings", "SelectedGame")
+           End Sub)
+        Assert.Equal({"2030-09-05|" & Col("SELECT ID FROM Courses WHERE CourseName = 'Job14 Links'").Single() & "|7:30 AM|6", "Job14 Scramble|2", "0.9 0.85 Job14 Scramble"}, r)
+    End Sub
+
 End Class
