@@ -149,4 +149,47 @@ Public Class JobsEventsAndSetup
         Assert.Equal({"2030-09-05|" & Col("SELECT ID FROM Courses WHERE CourseName = 'Job14 Links'").Single() & "|7:30 AM|6", "Job14 Scramble|2", "0.9 0.85 Job14 Scramble"}, r)
     End Sub
 
+    <Fact>
+    Public Sub Job15_FlightsAndPoolsAreSaved()
+        Dim r As New List(Of String)
+        Dim sPools As String = "SELECT CONCAT_WS('|', p1used, p1name, p2used, p2name, p3name, p6name) FROM Pools"
+        Ui(Sub()
+               Main()
+               Dim saved As String() = {Col(sPools).Single(), CStr(myFlights.qty), GetIniSetting("1", sIniFileName, "Settings", "SortBy")}
+               OnModal(Of frmFlights)(Sub(f)
+                                          f.cboFlights.SelectedItem = 2
+                                          Dim g As DataGridView = f.DataGridView1
+                                          g.Rows(0).Cells("FlightName").Value = "North"
+                                          g.Rows(1).Cells("FlightName").Value = ""
+                                          f.OK.PerformClick()         ' refused: a blank name
+                                          g.Rows(1).Cells("FlightName").Value = "South"
+                                          g.Rows(1).Cells("Course").Value = CType(g.Columns("Course"), DataGridViewComboBoxColumn).Items(0)
+                                          g.Rows(1).Cells("FirstTime").Value = "9:10 AM"
+                                          f.OK.PerformClick()
+                                      End Sub)
+               Main().FlightsToolStripMenuItem.PerformClick()
+               r.Add(String.Join(";", Col("SELECT CONCAT_WS('#', FlightNumber, FlightData) FROM Flights ORDER BY FlightNumber")) & " " & myFlights.qty)
+               OnModal(Of frmPools)(Sub(f)
+                                        f.DataGridView1.Rows(0).Cells("PoolName").Value = "Skins"
+                                        f.DataGridView1.Rows(0).Cells("Display").Value = True
+                                        f.DataGridView1.Rows(1).Cells("PoolName").Value = "Closest"
+                                        f.DataGridView1.Rows(2).Cells("PoolName").Value = ""
+                                        f.ComboBox1.Text = "2"
+                                        f.Button1.PerformClick()
+                                    End Sub)
+               Main().PoolsToolStripMenuItem.PerformClick()
+               r.Add(Col(sPools).Single() & " " & myPools.qty & " " & myPools.P(0).name & " " & GetIniSetting("1", sIniFileName, "Settings", "SortBy"))
+               r.Add(String.Join(" / ", Messages))
+               ' The Demo League's flights and pools as they were.
+               SendSQL(sCurrentLeague, "UPDATE Flights SET FlightData = '" & saved(1) & "' WHERE FlightNumber = 0")
+               Dim p As String() = saved(0).Split("|"c)
+               SendSQL(sCurrentLeague, "UPDATE Pools SET p1used = " & p(0) & ", p1name = '" & p(1) & "', p2used = " & p(2) & ", p2name = '" & p(3) & "', p3name = '" & p(4) & "'")
+               GetFlights()
+               GetPools(myPools)
+               WriteIniSetting(saved(2), sIniFileName, "Settings", "SortBy")
+           End Sub)
+        Assert.Equal({"0#2;2#1,North,1," & #8:00:00 AM#.ToShortTimeString() & "|2,South,1," & #9:10:00 AM#.ToShortTimeString() & " 2",
+                      "1|Skins|0|Closest|Pool3|Pool 6 1 Skins 2", "Row 2 has a bad Value. It cannot be blank."}, r)
+    End Sub
+
 End Class
