@@ -6,9 +6,9 @@ Public Class JobsEventsAndSetup
         Return Rows(sSQL).Cast(Of String).ToList()
     End Function
 
-    ' Three active members, 901 to 903, for the jobs that pick members (a job's precondition).
+    ' Three active members with e-mail addresses, 1301 to 1303, for the jobs that pick members (a job's precondition).
     Private Shared Sub AddMembers()
-        For Each m In {"901,'Ann','Able'", "902,'Bob','Baker'", "903,'Cy','Cole'"}
+        For Each m In {"1301,'Ann','Able'", "1302,'Bob','Baker'", "1303,'Cy','Cole'"}
             SendSQL(sCurrentLeague, "INSERT INTO PersonalData (MemberNumber, FirstName, LastName, Tee, SlopeIndex, eMail1) SELECT " & m & ", 'White', 12.4, 'm@example.com' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM PersonalData WHERE MemberNumber = " & m.Split(","c)(0) & ")")
         Next
     End Sub
@@ -39,7 +39,7 @@ Public Class JobsEventsAndSetup
     End Function
 
     ' Adds the event on the scheduled-events page f (frmFutureEvents or frmVersaTab) with the e-mail,
-    ' gives it a guest, adds member 902 with the Blue tee through frmAddTeeAndStatus, removes him from
+    ' gives it a guest, adds member 1302 with the Blue tee through frmAddTeeAndStatus, removes him from
     ' the participants grid, changes the note and deletes the event; r gets what the site holds.
     Private Shared Sub RunEvent(ByVal f As Object, ByVal sDate As Date, ByVal participants As DataGridView, ByVal guests As Func(Of String), ByVal r As List(Of String))
         Dim c As Func(Of String, Object) = Function(n) CType(f, Form).Controls.Find(n, True)(0)   ' the page's control of that name
@@ -51,10 +51,10 @@ Public Class JobsEventsAndSetup
         c("Button1").PerformClick()
         Dim sID As String = Col("SELECT ID FROM FutureEvents WHERE EventDate = '" & sDate.ToString("yyyy-MM-dd") & "'").Single()
         r.Add(Col("SELECT CONCAT_WS('|', EventCourse, TeeTimes, Note, EventData) FROM FutureEvents WHERE ID = " & sID).Single())
-        SendSQL(sCurrentLeague, "INSERT INTO Guests (FirstName, LastName, MemberNumber, EventID) VALUES ('Gus', 'Guest', 902, " & sID & ")")
+        SendSQL(sCurrentLeague, "INSERT INTO Guests (FirstName, LastName, MemberNumber, EventID) VALUES ('Gus', 'Guest', 1302, " & sID & ")")
         f.FillEventsGrid()
         Pick(c("DataGridView1"), "ID", sID)
-        Pick(c("DataGridView3"), "MemberNumber", "902")
+        Pick(c("DataGridView3"), "MemberNumber", "1302")
         OnModal(Of frmAddTeeAndStatus)(Sub(d)
                                            d.cmbTees.Text = "Blue"
                                            d.cmbStatus.Text = "Yes"
@@ -64,7 +64,7 @@ Public Class JobsEventsAndSetup
         r.Add(Col("SELECT EventData FROM FutureEvents WHERE ID = " & sID).Single())
         Pick(c("DataGridView1"), "ID", sID)
         r.Add(guests())                           ' with his host in the event
-        Pick(participants, "MemberNumber", "902")
+        Pick(participants, "MemberNumber", "1302")
         c("ButtonRemoveMember").PerformClick()
         r.Add(Col("SELECT EventData FROM FutureEvents WHERE ID = " & sID).Single())
         Pick(c("DataGridView1"), "ID", sID)
@@ -77,6 +77,7 @@ Public Class JobsEventsAndSetup
         AnswerMB("OK")                            ' tell the members
         f.DeleteEvent()
         r.Add(Col("SELECT ID FROM FutureEvents WHERE ID = " & sID).Single())
+        SendSQL(sCurrentLeague, "DELETE FROM Guests WHERE EventID = " & sID)
     End Sub
 
     <Fact>
@@ -96,8 +97,8 @@ Public Class JobsEventsAndSetup
                RunEvent(t, #8/1/2030#, t.DataGridView4, Function() t.tsGuestCbo.Text, v)
                ScheduledEvents(False, False)
            End Sub)
-        Assert.Equal({"1|5|Bring water|NoData", "902_Blue_Yes", "Guest List (1)", "NoData", "Bring hats", "NoData"}, r)
-        Assert.Equal({"1|5|Bring water|NoData", "902_Blue_Yes", "Guest List (1)", "NoData", "Bring hats", "NoData"}, v)
+        Assert.Equal({"1|5|Bring water|NoData", "1302_Blue_Yes", "Guest List (1)", "NoData", "Bring hats", "NoData"}, r)
+        Assert.Equal({"1|5|Bring water|NoData", "1302_Blue_Yes", "Guest List (1)", "NoData", "Bring hats", "NoData"}, v)
         Assert.Equal(CStr(iMails + 2), Outbox()(0))
         Assert.Contains("There was a New Event at Home Course on 2030-08-01", Outbox()(1))
         Assert.Contains("m@example.com", Outbox()(1))
@@ -112,7 +113,7 @@ Public Class JobsEventsAndSetup
                UpdateCourseData("0,Job14 Links")
                UpdateTeeData("0,119,70.5,Gold," & Col("SELECT ID FROM Courses WHERE CourseName = 'Job14 Links'").Single())
                SendSQL(sCurrentLeague, "INSERT INTO Games (Format, TeamSize) VALUES ('Job14 Old Game', 2)")
-               SendSQL(sCurrentLeague, "UPDATE PersonalData SET PlayingStatus = 'Yes' WHERE MemberNumber IN (901, 902)")   ' signed up
+               SendSQL(sCurrentLeague, "UPDATE PersonalData SET PlayingStatus = 'Yes' WHERE MemberNumber IN (1301, 1302)")   ' signed up
                Dim saved As String() = {myEventData.NextCourseName, myEventData.NextDate, myEventData.FirstTime, myEventData.Times, GetIniSetting("", sIniFileName, "Settings", "SelectedGame")}
                Main().Close()
                Pump(300)
@@ -139,7 +140,7 @@ Public Class JobsEventsAndSetup
                r.Add(Col("SELECT CONCAT_WS('|', NextEventDate, NextEventCourse, FirstTeeTime, NumberOfTeeTimes) FROM EventData").Single())
                r.Add(String.Join(";", Col("SELECT CONCAT_WS('|', Format, TeamSize) FROM Games WHERE Format LIKE 'Job14%'")))
                r.Add(Hdcps.A & " " & Hdcps.B & " " & GetIniSetting("", sIniFileName, "Settings", "SelectedGame"))
-               SendSQL(sCurrentLeague, "UPDATE PersonalData SET PlayingStatus = 'No' WHERE MemberNumber IN (901, 902)")
+               SendSQL(sCurrentLeague, "UPDATE PersonalData SET PlayingStatus = 'No' WHERE MemberNumber IN (1301, 1302)")
                Main().TabControl1.SelectTab("NextEvent")
                p.cmbCourses.SelectedIndex = p.cmbCourses.FindStringExact(saved(0))
                myEventData.NextDate = saved(1) : myEventData.FirstTime = saved(2) : myEventData.Times = saved(3)
