@@ -33,7 +33,8 @@ Public Class JobsEventsAndSetup
 
     ' The number of new-event e-mails in the stand-in's outbox, and the last one.
     Private Shared Function Outbox() As String()
-        Dim sDir As String = IO.Path.Combine(Environment.GetEnvironmentVariable("LEAGUESITE_DATA"), "outbox")
+        Dim sData As String = If(Environment.GetEnvironmentVariable("LEAGUESITE_DATA"), IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".leaguesite"))
+        Dim sDir As String = IO.Path.Combine(sData, "outbox")     ' where stubs/LeagueSite/start.sh keeps it
         Dim files As String() = If(IO.Directory.Exists(sDir), IO.Directory.GetFiles(sDir).OrderBy(Function(x) x).ToArray(), {})
         Return {CStr(files.Length), If(files.Length = 0, "", IO.File.ReadAllText(files.Last()))}
     End Function
