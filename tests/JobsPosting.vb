@@ -103,6 +103,62 @@ Public Class JobsPosting
     End Sub
 
     <Fact>
+    Public Sub Job19_VersaTabPostsTheScheduledEventsScoresAndWinnings()
+        Dim sVersa As String = "", dPot As Double, sID As String = "", pools As New List(Of String)
+        Ui(Sub()
+               Dim f As frmMain = Main()
+               AddMembers(f)
+               myPools.P(0).used = True : myPools.P(0).name = "Skins"
+               myPools.P(1).used = True : myPools.P(1).name = "CTP"
+               SavePools(myPools)
+               SendSQL("demoleague", "INSERT INTO FutureEvents (EventDate, EventCourse, EventData) SELECT CURDATE() - INTERVAL 3 DAY, 1, GROUP_CONCAT(CONCAT(MemberNumber, '_White_Yes') SEPARATOR '~') FROM PersonalData WHERE LastName IN ('Palmer', 'Player', 'Snead')")
+               sID = Rows("SELECT MAX(ID) FROM FutureEvents")(0)
+               Dim bFuture As Boolean = myEventData.UseFutureEvents
+               sVersa = GetIniSetting("False", sIniFileName, "Settings", "UseVersaTab")
+               myEventData.UseFutureEvents = True : UpdateEventData()
+               WriteIniSetting("True", sIniFileName, "Settings", "UseVersaTab")
+               Try
+                   f.Close() : Pump(300)
+                   f = Main()
+                   f.TabControl1.SelectTab("VersaTab") : Pump(300)
+                   Dim vt As frmVersaTab = MyProject.Forms.frmVersaTab
+                   Dim ev As DataGridViewRow = vt.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells("ID").Value) = sID)
+                   vt.DataGridView1.CurrentCell = ev.Cells("EventDate")     ' the event, as a click on it picks it
+                   vt.DataGridView1.ClearSelection()
+                   ev.Selected = True
+                   Pump(300)
+                   Dim sc As New Dictionary(Of String, String()) From {{"Palmer", {"85", "10"}}, {"Player", {"90", "5"}}, {"Snead", {"95", "0"}}}
+                   For Each r As DataGridViewRow In vt.DataGridView4.Rows
+                       r.Cells("Score").Value = sc(CStr(r.Cells("LastName").Value))(0) : r.Cells(7).Value = sc(CStr(r.Cells("LastName").Value))(1)
+                   Next
+                   Dim g As DataGridView = vt.DataGridView5              ' Skins: 20 in the pool, 15 won, 5 to the pot
+                   g.CurrentCell = g.Rows(0).Cells("PoolSize")
+                   g.BeginEdit(True)
+                   g.EditingControl.Text = "20"
+                   g.EndEdit()
+                   For Each r As DataGridViewRow In g.Rows
+                       If r.Visible Then pools.Add(String.Join(";", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value))))
+                   Next
+                   dPot = myEventData.Pot
+                   AnswerMB("Yes")                 ' compute and update the site pages
+                   AnswerMB("Yes")                 ' delete the scheduled event posted for
+                   vt.ToolStripButton15.PerformClick()
+                   dPot = myEventData.Pot - dPot
+               Finally
+                   myEventData.UseFutureEvents = bFuture : UpdateEventData()
+                   WriteIniSetting(sVersa, sIniFileName, "Settings", "UseVersaTab")
+                   f.Close() : Pump(300)
+               End Try
+           End Sub)
+        Assert.Equal({"Skins;20;15;5", "CTP;0;0;0", "Totals;$20.00;$15.00;$5.00"}, pools.ToArray())
+        Assert.True(dPot = 5, String.Join(" / ", Messages))
+        Assert.Equal({"Palmer|85|10|White", "Player|90|5|White", "Snead|95|0|White"},
+                     Rows("SELECT p.LastName, r.Score, r.P1, t.Tee FROM RoundData r JOIN PersonalData p ON p.MemberNumber = r.MemberNumber JOIN TeesToCourses t ON t.CourseID = r.CourseID AND t.CourseRating = r.CourseRating WHERE r.CourseID = 1 AND r.RoundDate = CURDATE() - INTERVAL 3 DAY ORDER BY p.LastName").ToArray())
+        Assert.Equal({"NoData"}, Rows("SELECT ID FROM FutureEvents WHERE ID = " & sID).ToArray())     ' the event posted for is deleted
+        Assert.Contains("Snead", ReadPageHTMLToString("/Datafiles/Handicaps.html"))
+    End Sub
+
+    <Fact>
     Public Sub Job20_SavedPostingGridIsRestoredAfterARestart()
         Dim saved As String = "", restored As String = "", sPool As String = ""
         Ui(Sub()
