@@ -622,7 +622,7 @@ Partial Public Class frmVersaTab
                                 sScoreCardText += HTMLInsertPageBreakH6()
                             End If
 
-                            CreateABCDTeeTimes(alMyPlayers, iSizeOfTeam, sTxt, True, sGameInfo)
+                            CreateABCDTeeTimes(alMyPlayers, iSizeOfTeam, sTxt, True, myFutureEvent.EventCourse.ToString)
 
                             If myEventData.UseFutureEvents = True And myFutureEvent.ID > -1 Then
 

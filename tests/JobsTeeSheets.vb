@@ -165,6 +165,72 @@ Public Class JobsTeeSheets
     End Sub
 
     <Fact>
+    Public Sub Job16_VersaTabMakesOneSheetForTwoFlightsFromTheirScheduledEvents()
+        Dim sTeeTimes As String = "", sCards As String = "", orders As New ArrayList, ids As New ArrayList
+        Ui(Sub()
+               Dim m As frmMain = Main()
+               SignUpEight(m)
+               Dim saved As String() = {CStr(myFlights.qty), GetIniSetting("False", sIniFileName, "Settings", "UseVersaTab")}
+               Dim bFuture As Boolean = myEventData.UseFutureEvents
+               For Each fl In {"'Flight A: early', 'Ash', 'Birch', 'Cedar', 'Dogwood'", "'Flight B: late', 'Elm', 'Fir', 'Gum', 'Hazel'"}
+                   SendSQL("demoleague", "INSERT INTO FutureEvents (EventDate, EventCourse, TeeTimes, Note, EventData) SELECT CURDATE() + INTERVAL 40 DAY, 1, 2, " & fl.Split(","c)(0) & ", GROUP_CONCAT(CONCAT(MemberNumber, '_White_Yes') SEPARATOR '~') FROM PersonalData WHERE LastName IN (" & fl.Substring(fl.IndexOf(",") + 1) & ")")
+               Next
+               ids = Rows("SELECT ID FROM FutureEvents WHERE EventDate = CURDATE() + INTERVAL 40 DAY ORDER BY ID")
+               SendSQL("demoleague", "UPDATE Flights SET FlightData = '2' WHERE FlightNumber = 0")   ' two flights
+               GetFlights()
+               myEventData.UseFutureEvents = True : UpdateEventData()
+               WriteIniSetting("True", sIniFileName, "Settings", "UseVersaTab")
+               Try
+                   m.Close() : Pump(300)
+                   m = Main()
+                   m.TabControl1.SelectTab("VersaTab") : Pump(300)
+                   Dim vt As frmVersaTab = MyProject.Forms.frmVersaTab
+                   Dim g As DataGridView = vt.DataGridView1
+                   g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("ID").Value) = ids(0)).Cells("EventDate")
+                   For Each r As DataGridViewRow In g.Rows     ' both flights' events, as a ctrl-click selects them
+                       r.Selected = ids.Contains(CStr(r.Cells("ID").Value))
+                   Next
+                   For i As Integer = 1 To 2
+                       OnModal(Of frmSelectGame)(Sub(sg)
+                                                     sg.RadioButton4.Checked = True
+                                                     sg.cmbGames.Text = "Four Man Scramble - 100% Handicaps"
+                                                     sg.Button1.PerformClick()
+                                                 End Sub)
+                   Next
+                   AnswerMB("OK")     ' "not yet Added any 4 Person Games"
+                   AnswerMB("No")     ' overwrite the site's tee sheet with the not-yet-created notice? (each flight's event)
+                   AnswerMB("No")
+                   vt.ToolStripButton4.PerformClick()
+                   Pump(300)
+                   AnswerMB("No")     ' print?
+                   vt.ToolStripButton1.PerformClick()
+                   Pump(300)
+                   sTeeTimes = ReadPageHTMLToString("/Datafiles/TeeTimes.html")
+                   sCards = ReadPageHTMLToString("/Datafiles/ScoreCards.html")
+                   orders = Rows("SELECT SavedOrder FROM FutureEvents WHERE EventDate = CURDATE() + INTERVAL 40 DAY ORDER BY ID")
+               Finally
+                   SendSQL("demoleague", "DELETE FROM FutureEvents WHERE EventDate = CURDATE() + INTERVAL 40 DAY")
+                   SendSQL("demoleague", "UPDATE Flights SET FlightData = '" & saved(0) & "' WHERE FlightNumber = 0")
+                   GetFlights()
+                   myEventData.UseFutureEvents = bFuture : UpdateEventData()
+                   WriteIniSetting(saved(1), sIniFileName, "Settings", "UseVersaTab")
+                   m.Close() : Pump(300)
+               End Try
+           End Sub)
+        Assert.Equal(2, ids.Count)
+        ' Mono's browser keeps only the first flight's document in the page's body, so the sheet sent holds flight A.
+        Assert.Contains("Ash, Tom", sTeeTimes)
+        For Each s As String In sLast
+            Assert.Contains(">" & s & ", Tom", sCards)     ' both flights' cards
+        Next
+        Assert.Equal(2, orders.Count)             ' each flight's playing order saved with its event
+        For q As Integer = 0 To 7
+            Assert.Contains(sLast(q), CStr(orders(q \ 4)))
+            Assert.DoesNotContain(sLast(q), CStr(orders(1 - q \ 4)))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Job17_VersaTabReplacesTheSiteSheetWithTheNotYetCreatedNotice()
         Dim sPage As String = ""
         Ui(Sub()
