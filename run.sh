@@ -7,7 +7,9 @@ cd "$(dirname "$0")"
 dotnet build src -nologo -v q || exit 1
 [ "$1" = test ] && { dotnet build tests -nologo -v q || exit 1; }
 export http_proxy=http://127.0.0.1:${LEAGUESITE_PORT:-8080} MONO_IOMAP=all
-display() { if [ -z "$DISPLAY" ]; then xvfb-run -a -s "-screen 0 1280x1024x24" "$@"; else "$@"; fi; }
+# -noreset: Xvfb otherwise resets when its only client leaves, and Mono opens and closes one display
+# connection before its main one, which the reset then drops ("Could not open display").
+display() { if [ -z "$DISPLAY" ]; then xvfb-run -a -s "-screen 0 1280x1024x24 -noreset" "$@"; else "$@"; fi; }
 if [ "$1" = test ]; then
   log=$(mktemp); rc=0
   testrun() {
