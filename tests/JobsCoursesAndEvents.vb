@@ -1,11 +1,6 @@
 ''' <summary>Jobs 9-15: courses and tees, special and scheduled events, the next event, flights and pools.</summary>
 Public Class JobsCoursesAndEvents
 
-    ' The rows of a one-column query, as strings.
-    Private Shared Function Col(ByVal sSQL As String) As List(Of String)
-        Return Rows(sSQL).Cast(Of String).ToList()
-    End Function
-
     ' Types a value into a grid cell as the user would: begin edit, type, end edit.
     Private Shared Sub TypeInto(ByVal g As DataGridView, ByVal c As DataGridViewCell, ByVal sValue As String)
         g.CurrentCell = c
@@ -116,13 +111,6 @@ Public Class JobsCoursesAndEvents
                      Rows("SELECT Tee, CourseRating, SlopeRating, Yardages, Handicaps FROM TeesToCourses WHERE CourseID = " & sID & " ORDER BY ID").Cast(Of String))
     End Sub
 
-    ' Three active members, 501 to 503, for the jobs that pick members (a job's precondition).
-    Private Shared Sub AddMembers()
-        For Each m In {"501,'Ann','Able'", "502,'Bob','Baker'", "503,'Cy','Cole'"}
-            SendSQL(sCurrentLeague, "INSERT INTO PersonalData (MemberNumber, FirstName, LastName, Tee, SlopeIndex) SELECT " & m & ", 'White', 12.4 FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM PersonalData WHERE MemberNumber = " & m.Split(","c)(0) & ")")
-        Next
-    End Sub
-
     ' Ticks the member of that number in a checked list.
     Private Shared Sub Tick(ByVal l As CheckedListBox, ByVal iMember As Integer)
         l.SetItemChecked(l.Items.Cast(Of GALVOVIOVariables.MemberNumName).ToList().FindIndex(Function(m) m.MemberNumber = iMember), True)
@@ -132,7 +120,7 @@ Public Class JobsCoursesAndEvents
     Public Sub Job12_SpecialEventIsAddedUpdatedAndDuplicated()
         Ui(Sub()
                Main()
-               AddMembers()
+               AddMembers(501)
                OnModal(Of frmAddEvent)(
                    Sub(f)
                        f.cboEvents.Text = "Job12 Cup"

@@ -1,34 +1,12 @@
 ''' <summary>Jobs 13-15: scheduled events, setting up the next event, flights and pools.</summary>
 Public Class JobsEventsAndSetup
 
-    ' The rows of a one-column query, as strings.
-    Private Shared Function Col(ByVal sSQL As String) As List(Of String)
-        Return Rows(sSQL).Cast(Of String).ToList()
-    End Function
-
-    ' Three active members with e-mail addresses, 1301 to 1303, for the jobs that pick members (a job's precondition).
-    Private Shared Sub AddMembers()
-        For Each m In {"1301,'Ann','Able'", "1302,'Bob','Baker'", "1303,'Cy','Cole'"}
-            SendSQL(sCurrentLeague, "INSERT INTO PersonalData (MemberNumber, FirstName, LastName, Tee, SlopeIndex, eMail1) SELECT " & m & ", 'White', 12.4, 'm@example.com' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM PersonalData WHERE MemberNumber = " & m.Split(","c)(0) & ")")
-        Next
-    End Sub
-
     ' Selects the grid row whose cell in that column holds the value, as a click on it would.
     Private Shared Sub Pick(ByVal g As DataGridView, ByVal sColumn As String, ByVal sValue As String)
         Dim r As DataGridViewRow = g.Rows.Cast(Of DataGridViewRow).First(Function(x) Convert.ToString(x.Cells(sColumn).Value).Trim() = sValue)
         g.CurrentCell = r.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
         g.ClearSelection()
         r.Selected = True
-    End Sub
-
-    ' Scheduled events on (the league's setting) and the main window reopened with or without VersaTab.
-    Private Shared Sub ScheduledEvents(ByVal bOn As Boolean, ByVal bVersa As Boolean)
-        myEventData.UseFutureEvents = bOn
-        UpdateEventData()
-        WriteIniSetting(bVersa, sIniFileName, "Settings", "UseVersaTab")
-        Main().Close()
-        Pump(300)
-        If bOn Then Main()
     End Sub
 
     ' The number of new-event e-mails in the stand-in's outbox, and the last one.
@@ -87,7 +65,7 @@ Public Class JobsEventsAndSetup
         Dim iMails As Integer = CInt(Outbox()(0))
         Ui(Sub()
                Main()
-               AddMembers()                          ' before the page reads its member list
+               AddMembers(1301)                          ' before the page reads its member list
                ScheduledEvents(True, False)
                Main().TabControl1.SelectTab("FutureEvents")
                Dim f As frmFutureEvents = MyProject.Forms.frmFutureEvents
@@ -110,7 +88,7 @@ Public Class JobsEventsAndSetup
         Dim r As New List(Of String)
         Ui(Sub()
                Main()
-               AddMembers()
+               AddMembers(1301)
                UpdateCourseData("0,Job14 Links")
                UpdateTeeData("0,119,70.5,Gold," & Col("SELECT ID FROM Courses WHERE CourseName = 'Job14 Links'").Single())
                SendSQL(sCurrentLeague, "INSERT INTO Games (Format, TeamSize) VALUES ('Job14 Old Game', 2)")

@@ -115,11 +115,8 @@ Public Class JobsPosting
                sID = Rows("SELECT MAX(ID) FROM FutureEvents")(0)
                Dim bFuture As Boolean = myEventData.UseFutureEvents
                sVersa = GetIniSetting("False", sIniFileName, "Settings", "UseVersaTab")
-               myEventData.UseFutureEvents = True : UpdateEventData()
-               WriteIniSetting("True", sIniFileName, "Settings", "UseVersaTab")
                Try
-                   f.Close() : Pump(300)
-                   f = Main()
+                   f = ScheduledEvents(True, True)
                    f.TabControl1.SelectTab("VersaTab") : Pump(300)
                    Dim vt As frmVersaTab = MyProject.Forms.frmVersaTab
                    Dim ev As DataGridViewRow = vt.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells("ID").Value) = sID)

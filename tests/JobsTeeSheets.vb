@@ -178,11 +178,8 @@ Public Class JobsTeeSheets
                ids = Rows("SELECT ID FROM FutureEvents WHERE EventDate = CURDATE() + INTERVAL 40 DAY ORDER BY ID")
                SendSQL("demoleague", "UPDATE Flights SET FlightData = '2' WHERE FlightNumber = 0")   ' two flights
                GetFlights()
-               myEventData.UseFutureEvents = True : UpdateEventData()
-               WriteIniSetting("True", sIniFileName, "Settings", "UseVersaTab")
                Try
-                   m.Close() : Pump(300)
-                   m = Main()
+                   m = ScheduledEvents(True, True)
                    m.TabControl1.SelectTab("VersaTab") : Pump(300)
                    Dim vt As frmVersaTab = MyProject.Forms.frmVersaTab
                    Dim g As DataGridView = vt.DataGridView1

@@ -129,11 +129,35 @@ Public Module Support
         Return f
     End Function
 
+    ''' <summary>Scheduled events on or off (the league's setting) and VersaTab on or off; the main window is
+    ''' closed, and reopened with them when scheduled events are on (then returned).</summary>
+    Public Function ScheduledEvents(ByVal bOn As Boolean, ByVal bVersa As Boolean) As frmMain
+        myEventData.UseFutureEvents = bOn
+        UpdateEventData()
+        WriteIniSetting(bVersa, sIniFileName, "Settings", "UseVersaTab")
+        Main().Close()
+        Pump(300)
+        Return If(bOn, Main(), Nothing)
+    End Function
+
     ''' <summary>Rows of a league table, read through the program's own client.</summary>
     Public Function Rows(ByVal sSQL As String) As ArrayList
         Dim myList As New ArrayList
         LoadArrayFromTable(sSQL, myList)
         Return myList
     End Function
+
+    ''' <summary>The rows of a one-column query, as strings.</summary>
+    Public Function Col(ByVal sSQL As String) As List(Of String)
+        Return Rows(sSQL).Cast(Of String).ToList()
+    End Function
+
+    ''' <summary>Three active members, iFirst to iFirst + 2 (Ann Able, Bob Baker, Cy Cole, tee White, with an
+    ''' e-mail address), for the jobs that pick members (a job's precondition).</summary>
+    Public Sub AddMembers(ByVal iFirst As Integer)
+        For Each m In {iFirst & ",'Ann','Able'", iFirst + 1 & ",'Bob','Baker'", iFirst + 2 & ",'Cy','Cole'"}
+            SendSQL(sCurrentLeague, "INSERT INTO PersonalData (MemberNumber, FirstName, LastName, Tee, SlopeIndex, eMail1) SELECT " & m & ", 'White', 12.4, 'm@example.com' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM PersonalData WHERE MemberNumber = " & m.Split(","c)(0) & ")")
+        Next
+    End Sub
 
 End Module
