@@ -13,7 +13,7 @@ display() { if [ -z "$DISPLAY" ]; then xvfb-run -a -s "-screen 0 1280x1024x24 -n
 if [ "$1" = test ]; then
   log=$(mktemp); rc=0
   testrun() {
-    bash stubs/LeagueSite/start.sh --fresh >/dev/null || exit 1
+    out=$(bash stubs/LeagueSite/start.sh --fresh) || { echo "$out"; exit 1; }
     XDG_DATA_HOME=$(mktemp -d) display dotnet test tests --no-build --logger "console;verbosity=normal" \
       --blame-hang-timeout 5m --blame-hang-dump-type none "$@" 2>&1 | tee -a "$log"
     [ ${PIPESTATUS[0]} -eq 0 ] || rc=1

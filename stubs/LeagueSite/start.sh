@@ -40,7 +40,8 @@ fi
 
 # The site: build when its exe is missing or older than its sources, then (re)start it with mono.
 if [ ! -f "$EXE" ] || [ -n "$(find "$HERE" -maxdepth 1 \( -name '*.vb' -o -name '*.sql' -o -name '*.vbproj' \) -newer "$EXE")" ]; then
-  (cd "$HERE" && dotnet build -c Release -nologo -v q >"$D/build.log" 2>&1) || { tail -30 "$D/build.log"; exit 1; }
+  # The restore reaches NuGet directly: an http_proxy pointing at this site is not up yet.
+  (cd "$HERE" && env -u http_proxy dotnet build -c Release -nologo -v q >"$D/build.log" 2>&1) || { tail -30 "$D/build.log"; exit 1; }
   touch "$EXE"
   if alive "$D/site.pid"; then kill "$(cat "$D/site.pid")"; while alive "$D/site.pid"; do sleep 0.2; done; fi
 fi
