@@ -22,8 +22,10 @@ Public Class frmMain
 
         sCurrentLeague = GetIniSettingNoCreate(sBaseIniFileName, "CurrentLeague", "Name")
         If sCurrentLeague = "NOT_FOUND" Or sCurrentLeague = "" Then
-            ' First run: the welcome's quick setup writes the league's ini through frmSetup.
+            ' First run: the welcome's quick setup writes the league's ini through frmSetup, and its League
+            ' Settings read and save the new league's settings only when the site answers.
             sIniFileName = sWriteToPath & "NewLeague.ini"
+            bIsConnected = IsConnectionAvailable(sBaseWebSitePath)
             frmWelcome.ShowDialog()
         End If
         LoadLeague()
