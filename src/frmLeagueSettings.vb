@@ -368,16 +368,17 @@ Public Class frmLeagueSettings
                 mylist.RemoveAt(iNum)
                 WriteTextFromArrayListToFile(mylist, sBaseIniFileName)
             End If
+            ' Only after the delete (answered No, nothing changes) league 1 becomes current, and
+            ' sIniFileName follows it to that league's file.
+            WriteIniSetting(GetIniSettingNoCreate(sBaseIniFileName, "Leagues", 1), sBaseIniFileName, "CurrentLeague", "Name")
+            sIniFileName = sWriteToPath & GetIniSettingNoCreate(sBaseIniFileName, "CurrentLeague", "Name") & ".ini"
+            MenuStrip1.Items.Remove(item1)
+            MenuStrip1.Items.Remove(item2)
+            MenuStrip1.Items.Remove(item3)
+            MenuStrip1.Items.Remove(item4)
+            ' Reruns Load to rebuild the menu and reread the settings of the league now current.
+            frmLeagueSettings_Load(sender, e) ' A138   Reload Screen
         End If
-        ' League 1 becomes current, and sIniFileName follows it to that league's file.
-        WriteIniSetting(GetIniSettingNoCreate(sBaseIniFileName, "Leagues", 1), sBaseIniFileName, "CurrentLeague", "Name")
-        sIniFileName = sWriteToPath & GetIniSettingNoCreate(sBaseIniFileName, "CurrentLeague", "Name") & ".ini"
-        MenuStrip1.Items.Remove(item1)
-        MenuStrip1.Items.Remove(item2)
-        MenuStrip1.Items.Remove(item3)
-        MenuStrip1.Items.Remove(item4)
-        ' Reruns Load to rebuild the menu and reread the settings of the league now current.
-        frmLeagueSettings_Load(sender, e) ' A138   Reload Screen
     End Sub
     Sub MenuClick4(ByVal sender As Object, ByVal e As EventArgs)          ' A9067
         'Brings up the IniFile to edit the values

@@ -45,16 +45,21 @@ Public Class JobsLeaguesAndMembers
                               End Sub)
                leagues.Add(sCurrentLeague & " " & sWebsitePath)
                pages.Add(String.Join(",", Main().TabControl1.TabPages.Cast(Of TabPage).Select(Function(p) p.Name)))
-               ' Switch back to Twilight and delete it: the Demo League, league 1, becomes current.
+               ' Switch back to Twilight and delete it, answering No first (nothing changes), then Yes: the Demo
+               ' League, league 1, becomes current.
                LeagueSettings(Sub(s)
                                   MenuItem(s, "Leagues", "Twilight League").PerformClick()
+                                  AnswerMB("No")
+                                  MenuItem(s, "Delete", "Delete Current League").PerformClick()
+                                  leagues.Add(GetIniSettingNoCreate(sBaseIniFileName, "CurrentLeague", "Name") & " " & s.txtWebAddress.Text)
                                   AnswerMB("Yes")
                                   MenuItem(s, "Delete", "Delete Current League").PerformClick()
                                   s.Button1.PerformClick()
                               End Sub)
                leagues.Add(sCurrentLeague & " " & sWebsitePath)
            End Sub)
-        Assert.Equal({"Twilight League http://www.leaguehost.example/sites/twilight", "Demo League " & DemoSite, "Demo League " & DemoSite}, leagues.ToArray())
+        Assert.Equal({"Twilight League http://www.leaguehost.example/sites/twilight", "Demo League " & DemoSite,
+                      "Twilight League http://www.leaguehost.example/sites/twilight", "Demo League " & DemoSite}, leagues.ToArray())
         Assert.Contains(",FutureEvents,", pages(0))
         Assert.DoesNotContain("FutureEvents", pages(1))
         Assert.Equal("NOT_FOUND", GetIniSettingNoCreate(sBaseIniFileName, "Leagues", "2"))
