@@ -174,8 +174,12 @@ Public Class CalendarCell
 
     Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object,
                                                   ByVal dataGridViewCellStyle As DataGridViewCellStyle)
-        MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+        ' The grid has made the time editor from EditType. Mono's grid has already placed it, and its
+        ' text-box cell would put a text box of its own in its place; Mono tells the editor its grid
+        ' only after this call, and the time set below reports to the grid.
+        If DataGridView.EditingControl.Parent Is Nothing Then MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
         Dim ctl As CalendarEditingControl = CType(DataGridView.EditingControl, CalendarEditingControl)
+        ctl.EditingControlDataGridView = DataGridView
         If TypeOf Me.Value Is DateTime Then
             ctl.Value = CType(Me.Value, DateTime)
         ElseIf Me.Value IsNot Nothing AndAlso IsDate(Me.Value) Then

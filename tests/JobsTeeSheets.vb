@@ -143,6 +143,12 @@ Public Class JobsTeeSheets
                Pump(300)
                OnModal(Of frmEditTeeTimes)(Sub(f)
                                                f.ComboBox1.SelectedItem = "10"
+                                               ' A click on the first time opens the time editor; the time chosen is kept with Enter.
+                                               Dim g As DataGridView = f.DataGridView1
+                                               g.CurrentCell = g.Rows(0).Cells("Time")
+                                               g.BeginEdit(True)
+                                               CType(g.EditingControl, DateTimePicker).Value = Today.AddHours(7).AddMinutes(55)
+                                               g.EndEdit()
                                                f.btnUpdate.PerformClick()
                                            End Sub)
                v.ToolStripButton11.PerformClick()
@@ -158,6 +164,7 @@ Public Class JobsTeeSheets
                sTeeTimes = ReadPageHTMLToString("/Datafiles/TeeTimes.html")
                sCardPage = ReadPageHTMLToString("/Datafiles/ScoreCards.html")
            End Sub)
+        Assert.Contains("Time 1 " & #7:55:00 AM#.ToShortTimeString & " <", sShown)   ' chosen in the time editor
         Assert.Contains("Time 2 " & #8:10:00 AM#.ToShortTimeString & " <", sShown)   ' the interval set to 10 minutes
         Assert.Contains("Carts path only", sTeeTimes)
         Assert.Contains("Four Man Best Ball - 90% Handicaps", sTeeTimes)
