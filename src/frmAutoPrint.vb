@@ -79,7 +79,7 @@ Public Class frmAutoPrint
                 sDocSettings = Split(AppSettings(i), ",")
                 ' Values that do not split into exactly three fields get no row.
                 If sDocSettings.Length = 3 Then
-                    DataGridView1.Rows.Add(sDocSettings)
+                    DataGridView1.Rows.Add(sDocSettings(0), sDocSettings(1), CBool(sDocSettings(2)))   ' the Print box ticks a Boolean only
                 End If
             Next
         End If

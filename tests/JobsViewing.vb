@@ -80,7 +80,7 @@ Public Class JobsViewing
     Public Sub Job25_ViewerPrintsTheShownDocumentAndAutoPrintPrintsTheChosenCopies()
         Dim sDir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString())
         Environment.SetEnvironmentVariable("GARRARO_PRINT_DIR", sDir)
-        Dim standings As String = ""
+        Dim standings As String = "", ticked As New List(Of String)
         Ui(Sub()
                AddMemberWithRound("Petra", "Printwell", 91)
                Main().UpdateSiteNoMatchPlay()
@@ -99,6 +99,12 @@ Public Class JobsViewing
                                         End Sub)
                MyProject.Forms.frmAutoPrint.sCallingTab = "Viewer"
                MyProject.Forms.frmAutoPrint.ShowDialog()
+               ' Opened again, it shows the saved choice ticked.
+               OnModal(Of frmAutoPrint)(Sub(a)
+                                            ticked = a.DataGridView1.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Cells("Print").Value.Equals(True)).Select(Function(r) CStr(r.Cells(0).Value)).ToList()
+                                            a.Close()
+                                        End Sub)
+               MyProject.Forms.frmAutoPrint.ShowDialog()
            End Sub)
         Dim printed As List(Of String) = Directory.GetFiles(sDir).OrderBy(Function(f) f).Select(Function(f) File.ReadAllText(f)).ToList()
         Assert.Equal(3, printed.Count)
@@ -108,6 +114,7 @@ Public Class JobsViewing
         Assert.Contains("Printwell", printed(1))
         Assert.Equal(printed(1), printed(2))
         Assert.Equal("Roster,2,True", GetIniSetting("", sIniFileName, "AutoPrintSettings", "2"))
+        Assert.Equal({"Roster"}, ticked)
     End Sub
 
     <Fact>
