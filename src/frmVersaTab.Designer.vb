@@ -921,6 +921,7 @@ Partial Class frmVersaTab
         '
         Me.AdminMsg.Name = "AdminMsg"
         Me.AdminMsg.Size = New System.Drawing.Size(500, 25)
+        Me.AdminMsg.TextBox.MinimumSize = New System.Drawing.Size(500, 0)   ' Mono sizes a tool-strip text box to its text, 0 px when empty
         '
         'ToolStripSeparator12
         '

@@ -118,14 +118,17 @@ Public Class JobsViewing
     End Sub
 
     <Fact>
-    Public Sub Job26_VersaTabAdminMessageIsStoredOnTheSite()
+    Public Sub Job26_VersaTabShowsTheSiteAdminMessageAndStoresTheOneTyped()
         Dim sNote As String = "Course closed Monday, carts path only " & Guid.NewGuid.ToString("N").Substring(0, 6)
-        Dim stored As New ArrayList
+        Dim stored As New ArrayList, sShown As String = "", iWidth As Integer
         Ui(Sub()
+               Main()
+               SendSQL(sCurrentLeague, "UPDATE LeagueInfo SET AdminNote = 'Greens aerated this week' WHERE ID = 1")
                LeagueSettings(True, False)
                Main().TabControl1.SelectTab("VersaTab")
                Pump(300)
                Dim vt As frmVersaTab = MyProject.Forms.frmVersaTab
+               sShown = vt.AdminMsg.TextBox.Text : iWidth = vt.AdminMsg.TextBox.Width
                vt.AdminMsg.Focus()
                vt.AdminMsg.Text = sNote
                vt.DataGridView1.Focus()
@@ -133,6 +136,8 @@ Public Class JobsViewing
                stored = Rows("SELECT AdminNote FROM LeagueInfo WHERE ID = 1")
                LeagueSettings(False, False)
            End Sub)
+        Assert.Equal("Greens aerated this week", sShown)
+        Assert.Equal(500, iWidth)           ' the box's designed width
         Assert.Equal(sNote, stored(0))
     End Sub
 
