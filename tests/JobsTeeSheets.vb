@@ -222,10 +222,9 @@ Public Class JobsTeeSheets
                End Try
            End Sub)
         Assert.Equal(2, ids.Count)
-        ' Mono's browser keeps only the first flight's document in the page's body, so the sheet sent holds flight A.
-        Assert.Contains("Ash, Tom", sTeeTimes)
         For Each s As String In sLast
-            Assert.Contains(">" & s & ", Tom", sCards)     ' both flights' cards
+            Assert.Contains(">" & s & ", Tom", sTeeTimes)  ' both flights on the sheet sent
+            Assert.Contains(">" & s & ", Tom", sCards)     ' and their cards
         Next
         Assert.Equal(2, orders.Count)             ' each flight's playing order saved with its event
         For q As Integer = 0 To 7

@@ -263,12 +263,13 @@ Namespace Global.System.Windows.Forms
             Me.owner = owner
         End Sub
 
-        ''' <summary>The markup inside the body tag, or without a body tag the page less its doctype, html and head.</summary>
+        ''' <summary>The markup inside the body tag, or without a body tag the page less its doctype, html and head.
+        ''' Pages joined one after another are read as one body holding each page's body, as the browser reads them.</summary>
         Public ReadOnly Property InnerHtml As String
             Get
                 Const Opts As RegexOptions = RegexOptions.IgnoreCase Or RegexOptions.Singleline
-                Dim m As Match = Regex.Match(owner.DocumentText, "<body\b[^>]*>(.*?)(</body\s*>|$)", Opts)
-                If m.Success Then Return m.Groups(1).Value
+                Dim bodies As MatchCollection = Regex.Matches(owner.DocumentText, "<body\b[^>]*>(.*?)(</body\s*>|$)", Opts)
+                If bodies.Count > 0 Then Return String.Concat(bodies.Cast(Of Match).Select(Function(m) m.Groups(1).Value))
                 Return Regex.Replace(owner.DocumentText, "<!DOCTYPE[^>]*>|</?html\b[^>]*>|<head\b.*?</head\s*>", "", Opts)
             End Get
         End Property
