@@ -217,8 +217,8 @@ Partial Public Class frmVersaTab
                             Dim sNewTeeSheet As String = WebBrowser1.DocumentText.ToString.Replace(sOldGame, sNewGame)
                             WebBrowser1.DocumentText = sNewTeeSheet
                             BufferUploadTextToFile("DataFiles/TeeTimes.html", sNewTeeSheet, True)
+                            ' NavigateToScoreCards waits for the page itself.
                             NavigateToScoreCards()
-                            WaitForPageLoad(10)
                             If GALVOVIOVariables.pageready = 2 Then
                                 MB("GALVOVIO could not connect with the Score Card sheet. You may need to Regenerate Score Cards!", False, 0)
                                 Exit Sub

@@ -171,54 +171,73 @@ Public Class JobsTeeSheets
         Assert.Contains("Four Man Best Ball - 90% Handicaps", sCardPage)
     End Sub
 
+    ''' <summary>
+    ''' Schedules an event for each flight (its note, then its players' last names) 40 days ahead; with scheduled
+    ''' events and VersaTab on, selects them on the VersaTab page, creates their sheet as a four-man scramble, sends
+    ''' it and runs act; then removes the events and puts the settings back.
+    ''' </summary>
+    Private Shared Sub SendVersaTabSheet(ByVal flights() As String, ByVal act As Action(Of frmVersaTab, ArrayList))
+        Dim m As frmMain = Main()
+        SignUpEight(m)
+        Dim sVersa As String = GetIniSetting("False", sIniFileName, "Settings", "UseVersaTab")
+        Dim bFuture As Boolean = myEventData.UseFutureEvents
+        For Each fl In flights
+            SendSQL("demoleague", "INSERT INTO FutureEvents (EventDate, EventCourse, TeeTimes, Note, EventData) SELECT CURDATE() + INTERVAL 40 DAY, 1, 2, " & fl.Split(","c)(0) & ", GROUP_CONCAT(CONCAT(MemberNumber, '_White_Yes') SEPARATOR '~') FROM PersonalData WHERE LastName IN (" & fl.Substring(fl.IndexOf(",") + 1) & ")")
+        Next
+        Dim ids As ArrayList = Rows("SELECT ID FROM FutureEvents WHERE EventDate = CURDATE() + INTERVAL 40 DAY ORDER BY ID")
+        Try
+            m = ScheduledEvents(True, True)
+            m.TabControl1.SelectTab("VersaTab") : Pump(300)
+            Dim vt As frmVersaTab = MyProject.Forms.frmVersaTab
+            Dim g As DataGridView = vt.DataGridView1
+            g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("ID").Value) = ids(0)).Cells("EventDate")
+            For Each r As DataGridViewRow In g.Rows     ' each flight's event, as a ctrl-click selects them
+                r.Selected = ids.Contains(CStr(r.Cells("ID").Value))
+            Next
+            For Each fl In flights
+                OnModal(Of frmSelectGame)(Sub(sg)
+                                              sg.RadioButton4.Checked = True
+                                              sg.cmbGames.Text = "Four Man Scramble - 100% Handicaps"
+                                              sg.Button1.PerformClick()
+                                          End Sub)
+            Next
+            AnswerMB("OK")     ' "not yet Added any 4 Person Games"
+            For Each fl In flights
+                AnswerMB("No")     ' overwrite the site's tee sheet with the not-yet-created notice? (each flight's event)
+            Next
+            vt.ToolStripButton4.PerformClick()
+            Pump(300)
+            AnswerMB("No")     ' print?
+            vt.ToolStripButton1.PerformClick()
+            Pump(300)
+            act(vt, ids)
+        Finally
+            SendSQL("demoleague", "DELETE FROM FutureEvents WHERE EventDate = CURDATE() + INTERVAL 40 DAY")
+            myEventData.UseFutureEvents = bFuture : UpdateEventData()
+            WriteIniSetting(sVersa, sIniFileName, "Settings", "UseVersaTab")
+            m.Close() : Pump(300)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Job16_VersaTabMakesOneSheetForTwoFlightsFromTheirScheduledEvents()
         Dim sTeeTimes As String = "", sCards As String = "", orders As New ArrayList, ids As New ArrayList
         Ui(Sub()
-               Dim m As frmMain = Main()
-               SignUpEight(m)
-               Dim saved As String() = {CStr(myFlights.qty), GetIniSetting("False", sIniFileName, "Settings", "UseVersaTab")}
-               Dim bFuture As Boolean = myEventData.UseFutureEvents
-               For Each fl In {"'Flight A: early', 'Ash', 'Birch', 'Cedar', 'Dogwood'", "'Flight B: late', 'Elm', 'Fir', 'Gum', 'Hazel'"}
-                   SendSQL("demoleague", "INSERT INTO FutureEvents (EventDate, EventCourse, TeeTimes, Note, EventData) SELECT CURDATE() + INTERVAL 40 DAY, 1, 2, " & fl.Split(","c)(0) & ", GROUP_CONCAT(CONCAT(MemberNumber, '_White_Yes') SEPARATOR '~') FROM PersonalData WHERE LastName IN (" & fl.Substring(fl.IndexOf(",") + 1) & ")")
-               Next
-               ids = Rows("SELECT ID FROM FutureEvents WHERE EventDate = CURDATE() + INTERVAL 40 DAY ORDER BY ID")
+               Main()
+               Dim sFlights As String = CStr(myFlights.qty)
                SendSQL("demoleague", "UPDATE Flights SET FlightData = '2' WHERE FlightNumber = 0")   ' two flights
                GetFlights()
                Try
-                   m = ScheduledEvents(True, True)
-                   m.TabControl1.SelectTab("VersaTab") : Pump(300)
-                   Dim vt As frmVersaTab = MyProject.Forms.frmVersaTab
-                   Dim g As DataGridView = vt.DataGridView1
-                   g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("ID").Value) = ids(0)).Cells("EventDate")
-                   For Each r As DataGridViewRow In g.Rows     ' both flights' events, as a ctrl-click selects them
-                       r.Selected = ids.Contains(CStr(r.Cells("ID").Value))
-                   Next
-                   For i As Integer = 1 To 2
-                       OnModal(Of frmSelectGame)(Sub(sg)
-                                                     sg.RadioButton4.Checked = True
-                                                     sg.cmbGames.Text = "Four Man Scramble - 100% Handicaps"
-                                                     sg.Button1.PerformClick()
-                                                 End Sub)
-                   Next
-                   AnswerMB("OK")     ' "not yet Added any 4 Person Games"
-                   AnswerMB("No")     ' overwrite the site's tee sheet with the not-yet-created notice? (each flight's event)
-                   AnswerMB("No")
-                   vt.ToolStripButton4.PerformClick()
-                   Pump(300)
-                   AnswerMB("No")     ' print?
-                   vt.ToolStripButton1.PerformClick()
-                   Pump(300)
-                   sTeeTimes = ReadPageHTMLToString("/Datafiles/TeeTimes.html")
-                   sCards = ReadPageHTMLToString("/Datafiles/ScoreCards.html")
-                   orders = Rows("SELECT SavedOrder FROM FutureEvents WHERE EventDate = CURDATE() + INTERVAL 40 DAY ORDER BY ID")
+                   SendVersaTabSheet({"'Flight A: early', 'Ash', 'Birch', 'Cedar', 'Dogwood'", "'Flight B: late', 'Elm', 'Fir', 'Gum', 'Hazel'"},
+                                     Sub(vt, events)
+                                         ids = events
+                                         sTeeTimes = ReadPageHTMLToString("/Datafiles/TeeTimes.html")
+                                         sCards = ReadPageHTMLToString("/Datafiles/ScoreCards.html")
+                                         orders = Rows("SELECT SavedOrder FROM FutureEvents WHERE EventDate = CURDATE() + INTERVAL 40 DAY ORDER BY ID")
+                                     End Sub)
                Finally
-                   SendSQL("demoleague", "DELETE FROM FutureEvents WHERE EventDate = CURDATE() + INTERVAL 40 DAY")
-                   SendSQL("demoleague", "UPDATE Flights SET FlightData = '" & saved(0) & "' WHERE FlightNumber = 0")
+                   SendSQL("demoleague", "UPDATE Flights SET FlightData = '" & sFlights & "' WHERE FlightNumber = 0")
                    GetFlights()
-                   myEventData.UseFutureEvents = bFuture : UpdateEventData()
-                   WriteIniSetting(saved(1), sIniFileName, "Settings", "UseVersaTab")
-                   m.Close() : Pump(300)
                End Try
            End Sub)
         Assert.Equal(2, ids.Count)
@@ -231,6 +250,32 @@ Public Class JobsTeeSheets
             Assert.Contains(sLast(q), CStr(orders(q \ 4)))
             Assert.DoesNotContain(sLast(q), CStr(orders(1 - q \ 4)))
         Next
+    End Sub
+
+    <Fact>
+    Public Sub Job18_VersaTabChangesTheGameOnTheSentSheetAndItsCards()
+        Dim sTeeTimes As String = "", sCards As String = ""
+        Ui(Sub()
+               ' One event for the eight, on the one flight that a new league has.
+               SendVersaTabSheet({"'', " & String.Join(", ", sLast.Select(Function(s) "'" & s & "'"))},
+                                 Sub(vt, events)
+                                     OnModal(Of frmSelectGame)(Sub(g)
+                                                                   g.RadioButton4.Checked = True
+                                                                   g.cmbGames.Text = "Four Man Best Ball - 90% Handicaps"
+                                                                   g.Button1.PerformClick()
+                                                               End Sub)
+                                     vt.btnChangeGame.PerformClick()
+                                     Pump(500)
+                                     sTeeTimes = ReadPageHTMLToString("/Datafiles/TeeTimes.html")
+                                     sCards = ReadPageHTMLToString("/Datafiles/ScoreCards.html")
+                                 End Sub)
+           End Sub)
+        For Each s As String In sLast
+            Assert.Contains(">" & s & ", Tom", sTeeTimes)
+        Next
+        Assert.Contains("Four Man Best Ball - 90% Handicaps", sTeeTimes)
+        Assert.Contains("Four Man Best Ball - 90% Handicaps", sCards)
+        Assert.DoesNotContain("Scramble", sCards)
     End Sub
 
     <Fact>
