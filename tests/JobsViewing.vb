@@ -80,7 +80,7 @@ Public Class JobsViewing
     Public Sub Job25_ViewerPrintsTheShownDocumentAndAutoPrintPrintsTheChosenCopies()
         Dim sDir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString())
         Environment.SetEnvironmentVariable("GARRARO_PRINT_DIR", sDir)
-        Dim standings As String = ""
+        Dim standings As String = "", ticked As New List(Of String)
         Ui(Sub()
                AddMemberWithRound("Petra", "Printwell", 91)
                Main().UpdateSiteNoMatchPlay()
@@ -99,6 +99,12 @@ Public Class JobsViewing
                                         End Sub)
                MyProject.Forms.frmAutoPrint.sCallingTab = "Viewer"
                MyProject.Forms.frmAutoPrint.ShowDialog()
+               ' Opened again, it shows the saved choice ticked.
+               OnModal(Of frmAutoPrint)(Sub(a)
+                                            ticked = a.DataGridView1.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Cells("Print").Value.Equals(True)).Select(Function(r) CStr(r.Cells(0).Value)).ToList()
+                                            a.Close()
+                                        End Sub)
+               MyProject.Forms.frmAutoPrint.ShowDialog()
            End Sub)
         Dim printed As List(Of String) = Directory.GetFiles(sDir).OrderBy(Function(f) f).Select(Function(f) File.ReadAllText(f)).ToList()
         Assert.Equal(3, printed.Count)
@@ -108,17 +114,21 @@ Public Class JobsViewing
         Assert.Contains("Printwell", printed(1))
         Assert.Equal(printed(1), printed(2))
         Assert.Equal("Roster,2,True", GetIniSetting("", sIniFileName, "AutoPrintSettings", "2"))
+        Assert.Equal({"Roster"}, ticked)
     End Sub
 
     <Fact>
-    Public Sub Job26_VersaTabAdminMessageIsStoredOnTheSite()
+    Public Sub Job26_VersaTabShowsTheSiteAdminMessageAndStoresTheOneTyped()
         Dim sNote As String = "Course closed Monday, carts path only " & Guid.NewGuid.ToString("N").Substring(0, 6)
-        Dim stored As New ArrayList
+        Dim stored As New ArrayList, sShown As String = "", iWidth As Integer
         Ui(Sub()
+               Main()
+               SendSQL(sCurrentLeague, "UPDATE LeagueInfo SET AdminNote = 'Greens aerated this week' WHERE ID = 1")
                LeagueSettings(True, False)
                Main().TabControl1.SelectTab("VersaTab")
                Pump(300)
                Dim vt As frmVersaTab = MyProject.Forms.frmVersaTab
+               sShown = vt.AdminMsg.TextBox.Text : iWidth = vt.AdminMsg.TextBox.Width
                vt.AdminMsg.Focus()
                vt.AdminMsg.Text = sNote
                vt.DataGridView1.Focus()
@@ -126,6 +136,8 @@ Public Class JobsViewing
                stored = Rows("SELECT AdminNote FROM LeagueInfo WHERE ID = 1")
                LeagueSettings(False, False)
            End Sub)
+        Assert.Equal("Greens aerated this week", sShown)
+        Assert.Equal(500, iWidth)           ' the box's designed width
         Assert.Equal(sNote, stored(0))
     End Sub
 
