@@ -1,6 +1,6 @@
 ''' <summary>
-''' Lists the league's members for the posting page. OK adds a "member,last,first" entry to
-''' ParticipantList for each one chosen; the posting page then adds those rows to its grid.
+''' Lists the league's members for the posting page. OK fills ParticipantList with a "member,last,first"
+''' entry for each one chosen in it; the posting page then adds those rows to its grid.
 ''' </summary>
 Public Class frmAddParticipant
     ''' <summary>
@@ -19,8 +19,7 @@ Public Class frmAddParticipant
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        ' An entry already waiting in the list is not added twice, because the posting page removes
-        ' only one copy of each row it already holds.
+        ParticipantList.Clear()     ' only the members chosen here, not those of an earlier OK
         For Each i As Integer In ListBox1.SelectedIndices
             If Not ParticipantList.Contains(myMembers(i)) Then ParticipantList.Add(myMembers(i))
         Next

@@ -1323,28 +1323,16 @@ Public Class frmPostingPage
             [paramArray] = Split(ParticipantList(row), ",")
             DataGridView1.Rows.Add([paramArray])
 
-            ' New rows without a tee get zeros in columns 5 to 12. The first three list entries
-            ' get the course ID in column 5 instead.
+            ' New rows without a tee get the course ID in column 5 and zeros in columns 6 to 12.
             If DataGridView1.Item(3, DataGridView1.Rows.Count - 1).Value = Nothing Then
-                If row > 2 Then
-                    DataGridView1.Item(5, DataGridView1.Rows.Count - 1).Value = "0"
-                    DataGridView1.Item(6, DataGridView1.Rows.Count - 1).Value = "0"
-                    DataGridView1.Item(7, DataGridView1.Rows.Count - 1).Value = "0"
-                    DataGridView1.Item(8, DataGridView1.Rows.Count - 1).Value = "0"
-                    DataGridView1.Item(9, DataGridView1.Rows.Count - 1).Value = "0"
-                    DataGridView1.Item(10, DataGridView1.Rows.Count - 1).Value = "0"
-                    DataGridView1.Item(11, DataGridView1.Rows.Count - 1).Value = "0"
-                    DataGridView1.Item(12, DataGridView1.Rows.Count - 1).Value = "0"
-                Else ' for debugging purposes only - this should not happen - except when in debug
-                    DataGridView1.Item(5, DataGridView1.Rows.Count - 1).Value = sCourse
-                    DataGridView1.Item(6, DataGridView1.Rows.Count - 1).Value = "0"
-                    DataGridView1.Item(7, DataGridView1.Rows.Count - 1).Value = "0"
-                    DataGridView1.Item(8, DataGridView1.Rows.Count - 1).Value = "0"
-                    DataGridView1.Item(9, DataGridView1.Rows.Count - 1).Value = "0"
-                    DataGridView1.Item(10, DataGridView1.Rows.Count - 1).Value = "0"
-                    DataGridView1.Item(11, DataGridView1.Rows.Count - 1).Value = "0"
-                    DataGridView1.Item(12, DataGridView1.Rows.Count - 1).Value = "0"
-                End If
+                DataGridView1.Item(5, DataGridView1.Rows.Count - 1).Value = sCourse
+                DataGridView1.Item(6, DataGridView1.Rows.Count - 1).Value = "0"
+                DataGridView1.Item(7, DataGridView1.Rows.Count - 1).Value = "0"
+                DataGridView1.Item(8, DataGridView1.Rows.Count - 1).Value = "0"
+                DataGridView1.Item(9, DataGridView1.Rows.Count - 1).Value = "0"
+                DataGridView1.Item(10, DataGridView1.Rows.Count - 1).Value = "0"
+                DataGridView1.Item(11, DataGridView1.Rows.Count - 1).Value = "0"
+                DataGridView1.Item(12, DataGridView1.Rows.Count - 1).Value = "0"
             End If
 
         Next

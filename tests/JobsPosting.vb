@@ -2,7 +2,7 @@
 Public Class JobsPosting
 
     ''' <summary>The members the posting jobs need, added through Add Member (tee White), and a second course with the tees Red and Yellow.</summary>
-    Private Shared ReadOnly Names As String() = {"Palmer,Arnold", "Player,Gary", "Snead,Sam"}
+    Private Shared ReadOnly Names As String() = {"Palmer,Arnold", "Player,Gary", "Snead,Sam", "Hogan,Ben"}
 
     ' Adds the members that are not there yet, as the user does from the menu.
     Private Shared Sub AddMembers(ByVal f As frmMain)
@@ -53,19 +53,24 @@ Public Class JobsPosting
         Return pp
     End Function
 
-    ' Adds every member with the "+" button, picks the majority tee, and fills in each one's score and Skins winnings.
-    Private Shared Sub FillGrid(ByVal pp As frmPostingPage, ByVal sScores As String())
+    ' Adds the members of those last names with the "+" button in one go.
+    Private Shared Sub AddParticipants(ByVal pp As frmPostingPage, ByVal sLast As String())
         OnModal(Of frmAddParticipant)(Sub(a)
                                           For i As Integer = 0 To a.ListBox1.Items.Count - 1
-                                              a.ListBox1.SetSelected(i, True)
+                                              a.ListBox1.SetSelected(i, sLast.Contains(CStr(a.ListBox1.Items(i)).Split(","c)(0)))
                                           Next
                                           a.btnOK.PerformClick()
                                       End Sub)
+        pp.ToolStripButton3.PerformClick()
+    End Sub
+
+    ' Adds every member with the "+" button, picks the majority tee, and fills in each one's score and Skins winnings.
+    Private Shared Sub FillGrid(ByVal pp As frmPostingPage, ByVal sScores As String())
         OnModal(Of frmGetMajorityTee)(Sub(t)           ' no member's tee is at the Lake Course
                                           t.cmbTees.SelectedItem = "Red"
                                           t.Button1.PerformClick()
                                       End Sub)
-        pp.ToolStripButton3.PerformClick()
+        AddParticipants(pp, Names.Select(Function(n) n.Split(","c)(0)).ToArray())
         For Each r As DataGridViewRow In pp.DataGridView1.Rows
             Dim v As String() = sScores(Array.IndexOf(Names, r.Cells("LastName").Value & "," & r.Cells("FirstName").Value)).Split("/"c)
             r.Cells("Score").Value = v(0) : r.Cells(7).Value = v(1)
@@ -75,12 +80,12 @@ Public Class JobsPosting
     <Fact>
     Public Sub Job19_PostingStoresScoresAndUpdatesThePages()
         Dim dDay As Date = Today.AddDays(-1)
-        Dim pools As New List(Of String), tees As String = "", dPot As Double, sTab As String = ""
+        Dim pools As New List(Of String), tees As String = "", dPot As Double, sTab As String = "", sNext As String = ""
         Ui(Sub()
                Dim f As frmMain = Main()
                Dim pp As frmPostingPage = PostingPage(f, dDay)
                dPot = myEventData.Pot
-               FillGrid(pp, {"85/10", "90/5", "95/0"})
+               FillGrid(pp, {"85/10", "90/5", "95/0", "88/0"})     ' four members added with "+" in one go
                tees = String.Join(",", pp.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Tee").Value))
                TypePoolSize(pp, 0, "20")       ' Skins: 20 in the pool, 15 won, 5 to the pot
                For Each r As DataGridViewRow In pp.DataGridView2.Rows
@@ -90,14 +95,19 @@ Public Class JobsPosting
                pp.ToolStripButton4.PerformClick()
                sTab = f.TabControl1.SelectedTab.Name
                dPot = myEventData.Pot - dPot
+               f.TabControl1.SelectTab("PostResults")
+               AddParticipants(pp, {"Player", "Snead"})     ' the next round: only these two, none of the posted four
+               sNext = String.Join(",", pp.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("LastName").Value))
+               pp.ToolStripButton6.PerformClick()
            End Sub)
-        Assert.Equal("Red,Red,Red", tees)    ' the majority tee picked
+        Assert.Equal("Red,Red,Red,Red", tees)    ' the majority tee picked
         Assert.Equal({"Skins;20;15;5", "CTP;0;0;0", "Totals;$20.00;$15.00;$5.00"}, pools.ToArray())
         Assert.True(dPot = 5, String.Join(" / ", Messages))
         Assert.Equal("NextEvent", sTab)
         Dim sDay As String = dDay.ToString("yyyy-MM-dd")
-        Assert.Equal({"Palmer|85|23|10", "Player|90|18|5", "Snead|95|13|0"},
+        Assert.Equal({"Hogan|88|20|0", "Palmer|85|23|10", "Player|90|18|5", "Snead|95|13|0"},
                      Rows("SELECT p.LastName, r.Score, r.Points, r.P1 FROM RoundData r JOIN PersonalData p ON p.MemberNumber = r.MemberNumber JOIN Courses c ON c.ID = r.CourseID WHERE c.CourseName = 'Lake Course' AND r.RoundDate = '" & sDay & "' ORDER BY p.LastName").ToArray())
+        Assert.Equal("Player,Snead", sNext)
         Assert.Equal(Today.AddDays(6), CDate(Rows("SELECT NextEventDate FROM EventData")(0)))
         Assert.Contains("Snead", ReadPageHTMLToString("/Datafiles/Handicaps.html"))
     End Sub
@@ -161,7 +171,7 @@ Public Class JobsPosting
         Ui(Sub()
                Dim f As frmMain = Main()
                Dim pp As frmPostingPage = PostingPage(f, Today.AddDays(-2))
-               FillGrid(pp, {"81/4", "82/0", "83/0"})
+               FillGrid(pp, {"81/4", "82/0", "83/0", "84/0"})
                TypePoolSize(pp, 0, "12")
                saved = GridText(pp.DataGridView1)
                AnswerMB("Yes")                 ' leaving the page: save the posting data
