@@ -1258,8 +1258,8 @@ Public Class frmPostingPage
     Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
         sAddedCourse = cmbCourses.Text
         frmAddTeeToCourse.ShowDialog()
-        If sAddedCourse <> "" Then
-            cmbCourses.Text = sAddedCourse
+        If sAddedCourse <> "" And sAddedCourse <> cmbCourses.Text Then
+            UpdateCourses(cmbCourses, sAddedCourse)     ' the list gets a new course, and the course is selected
         End If
     End Sub
 

@@ -61,10 +61,11 @@ Public Class JobsCoursesAndEvents
                        f.btnOK.PerformClick()
                    End Sub)
                MyProject.Forms.frmPostingPage.ToolStripButton1.PerformClick()
-               sShown = MyProject.Forms.frmPostingPage.cmbCourses.Text
+               Dim c As CourseInfo = MyProject.Forms.frmPostingPage.cmbCourses.SelectedItem     ' picked from the list
+               sShown = c.Name & "|" & c.ID
            End Sub)
-        Assert.Equal("Job10 Course", sShown)
         Dim sID As String = Col("SELECT ID FROM Courses WHERE CourseName = 'Job10 Course'").Single()
+        Assert.Equal("Job10 Course|" & sID, sShown)
         Assert.Equal({"Yellow|117|68.4"}, Rows("SELECT Tee, CourseRating, SlopeRating FROM TeesToCourses WHERE CourseID = " & sID).Cast(Of String))
     End Sub
 
