@@ -342,6 +342,9 @@ Public Class frmMatchPlay
             cmbP2T1.SelectedItem = ""
             cmbP1T2.SelectedItem = ""
             cmbP2T2.SelectedItem = ""
+            ' A singles match keeps its "N/A" partners, which the hidden boxes' reset above blanks.
+            If Not cmbP2T1.Visible Then sP2T1String = "N/A"
+            If Not cmbP2T2.Visible Then sP2T2String = "N/A"
             cmbMatchResult.SelectedItem = ""
             cmbScore.SelectedItem = ""
             lblMatchResult.Text = "Result"
