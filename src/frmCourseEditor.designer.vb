@@ -26,8 +26,8 @@ Partial Class FrmCourseEditor
         Dim DataGridViewCellStyle23 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
         Dim DataGridViewCellStyle24 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FrmCourseEditor))
-        Me.DataGridView1 = New System.Windows.Forms.DataGridView
-        Me.DataGridView2 = New System.Windows.Forms.DataGridView
+        Me.DataGridView1 = New GarraRo.DeleteKeyDataGridView
+        Me.DataGridView2 = New GarraRo.DeleteKeyDataGridView
         Me.btnClose = New System.Windows.Forms.Button
         Me.Label2 = New System.Windows.Forms.Label
         Me.Label1 = New System.Windows.Forms.Label
@@ -209,8 +209,8 @@ Partial Class FrmCourseEditor
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView2 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView1 As GarraRo.DeleteKeyDataGridView
+    Friend WithEvents DataGridView2 As GarraRo.DeleteKeyDataGridView
     Friend WithEvents btnClose As System.Windows.Forms.Button
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label

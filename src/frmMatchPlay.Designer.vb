@@ -52,7 +52,7 @@ Partial Class frmMatchPlay
         Me.Label9 = New System.Windows.Forms.Label()
         Me.btnPost = New System.Windows.Forms.Button()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
-        Me.DataGridView1 = New System.Windows.Forms.DataGridView()
+        Me.DataGridView1 = New GarraRo.DeleteKeyDataGridView()
         Me.Label8 = New System.Windows.Forms.Label()
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
         Me.ListBox1 = New System.Windows.Forms.ListBox()
@@ -503,7 +503,7 @@ Partial Class frmMatchPlay
     Friend WithEvents lblEventResult As System.Windows.Forms.Label
     Friend WithEvents btnPost As System.Windows.Forms.Button
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView1 As GarraRo.DeleteKeyDataGridView
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
     Friend WithEvents lblScore As System.Windows.Forms.Label

@@ -443,6 +443,7 @@ Public Class frmMatchPlay
             Else
                 SendQueryToAspPage("/DeleteMatchPlayRecord.asp?", "id=" & CInt(DataGridView1.CurrentRow.Cells(0).Value))
             End If
+            bDataChanged = True
         End If
     End Sub
 

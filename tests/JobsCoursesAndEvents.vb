@@ -11,7 +11,7 @@ Public Class JobsCoursesAndEvents
 
     <Fact>
     Public Sub Job9_CourseEditorRenamesTheCourseRatesATeeAndDeletesTeeAndCourse()
-        Dim after As New List(Of String)
+        Dim after As New List(Of String), grids As New List(Of String)
         Ui(Sub()
                Main()
                UpdateCourseData("0,Job9 Course")
@@ -27,23 +27,29 @@ Public Class JobsCoursesAndEvents
                        TypeInto(t, t.Rows(0).Cells("SlopeRating"), "71.3")
                        after.Add(String.Join(";", Col("SELECT CONCAT_WS('|', Tee, CourseRating, SlopeRating) FROM TeesToCourses WHERE CourseID = " & sID)))
                        after.Add(String.Join(";", Col("SELECT CourseName FROM Courses")))
-                       t.CurrentCell = t.Rows(1).Cells("Tee")
+                       t.CurrentCell = t.Rows(0).Cells("Tee")
                        AnswerMB("Yes")
-                       f.DeletedTheSelectedTeeToolStripMenuItem.PerformClick()
+                       f.DeletedTheSelectedTeeToolStripMenuItem.PerformClick()     ' Red, from the menu
                        after.Add(String.Join(";", Col("SELECT Tee FROM TeesToCourses WHERE CourseID = " & sID)))
+                       grids.Add(String.Join(";", t.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Tee").Value)))
+                       g.ClearSelection()
+                       g.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("CourseName").Value = "Job9 Renamed").Selected = True
                        AnswerMB("Yes")
-                       f.DeleteTheSelectedCourseToolStripMenuItem.PerformClick()
+                       PressKey(g, Keys.Delete)                                       ' the course, with the Delete key
                        after.Add(String.Join(";", Col("SELECT Tee FROM TeesToCourses WHERE CourseID = " & sID)))
                        after.Add(String.Join(";", Col("SELECT CourseName FROM Courses")))
+                       grids.Add(String.Join(";", g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("CourseName").Value)))
                        f.btnClose.PerformClick()
                    End Sub)
                Main().EditCoursesToolStripMenuItem.PerformClick()
            End Sub)
         Assert.Equal("Red|120|71.3;Gold|121|70.2", after(0))
         Assert.Contains("Job9 Renamed", after(1))
-        Assert.Equal("Red", after(2))
+        Assert.Equal("Gold", after(2))
+        Assert.Equal("Gold", grids(0))             ' the grid shows the tee that is left
         Assert.Equal("NoData", after(3))          ' the site's answer to an empty query
         Assert.DoesNotContain("Job9", after(4))
+        Assert.Equal(after(4), grids(1))
     End Sub
 
     <Fact>

@@ -222,7 +222,7 @@ Public Class JobsPosting
     Public Sub Job21_CorrectingAndDeletingScoresRecomputesTheHandicap()
         Dim sDel As String = "Delete From RoundData Where MemberNumber In (Select MemberNumber From PersonalData Where LastName = 'Player')"
         Dim sIndex As String = "SELECT SlopeIndex FROM PersonalData WHERE LastName = 'Player'"
-        Dim after As String = ""
+        Dim after As String = "", gridIDs As String = "", iKept As Integer
         Ui(Sub()
                Dim f As frmMain = Main()
                AddMembers(f)
@@ -243,13 +243,19 @@ Public Class JobsPosting
                g.EditingControl.Text = "70"
                g.EndEdit()
                after = Rows(sIndex)(0)
-               g.ClearSelection()
-               g.Rows(1).Selected = True                       ' and delete the second
+               g.CurrentCell = g.Rows(1).Cells("Score")
+               g.Rows(1).Selected = True                       ' and delete the second: No first, then Yes
+               AnswerMB("No")
+               PressKey(g, Keys.Delete)
+               iKept = g.Rows.Count
                AnswerMB("Yes")
-               GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New KeyEventArgs(Keys.Delete)})
+               PressKey(g, Keys.Delete)
+               gridIDs = String.Join(",", g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("ID").Value).OrderBy(Function(x) CInt(x)))
            End Sub)
         Dim scores As ArrayList = Rows("SELECT Score FROM RoundData WHERE MemberNumber In (Select MemberNumber From PersonalData Where LastName = 'Player') ORDER BY Score")
+        Assert.Equal(5, iKept)
         Assert.Equal({"70", "90", "90", "90"}, scores.ToArray())
+        Assert.Equal(String.Join(",", Col("SELECT ID FROM RoundData WHERE MemberNumber In (Select MemberNumber From PersonalData Where LastName = 'Player') ORDER BY ID")), gridIDs)     ' the grid lost that row only
         ' Five 90s from 69.8/118 give differentials of 19.3; with one 70 (0.2) the index falls well below.
         Assert.InRange(CDbl(after), 0.1, 15.0)
         Assert.Contains(Messages, Function(m) m.Contains("Delete this Score"))
@@ -257,51 +263,54 @@ Public Class JobsPosting
 
     <Fact>
     Public Sub Job22_MatchPlayResultsArePostedEditedDeletedAndReported()
-        Dim reports As New List(Of String)
+        Dim reports As New List(Of String), gridIDs As String = ""
         Ui(Sub()
                Dim f As frmMain = Main()
                AddMembers(f)
                SendSQL("demoleague", "DELETE FROM TournamentData")
                f.TabControl1.SelectTab("MatchPlay")
                Dim mp As frmMatchPlay = MyProject.Forms.frmMatchPlay
-               Dim m = Function(sLast As String) mp.cmbP1T1.Items.OfType(Of MemberNumName).First(Function(x) x.LastName = sLast)
+               Dim m = Function(c As ComboBox, sLast As String) c.Items.OfType(Of MemberNumName).First(Function(x) x.LastName = sLast)
                mp.cmbEvent.Text = "Club Match"
                mp.DateTimePicker1.Value = Today
                mp.cmbFormat.SelectedItem = "Individual Match Play"
-               mp.cmbP1T1.SelectedItem = m("Palmer")
-               mp.cmbP1T2.SelectedItem = mp.cmbP1T2.Items.OfType(Of MemberNumName).First(Function(x) x.LastName = "Player")
-               mp.cmbScore.SelectedItem = "3&2"
-               mp.cmbMatchResult.SelectedItem = "Won"
                mp.cmbEventResult.SelectedItem = "Won"
-               mp.btnPost.PerformClick()     ' an individual match: Palmer beat Player 3&2
-               AnswerMB("Yes")                 ' leaving: update the match play reports
-               f.TabControl1.SelectTab("DataEditor")
-               reports.Add(ReadPageHTMLToString("/Datafiles/MatchPlayShortReport.html"))
-               f.TabControl1.SelectTab("MatchPlay")
+               For Each match In {"Palmer,Player,3&2", "Snead,Hogan,2&1"}     ' two individual matches in a row
+                   mp.cmbP1T1.SelectedItem = m(mp.cmbP1T1, match.Split(","c)(0))
+                   mp.cmbP1T2.SelectedItem = m(mp.cmbP1T2, match.Split(","c)(1))
+                   mp.cmbScore.SelectedItem = match.Split(","c)(2)
+                   mp.cmbMatchResult.SelectedItem = "Won"
+                   mp.btnPost.PerformClick()
+               Next
                Dim g As DataGridView = mp.DataGridView1
                g.CurrentCell = g.Rows(0).Cells("Score")         ' Palmer's record: 3&2 -> 4&3
                g.BeginEdit(True)
                g.EditingControl.Text = "4&3"
                g.EndEdit()
+               AnswerMB("Yes")                 ' leaving: update the match play reports
+               f.TabControl1.SelectTab("DataEditor")
+               reports.Add(ReadPageHTMLToString("/Datafiles/MatchPlayLongReport.html"))
+               f.TabControl1.SelectTab("MatchPlay")
                g.ClearSelection()
-               g.CurrentCell = g.Rows(1).Cells("Score")
-               g.Rows(1).Selected = True                        ' Player's record is deleted
+               g.Rows(1).Selected = True                        ' Player's record, as a click on its row header selects it
                AnswerMB("Yes")
-               ' Mono's grid removes a row on Delete without raising UserDeletingRow, so it is raised as .NET's does.
-               Dim e As New DataGridViewRowCancelEventArgs(g.Rows(1))
-               GetType(DataGridView).GetMethod("OnUserDeletingRow", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {e})
-               If Not e.Cancel Then g.Rows.RemoveAt(1)
+               PressKey(g, Keys.Delete)
+               gridIDs = String.Join(",", g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("ID").Value))
                AnswerMB("Yes")
                f.TabControl1.SelectTab("DataEditor")
                reports.Add(ReadPageHTMLToString("/Datafiles/MatchPlayLongReport.html"))
+               reports.Add(ReadPageHTMLToString("/Datafiles/MatchPlayShortReport.html"))
            End Sub)
         Assert.Equal(2, Messages.Where(Function(x) x.StartsWith("Do you want to update the Match Play Reports")).Count())
         Assert.Contains("Are you sure you want to Delete this Record?", Messages)
-        Assert.Contains("Palmer, Arnold", reports(0))     ' the short report after the post alone
-        Assert.Contains("1-0-0", reports(0))
-        Assert.Equal({"1|Club Match|4&3|Won"}, Rows("SELECT Member, Event, Score, RoundResult FROM TournamentData").ToArray())
-        Assert.Contains(">4&3<", reports(1))
-        Assert.DoesNotContain(">3&2<", reports(1))
+        Assert.Equal({"Palmer|4&3|Won", "Snead|2&1|Won", "Hogan|2&1|Lost"}, Rows("SELECT p.LastName, t.Score, t.RoundResult FROM TournamentData t JOIN PersonalData p ON p.MemberNumber = t.Member ORDER BY t.ID").ToArray())
+        Assert.Equal(String.Join(",", Col("SELECT ID FROM TournamentData ORDER BY ID")), gridIDs)
+        Assert.Contains(">4&3<", reports(0))
+        Assert.Contains("Player, Gary", reports(0))
+        Assert.DoesNotContain(">3&2<", reports(1))             ' the deleted record leaves both reports
+        Assert.DoesNotContain("Player, Gary", reports(1))
+        Assert.DoesNotContain("Player, Gary", reports(2))
+        Assert.Contains("Hogan, Ben", reports(2))
     End Sub
 
 End Class

@@ -104,6 +104,14 @@ Public Module Support
         End While
     End Sub
 
+    ''' <summary>Presses a key on a control as the user does: the control has the focus, and the key's message
+    ''' goes the way the message loop hands it on, to the form's key handling and then to the control.</summary>
+    Public Sub PressKey(ByVal c As Control, ByVal k As Keys)
+        Dim m As Message = Message.Create(c.Handle, &H100, New IntPtr(k), IntPtr.Zero)     ' WM_KEYDOWN
+        c.Focus()
+        If Not c.PreProcessMessage(m) Then c.WindowTarget.OnMessage(m)
+    End Sub
+
     ''' <summary>
     ''' The main window on the Demo League, started once: the league's ini is written as frmSetup writes
     ''' it after a quick setup, then frmMain loads the league and builds its tabs. Call on the UI thread.

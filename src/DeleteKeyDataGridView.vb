@@ -1,0 +1,54 @@
+''' <summary>
+''' The grids whose rows the user deletes (match play records, the Course Editor's courses and tees, the
+''' Data Editor's scores), deleting as .NET's DataGridView does. Mono's grid removes the selected rows on
+''' Delete by itself, whatever a KeyDown handler did and without raising UserDeletingRow, and its
+''' Rows.Remove leaves a bound row in the data source, so that the grid then shows the source's rows by
+''' position. Here each selected row becomes the current row, which the forms' UserDeletingRow handlers
+''' delete (the Data Editor's cancels, its KeyDown deletes), and leaves the grid unless they cancel.
+''' </summary>
+Public Class DeleteKeyDataGridView
+    Inherits DataGridView
+
+    ' Under Mono a grid that had the focus before a message box does not get it back from a click.
+    Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+        If Not Focused Then Focus()
+        MyBase.OnMouseDown(e)
+    End Sub
+
+    Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
+        If e.KeyCode <> Keys.Delete Then Return MyBase.ProcessDataGridViewKey(e)
+        If Not AllowUserToDeleteRows Then Return False
+        For Each r As DataGridViewRow In SelectedRows.Cast(Of DataGridViewRow).Where(Function(x) Not x.IsNewRow).ToList()
+            If CurrentRow IsNot r Then CurrentCell = r.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+            Dim d As New DataGridViewRowCancelEventArgs(r)
+            OnUserDeletingRow(d)
+            If Not d.Cancel Then
+                Rows.Remove(r)
+                OnUserDeletedRow(New DataGridViewRowEventArgs(r))
+            End If
+        Next
+        Return True
+    End Function
+
+    Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
+        Return New RowCollection(Me)
+    End Function
+
+    ''' <summary>Rows whose Remove takes a bound row out of its data source, which removes it from the grid.</summary>
+    Private Class RowCollection
+        Inherits DataGridViewRowCollection
+
+        Public Sub New(ByVal grid As DataGridView)
+            MyBase.New(grid)
+        End Sub
+
+        Public Overrides Sub Remove(ByVal dataGridViewRow As DataGridViewRow)
+            If DataGridView.DataSource Is Nothing Then
+                MyBase.Remove(dataGridViewRow)
+            Else
+                CType(DataGridView.BindingContext(DataGridView.DataSource, DataGridView.DataMember), CurrencyManager).RemoveAt(dataGridViewRow.Index)
+            End If
+        End Sub
+    End Class
+
+End Class
