@@ -161,8 +161,7 @@ Public Class frmDataEditor
                     Case "Clearance", "SlopeIndex", "GHINHandicap", "PersonalHandicap", "USGA"
                         DataGridView1.Columns(x).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter '31Aug
                 End Select
-                Dim w As Integer = DataGridView1.Columns(x).GetPreferredWidth(DataGridViewAutoSizeColumnMode.AllCells, False)
-                DataGridView1.Columns(x).Width = w
+                DataGridView1.AutoResizeColumn(x, DataGridViewAutoSizeColumnMode.AllCells)
             Next
             ' LeagueType 1 labels the column "Slope Index" and LeagueType 2 labels it "Quota". Any
             ' other type keeps the field name.
@@ -290,7 +289,7 @@ Public Class frmDataEditor
                 End Select
 
                 DataGridView2.Columns(x).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-                DataGridView2.Columns(x).Width = DataGridView2.Columns(x).GetPreferredWidth(DataGridViewAutoSizeColumnMode.AllCells, False)
+                DataGridView2.AutoResizeColumn(x, DataGridViewAutoSizeColumnMode.AllCells)
             Next
 
             '31Aug

@@ -106,17 +106,28 @@ Public Class JobsLeaguesAndMembers
         g.EndEdit()
     End Sub
 
+    ' The names of a grid's visible text columns that are narrower than a cell's text (the text cut off).
+    Private Shared Function Narrow(ByVal g As DataGridView) As String
+        Return String.Join(",", g.Columns.OfType(Of DataGridViewTextBoxColumn).Where(Function(c) c.Visible AndAlso g.Rows.Cast(Of DataGridViewRow).Any(
+            Function(r) c.Width < TextRenderer.MeasureText(Convert.ToString(r.Cells(c.Index).FormattedValue), r.Cells(c.Index).InheritedStyle.Font, Drawing.Size.Empty, TextFormatFlags.NoPadding).Width)).Select(Function(c) c.Name))
+    End Function
+
     <Fact>
     Public Sub Job4_DataEditorEditsAndDeactivatesMembers()
         Dim shown As New List(Of String)
         Ui(Sub()
-               StoreMember(401, "Editor", "Ed", "")
+               StoreMember(401, "Abbot", "Ed", "")      ' first by name, so the tab shows his scores when it is entered
+               SendSQL(sCurrentLeague, "INSERT INTO RoundData (MemberNumber, RoundDate, Score, SlopeRating, CourseRating, CourseID) VALUES (401, '2026-05-01', 88, 71.6, 125, 1)")
                Main().TabControl1.SelectTab("DataEditor")
                Dim f As frmDataEditor = MyProject.Forms.frmDataEditor
                AnswerMB("OK")     ' "Caution: All edits on this dialog are done in real time"
                f.ToolStripRefresh.PerformClick()
-               EditCell(f.DataGridView1, "Editor", "City", "Springfield")
-               EditCell(f.DataGridView1, "Editor", "Status", False)
+               bDataEditorNeedsRefreshed = True          ' as Add Member leaves it: entering the tab fills its grids again
+               Main().TabControl1.SelectTab("NextEvent")
+               Main().TabControl1.SelectTab("DataEditor")
+               shown.Add(Narrow(f.DataGridView1) & ";" & Narrow(f.DataGridView2) & ";" & f.DataGridView2.RowCount)   ' the first member's scores beside him
+               EditCell(f.DataGridView1, "Abbot", "City", "Springfield")
+               EditCell(f.DataGridView1, "Abbot", "Status", False)
                f.CheckBox1.Checked = True       ' Display Inactive Members
                shown.Add(String.Join(",", f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("LastName").Value)))
                f.CheckBox1.Checked = False
@@ -124,8 +135,9 @@ Public Class JobsLeaguesAndMembers
                Main().TabControl1.SelectTab("NextEvent")
            End Sub)
         Assert.Equal({"Springfield|False"}, Rows("SELECT City, Status FROM PersonalData WHERE MemberNumber = 401").Cast(Of String).ToArray())
-        Assert.Contains("Editor", shown(0))
-        Assert.DoesNotContain("Editor", shown(1))
+        Assert.Equal(";;1", shown(0))        ' every text column shows its cells' text in both grids
+        Assert.Contains("Abbot", shown(1))
+        Assert.DoesNotContain("Abbot", shown(2))
     End Sub
 
     <Fact>
