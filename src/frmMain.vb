@@ -263,7 +263,11 @@ Public Class frmMain
     End Sub
 
     Private Sub SaveRosterAsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveRosterAsToolStripMenuItem.Click
-        frmSaveRosterAs.sRoster = myEventData.RosterStatus
+        ' The league's roster as PrintRosterToFile writes it is the text the dialog saves.
+        Dim sFile As String = IO.Path.GetTempFileName()
+        PrintRosterToFile(sFile)
+        frmSaveRosterAs.sRoster = IO.File.ReadAllText(sFile)
+        IO.File.Delete(sFile)
         frmSaveRosterAs.ShowDialog()
     End Sub
 

@@ -213,8 +213,8 @@ Public Class JobsLeaguesAndMembers
         Dim sFile As String = Path.Combine(Application.StartupPath, "Demo League", "SavedRosters", "Week 1.txt")
         If File.Exists(sFile) Then File.Delete(sFile)
         Ui(Sub()
-               Main()
-               myEventData.RosterStatus = "401|Editor|Ed|Yes~601|Mailer|Mary|Yes"    ' the sign-up a tee sheet leaves
+               StoreMember(701, "Roster", "Rita", "rita@example.com")
+               myEventData.RosterStatus = ""        ' no tee sheet sent yet
                OnModal(Of frmSaveRosterAs)(Sub(f)
                                                AnswerMB("OK")       ' The Name Cannot be Blank
                                                f.Button1.PerformClick()
@@ -224,7 +224,9 @@ Public Class JobsLeaguesAndMembers
                Main().SaveRosterAsToolStripMenuItem.PerformClick()
            End Sub)
         Assert.Contains("The Name Cannot be Blank", Messages)
-        Assert.Equal("401|Editor|Ed|Yes~601|Mailer|Mary|Yes", File.ReadAllText(sFile).TrimEnd())
+        Dim sText As String = File.ReadAllText(sFile)
+        Assert.Contains("Roster as of " & Today.ToShortDateString, sText)
+        Assert.Contains("        Roster, Rita", sText)          ' the league's roster, a member a line
         File.Delete(sFile)
     End Sub
 
