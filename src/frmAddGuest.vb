@@ -197,7 +197,7 @@ Public Class frmAddGuest
 
 
         If myEventData.UseFutureEvents Then
-            LoadArrayFromPage("/GetGuestsByEventID.asp?eventid=" & myFutureEvent.ID.ToString, myGuestList, False)
+            LoadArrayFromPage("/GetGuestsByEventID.asp?eventid=" & PickedEventID(), myGuestList, False)
         Else
             LoadArrayFromPage("/GetGuests.asp?rounddate=" & Convert.ToDateTime(myFutureEvent.EventDate).ToString("yyyy-MM-dd"), myGuestList, False)
         End If
@@ -206,7 +206,7 @@ Public Class frmAddGuest
         For d As Integer = 0 To myGuestList.Count - 1
             strings = Split(myGuestList(d), "|")
             If myEventData.UseFutureEvents Then
-                If Trim(strings(8)) = myFutureEvent.ID.ToString Then
+                If Trim(strings(8)) = PickedEventID() Then
                     aItem = New ToolStripMenuItem(strings(2) & "_ " & strings(1), Nothing, AddressOf TSGuest_Click)
                     tsGuestList.DropDownItems.Add(aItem)
                     iCount = iCount + 1
@@ -227,6 +227,13 @@ Public Class frmAddGuest
         txtDate.Enabled = False
 
     End Sub
+
+    ''' <summary>
+    ''' The ID of the scheduled event picked in ComboBox2, whose text ends in "-ID".
+    ''' </summary>
+    Private Function PickedEventID() As String
+        Return Trim(Mid(ComboBox2.Text, InStrRev(ComboBox2.Text, "-") + 1))
+    End Function
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         Dim eventid As Integer
@@ -250,7 +257,9 @@ Public Class frmAddGuest
                 Dim objRequest As WebRequest = WebRequest.Create(sWebsitePath & strUrl)
                 objRequest.Method = "POST"
 
-                If myFutureEvent.ID <> -1 Then
+                If myEventData.UseFutureEvents Then
+                    eventid = CInt(PickedEventID())
+                ElseIf myFutureEvent.ID <> -1 Then
                     eventid = CInt(myFutureEvent.ID)
                 Else
                     eventid = 0

@@ -230,6 +230,17 @@ Public Class JobsLeaguesAndMembers
         File.Delete(sFile)
     End Sub
 
+    ' Types in a guest of that host on the White tee and clicks Add; the site's answer is OK'd.
+    Private Shared Sub AddGuest(ByVal f As frmAddGuest, ByVal sHost As String, ByVal sLast As String, ByVal sFirst As String, ByVal sHdcp As String)
+        f.ComboBox1.SelectedItem = f.ComboBox1.Items.Cast(Of MemberNumName).First(Function(m) m.LastName = sHost)
+        f.txtLast.Text = sLast
+        f.txtFirst.Text = sFirst
+        f.cboTee.SelectedItem = "White"
+        f.txtHdcp.Text = sHdcp
+        AnswerMB("OK")
+        f.btnAdd.PerformClick()
+    End Sub
+
     <Fact>
     Public Sub Job8_AddEditAndRemoveAGuestForTheNextEvent()
         Dim stored As New List(Of String)
@@ -239,13 +250,7 @@ Public Class JobsLeaguesAndMembers
                OnModal(Of frmAddGuest)(Sub(f)
                                            AnswerMB("OK")          ' Date, First Name, ... ar Required.
                                            f.btnAdd.PerformClick()
-                                           f.ComboBox1.SelectedItem = f.ComboBox1.Items.Cast(Of MemberNumName).First(Function(m) m.LastName = "Host")
-                                           f.txtLast.Text = "Guest"
-                                           f.txtFirst.Text = "Gus"
-                                           f.cboTee.SelectedItem = "White"
-                                           f.txtHdcp.Text = "18"
-                                           AnswerMB("OK")          ' the site's answer
-                                           f.btnAdd.PerformClick()
+                                           AddGuest(f, "Host", "Guest", "Gus", "18")
                                            stored.Add(String.Join(";", Rows(sGuestSql).Cast(Of String)))
                                            Dim pick As Action = Sub() f.tsGuestList.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text.StartsWith("Guest_")).PerformClick()
                                            pick()
@@ -265,6 +270,32 @@ Public Class JobsLeaguesAndMembers
         Assert.Equal("Gus|801|" & sDate & "|18|White|0", stored(0))
         Assert.Equal("Gus|801|" & sDate & "|15.5|White|0", stored(1))
         Assert.Equal({"NoData"}, Rows(sGuestSql).Cast(Of String).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Job8_AGuestForAChosenScheduledEventGoesToThatEventAndItsList()
+        Dim listed As New List(Of String)
+        Ui(Sub()
+               StoreMember(802, "Sponsor", "Sue", "")
+               SendSQL(sCurrentLeague, "INSERT INTO FutureEvents (EventDate, EventCourse) VALUES ('2030-01-08', 1), ('2030-01-15', 1)")
+               ScheduledEvents(True, False)
+               OnModal(Of frmAddGuest)(Sub(f)
+                                           Dim pick As Action(Of Date) = Sub(d) f.ComboBox2.SelectedIndex = f.ComboBox2.FindString(d.ToLongDateString)   ' "Select a Future Event"
+                                           pick(#1/15/2030#)
+                                           AddGuest(f, "Sponsor", "Sand", "Sam", "9")
+                                           For Each d As Date In {#1/15/2030#, #1/8/2030#}
+                                               pick(d)
+                                               listed.Add(String.Join(",", f.tsGuestList.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text)))
+                                           Next
+                                           f.btnCancel.PerformClick()
+                                       End Sub)
+               Main().AddGuestsToolStripMenuItem.PerformClick()
+               ScheduledEvents(False, False)
+           End Sub)
+        Dim sID As String = Col("SELECT ID FROM FutureEvents WHERE EventDate = '2030-01-15'").Single()
+        Assert.Equal({"2030-01-15|" & sID}, Rows("SELECT RoundDate, EventID FROM Guests WHERE LastName = 'Sand'").Cast(Of String).ToArray())
+        Assert.Equal({"Sand_ Sam", ""}, listed)
+        SendSQL(sCurrentLeague, "DELETE FROM Guests WHERE LastName = 'Sand'")
     End Sub
 
 End Class
