@@ -111,17 +111,28 @@ Public Class JobsLeaguesAndMembers
         g.EndEdit()
     End Sub
 
+    ' The names of a grid's visible text columns that are narrower than a cell's text (the text cut off).
+    Private Shared Function Narrow(ByVal g As DataGridView) As String
+        Return String.Join(",", g.Columns.OfType(Of DataGridViewTextBoxColumn).Where(Function(c) c.Visible AndAlso g.Rows.Cast(Of DataGridViewRow).Any(
+            Function(r) c.Width < TextRenderer.MeasureText(Convert.ToString(r.Cells(c.Index).FormattedValue), r.Cells(c.Index).InheritedStyle.Font, Drawing.Size.Empty, TextFormatFlags.NoPadding).Width)).Select(Function(c) c.Name))
+    End Function
+
     <Fact>
     Public Sub Job4_DataEditorEditsAndDeactivatesMembers()
         Dim shown As New List(Of String)
         Ui(Sub()
-               StoreMember(401, "Editor", "Ed", "")
+               StoreMember(401, "Abbot", "Ed", "")      ' first by name, so the tab shows his scores when it is entered
+               SendSQL(sCurrentLeague, "INSERT INTO RoundData (MemberNumber, RoundDate, Score, SlopeRating, CourseRating, CourseID) VALUES (401, '2026-05-01', 88, 71.6, 125, 1)")
                Main().TabControl1.SelectTab("DataEditor")
                Dim f As frmDataEditor = MyProject.Forms.frmDataEditor
                AnswerMB("OK")     ' "Caution: All edits on this dialog are done in real time"
                f.ToolStripRefresh.PerformClick()
-               EditCell(f.DataGridView1, "Editor", "City", "Springfield")
-               EditCell(f.DataGridView1, "Editor", "Status", False)
+               bDataEditorNeedsRefreshed = True          ' as Add Member leaves it: entering the tab fills its grids again
+               Main().TabControl1.SelectTab("NextEvent")
+               Main().TabControl1.SelectTab("DataEditor")
+               shown.Add(Narrow(f.DataGridView1) & ";" & Narrow(f.DataGridView2) & ";" & f.DataGridView2.RowCount)   ' the first member's scores beside him
+               EditCell(f.DataGridView1, "Abbot", "City", "Springfield")
+               EditCell(f.DataGridView1, "Abbot", "Status", False)
                f.CheckBox1.Checked = True       ' Display Inactive Members
                shown.Add(String.Join(",", f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("LastName").Value)))
                f.CheckBox1.Checked = False
@@ -129,8 +140,9 @@ Public Class JobsLeaguesAndMembers
                Main().TabControl1.SelectTab("NextEvent")
            End Sub)
         Assert.Equal({"Springfield|False"}, Rows("SELECT City, Status FROM PersonalData WHERE MemberNumber = 401").Cast(Of String).ToArray())
-        Assert.Contains("Editor", shown(0))
-        Assert.DoesNotContain("Editor", shown(1))
+        Assert.Equal(";;1", shown(0))        ' every text column shows its cells' text in both grids
+        Assert.Contains("Abbot", shown(1))
+        Assert.DoesNotContain("Abbot", shown(2))
     End Sub
 
     <Fact>
@@ -206,8 +218,8 @@ Public Class JobsLeaguesAndMembers
         Dim sFile As String = Path.Combine(Application.StartupPath, "Demo League", "SavedRosters", "Week 1.txt")
         If File.Exists(sFile) Then File.Delete(sFile)
         Ui(Sub()
-               Main()
-               myEventData.RosterStatus = "401|Editor|Ed|Yes~601|Mailer|Mary|Yes"    ' the sign-up a tee sheet leaves
+               StoreMember(701, "Roster", "Rita", "rita@example.com")
+               myEventData.RosterStatus = ""        ' no tee sheet sent yet
                OnModal(Of frmSaveRosterAs)(Sub(f)
                                                AnswerMB("OK")       ' The Name Cannot be Blank
                                                f.Button1.PerformClick()
@@ -217,8 +229,21 @@ Public Class JobsLeaguesAndMembers
                Main().SaveRosterAsToolStripMenuItem.PerformClick()
            End Sub)
         Assert.Contains("The Name Cannot be Blank", Messages)
-        Assert.Equal("401|Editor|Ed|Yes~601|Mailer|Mary|Yes", File.ReadAllText(sFile).TrimEnd())
+        Dim sText As String = File.ReadAllText(sFile)
+        Assert.Contains("Roster as of " & Today.ToShortDateString, sText)
+        Assert.Contains("        Roster, Rita", sText)          ' the league's roster, a member a line
         File.Delete(sFile)
+    End Sub
+
+    ' Types in a guest of that host on the White tee and clicks Add; the site's answer is OK'd.
+    Private Shared Sub AddGuest(ByVal f As frmAddGuest, ByVal sHost As String, ByVal sLast As String, ByVal sFirst As String, ByVal sHdcp As String)
+        f.ComboBox1.SelectedItem = f.ComboBox1.Items.Cast(Of MemberNumName).First(Function(m) m.LastName = sHost)
+        f.txtLast.Text = sLast
+        f.txtFirst.Text = sFirst
+        f.cboTee.SelectedItem = "White"
+        f.txtHdcp.Text = sHdcp
+        AnswerMB("OK")
+        f.btnAdd.PerformClick()
     End Sub
 
     <Fact>
@@ -230,13 +255,7 @@ Public Class JobsLeaguesAndMembers
                OnModal(Of frmAddGuest)(Sub(f)
                                            AnswerMB("OK")          ' Date, First Name, ... ar Required.
                                            f.btnAdd.PerformClick()
-                                           f.ComboBox1.SelectedItem = f.ComboBox1.Items.Cast(Of MemberNumName).First(Function(m) m.LastName = "Host")
-                                           f.txtLast.Text = "Guest"
-                                           f.txtFirst.Text = "Gus"
-                                           f.cboTee.SelectedItem = "White"
-                                           f.txtHdcp.Text = "18"
-                                           AnswerMB("OK")          ' the site's answer
-                                           f.btnAdd.PerformClick()
+                                           AddGuest(f, "Host", "Guest", "Gus", "18")
                                            stored.Add(String.Join(";", Rows(sGuestSql).Cast(Of String)))
                                            Dim pick As Action = Sub() f.tsGuestList.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text.StartsWith("Guest_")).PerformClick()
                                            pick()
@@ -256,6 +275,32 @@ Public Class JobsLeaguesAndMembers
         Assert.Equal("Gus|801|" & sDate & "|18|White|0", stored(0))
         Assert.Equal("Gus|801|" & sDate & "|15.5|White|0", stored(1))
         Assert.Equal({"NoData"}, Rows(sGuestSql).Cast(Of String).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Job8_AGuestForAChosenScheduledEventGoesToThatEventAndItsList()
+        Dim listed As New List(Of String)
+        Ui(Sub()
+               StoreMember(802, "Sponsor", "Sue", "")
+               SendSQL(sCurrentLeague, "INSERT INTO FutureEvents (EventDate, EventCourse) VALUES ('2030-01-08', 1), ('2030-01-15', 1)")
+               ScheduledEvents(True, False)
+               OnModal(Of frmAddGuest)(Sub(f)
+                                           Dim pick As Action(Of Date) = Sub(d) f.ComboBox2.SelectedIndex = f.ComboBox2.FindString(d.ToLongDateString)   ' "Select a Future Event"
+                                           pick(#1/15/2030#)
+                                           AddGuest(f, "Sponsor", "Sand", "Sam", "9")
+                                           For Each d As Date In {#1/15/2030#, #1/8/2030#}
+                                               pick(d)
+                                               listed.Add(String.Join(",", f.tsGuestList.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text)))
+                                           Next
+                                           f.btnCancel.PerformClick()
+                                       End Sub)
+               Main().AddGuestsToolStripMenuItem.PerformClick()
+               ScheduledEvents(False, False)
+           End Sub)
+        Dim sID As String = Col("SELECT ID FROM FutureEvents WHERE EventDate = '2030-01-15'").Single()
+        Assert.Equal({"2030-01-15|" & sID}, Rows("SELECT RoundDate, EventID FROM Guests WHERE LastName = 'Sand'").Cast(Of String).ToArray())
+        Assert.Equal({"Sand_ Sam", ""}, listed)
+        SendSQL(sCurrentLeague, "DELETE FROM Guests WHERE LastName = 'Sand'")
     End Sub
 
 End Class
