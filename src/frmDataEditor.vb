@@ -140,11 +140,11 @@ Public Class frmDataEditor
                 ' would only raise DataError, and the cell would not show it.
                 If s(22) = "LG" Then s(22) = "L" 'shirt size
                 If s(22) = "X" Then s(22) = "XL" 'shirt size
-                ' The field is converted to Boolean and then back to "True"/"False" text for the
-                ' checkbox column. A value that VB cannot convert to Boolean throws here.
+                ' The field is converted to Boolean for the checkbox column, which ticks a Boolean only.
+                ' A value that VB cannot convert to Boolean throws here.
                 b = s(18)
                 s(18) = CStr(b)
-                DataGridView1.Rows.Add(s)
+                DataGridView1.Rows(DataGridView1.Rows.Add(s)).Cells(18).Value = b
             Next
             bGridLoaded = True
 
@@ -484,6 +484,8 @@ Public Class frmDataEditor
         e.Cancel = True
     End Sub
     Private Sub DataGridView1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView1.MouseLeave
+        ' Under Mono the editing control shown under the pointer raises MouseLeave too: the pointer has not left.
+        If DataGridView1.ClientRectangle.Contains(DataGridView1.PointToClient(Cursor.Position)) Then Exit Sub
         ' Committing the pending edit raises CellEndEdit, which saves the change when the value
         ' differs.
         DataGridView1.EndEdit()

@@ -415,8 +415,7 @@ Public Class frmMatchPlay
             Next
             ' Widths are set from the content once all rows are loaded.
             For N = 0 To DataGridView1.ColumnCount - 1
-                iWidth = DataGridView1.Columns(N).GetPreferredWidth(DataGridViewAutoSizeColumnMode.AllCells, False)
-                DataGridView1.Columns(N).Width = iWidth
+                DataGridView1.AutoResizeColumn(N, DataGridViewAutoSizeColumnMode.AllCells)   ' GetPreferredWidth gives 5 px under Mono
             Next
         End If
     End Sub

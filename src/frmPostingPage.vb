@@ -2024,6 +2024,8 @@ Public Class frmPostingPage
     End Sub
 
     Private Sub DataGridView1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView1.MouseLeave
+        ' Under Mono the editing control shown under the pointer raises MouseLeave too: the pointer has not left.
+        If DataGridView1.ClientRectangle.Contains(DataGridView1.PointToClient(Cursor.Position)) Then Exit Sub
         DataGridView1.EndEdit()
         BtnUpdate.PerformClick()
         ArrangeControls()
@@ -2033,6 +2035,8 @@ Public Class frmPostingPage
     End Sub
 
     Private Sub DataGridView2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView2.MouseLeave
+        ' Under Mono the editing control shown under the pointer raises MouseLeave too: the pointer has not left.
+        If DataGridView2.ClientRectangle.Contains(DataGridView2.PointToClient(Cursor.Position)) Then Exit Sub
         DataGridView2.EndEdit()
         BtnUpdate.PerformClick()
     End Sub

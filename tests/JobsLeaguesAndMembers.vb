@@ -102,21 +102,6 @@ Public Class JobsLeaguesAndMembers
                 iNumber & ", '" & sLast & "', '" & sFirst & "', 'White', '" & sEmail & "', '" & sPlaying & "')")
     End Sub
 
-    ' Types a value into a member's cell of the data editor's grid and leaves the cell.
-    Private Shared Sub EditCell(ByVal g As DataGridView, ByVal sLast As String, ByVal sColumn As String, ByVal value As Object)
-        Dim row As DataGridViewRow = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("LastName").Value) = sLast)
-        g.CurrentCell = row.Cells(sColumn)
-        g.BeginEdit(True)
-        If g.EditingControl IsNot Nothing Then g.EditingControl.Text = CStr(value) Else g.CurrentCell.Value = value
-        g.EndEdit()
-    End Sub
-
-    ' The names of a grid's visible text columns that are narrower than a cell's text (the text cut off).
-    Private Shared Function Narrow(ByVal g As DataGridView) As String
-        Return String.Join(",", g.Columns.OfType(Of DataGridViewTextBoxColumn).Where(Function(c) c.Visible AndAlso g.Rows.Cast(Of DataGridViewRow).Any(
-            Function(r) c.Width < TextRenderer.MeasureText(Convert.ToString(r.Cells(c.Index).FormattedValue), r.Cells(c.Index).InheritedStyle.Font, Drawing.Size.Empty, TextFormatFlags.NoPadding).Width)).Select(Function(c) c.Name))
-    End Function
-
     <Fact>
     Public Sub Job4_DataEditorEditsAndDeactivatesMembers()
         Dim shown As New List(Of String)
@@ -131,18 +116,23 @@ Public Class JobsLeaguesAndMembers
                Main().TabControl1.SelectTab("NextEvent")
                Main().TabControl1.SelectTab("DataEditor")
                shown.Add(Narrow(f.DataGridView1) & ";" & Narrow(f.DataGridView2) & ";" & f.DataGridView2.RowCount)   ' the first member's scores beside him
-               EditCell(f.DataGridView1, "Abbot", "City", "Springfield")
-               EditCell(f.DataGridView1, "Abbot", "Status", False)
-               f.CheckBox1.Checked = True       ' Display Inactive Members
+               Dim g As DataGridView = f.DataGridView1
+               Dim abbot As DataGridViewRow = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("LastName").Value) = "Abbot")
+               shown.Add(CStr(abbot.Cells("Status").FormattedValue))       ' his Active box ticked
+               ClickCell(g, abbot.Cells("City"), "Springfield")
+               g.FirstDisplayedScrollingColumnIndex = g.Columns("Status").Index
+               ClickCell(g, abbot.Cells("Status"))                    ' one click on the Active box deactivates him
+               ClickAt(f.CheckBox1, New Drawing.Point(5, 5))       ' Display Inactive Members
                shown.Add(String.Join(",", f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("LastName").Value)))
-               f.CheckBox1.Checked = False
+               ClickAt(f.CheckBox1, New Drawing.Point(5, 5))
                shown.Add(String.Join(",", f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("LastName").Value)))
                Main().TabControl1.SelectTab("NextEvent")
            End Sub)
         Assert.Equal({"Springfield|False"}, Rows("SELECT City, Status FROM PersonalData WHERE MemberNumber = 401").Cast(Of String).ToArray())
         Assert.Equal(";;1", shown(0))        ' every text column shows its cells' text in both grids
-        Assert.Contains("Abbot", shown(1))
-        Assert.DoesNotContain("Abbot", shown(2))
+        Assert.Equal("True", shown(1))
+        Assert.Contains("Abbot", shown(2))
+        Assert.DoesNotContain("Abbot", shown(3))
     End Sub
 
     <Fact>

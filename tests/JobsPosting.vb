@@ -32,10 +32,7 @@ Public Class JobsPosting
 
     ' Types a pool's size into its red box in the accounting grid, as the user does.
     Private Shared Sub TypePoolSize(ByVal pp As frmPostingPage, ByVal iPool As Integer, ByVal sSize As String)
-        pp.DataGridView2.CurrentCell = pp.DataGridView2.Rows(iPool).Cells("PoolSize")
-        pp.DataGridView2.BeginEdit(True)
-        pp.DataGridView2.EditingControl.Text = sSize
-        pp.DataGridView2.EndEdit()
+        ClickCell(pp.DataGridView2, pp.DataGridView2.Rows(iPool).Cells("PoolSize"), sSize)
     End Sub
 
     ' The Post Results page with the pools Skins and CTP, on the Lake Course, for the date.
@@ -263,7 +260,7 @@ Public Class JobsPosting
 
     <Fact>
     Public Sub Job22_MatchPlayResultsArePostedEditedDeletedAndReported()
-        Dim reports As New List(Of String), gridIDs As String = ""
+        Dim reports As New List(Of String), gridIDs As String = "", sNarrow As String = Nothing
         Ui(Sub()
                Dim f As frmMain = Main()
                AddMembers(f)
@@ -283,6 +280,7 @@ Public Class JobsPosting
                    mp.btnPost.PerformClick()
                Next
                Dim g As DataGridView = mp.DataGridView1
+               sNarrow = Narrow(g)                              ' the posted matches can be read
                g.CurrentCell = g.Rows(0).Cells("Score")         ' Palmer's record: 3&2 -> 4&3
                g.BeginEdit(True)
                g.EditingControl.Text = "4&3"
@@ -301,6 +299,7 @@ Public Class JobsPosting
                reports.Add(ReadPageHTMLToString("/Datafiles/MatchPlayLongReport.html"))
                reports.Add(ReadPageHTMLToString("/Datafiles/MatchPlayShortReport.html"))
            End Sub)
+        Assert.Equal("", sNarrow)
         Assert.Equal(2, Messages.Where(Function(x) x.StartsWith("Do you want to update the Match Play Reports")).Count())
         Assert.Contains("Are you sure you want to Delete this Record?", Messages)
         Assert.Equal({"Palmer|4&3|Won", "Snead|2&1|Won", "Hogan|2&1|Lost"}, Rows("SELECT p.LastName, t.Score, t.RoundResult FROM TournamentData t JOIN PersonalData p ON p.MemberNumber = t.Member ORDER BY t.ID").ToArray())

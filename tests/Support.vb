@@ -112,6 +112,42 @@ Public Module Support
         If Not c.PreProcessMessage(m) Then c.WindowTarget.OnMessage(m)
     End Sub
 
+    ''' <summary>Clicks a control at the point, as the user does: the real pointer is put there (so Mono raises
+    ''' what it raises for the user, such as MouseLeave when a grid cell's editor opens under the pointer), and the
+    ''' button messages go to the control under it.</summary>
+    Public Sub ClickAt(ByVal c As Control, ByVal p As Drawing.Point)
+        Cursor.Position = c.PointToScreen(p)
+        Pump(100)
+        For Each iMsg As Integer In {&H201, &H202}        ' WM_LBUTTONDOWN, WM_LBUTTONUP
+            c.WindowTarget.OnMessage(Message.Create(c.Handle, iMsg, New IntPtr(If(iMsg = &H201, 1, 0)), New IntPtr(p.Y << 16 Or p.X)))
+            Pump(100)
+        Next
+    End Sub
+
+    ''' <summary>Clicks the middle of a grid cell, types the text and presses Enter (each key goes where the keyboard
+    ''' sends it: to the cell's editor once it is open), then moves the pointer off the grid, as the user does.</summary>
+    Public Sub ClickCell(ByVal g As DataGridView, ByVal c As DataGridViewCell, Optional ByVal sText As String = Nothing)
+        Dim r As Drawing.Rectangle = g.GetCellDisplayRectangle(c.ColumnIndex, c.RowIndex, False)
+        ClickAt(g, New Drawing.Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
+        If sText IsNot Nothing Then
+            For Each ch As Char In sText
+                Dim t As Control = If(CType(g.EditingControl, Control), g)
+                Dim m As Message = Message.Create(t.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero)    ' WM_CHAR
+                If Not t.PreProcessMessage(m) Then t.WindowTarget.OnMessage(m)
+                Pump(100)
+            Next
+            PressKey(If(CType(g.EditingControl, Control), g), Keys.Enter)
+        End If
+        Cursor.Position = g.PointToScreen(New Drawing.Point(r.X, -3))
+        Pump(300)
+    End Sub
+
+    ''' <summary>The names of a grid's visible text columns that are narrower than a cell's text (the text cut off).</summary>
+    Public Function Narrow(ByVal g As DataGridView) As String
+        Return String.Join(",", g.Columns.OfType(Of DataGridViewTextBoxColumn).Where(Function(c) c.Visible AndAlso g.Rows.Cast(Of DataGridViewRow).Any(
+            Function(r) c.Width < TextRenderer.MeasureText(Convert.ToString(r.Cells(c.Index).FormattedValue), r.Cells(c.Index).InheritedStyle.Font, Drawing.Size.Empty, TextFormatFlags.NoPadding).Width)).Select(Function(c) c.Name))
+    End Function
+
     ''' <summary>
     ''' The main window on the Demo League, started once: the league's ini is written as frmSetup writes
     ''' it after a quick setup, then frmMain loads the league and builds its tabs. Call on the UI thread.
