@@ -154,13 +154,7 @@ Public Class JobsTeeSheets
                v.ToolStripButton11.PerformClick()
                Pump(300)
                sShown = v.WebBrowser1.DocumentText
-               OnModal(Of frmSelectGame)(Sub(g)
-                                             g.RadioButton4.Checked = True
-                                             g.cmbGames.Text = "Four Man Best Ball - 90% Handicaps"
-                                             g.Button1.PerformClick()
-                                         End Sub)
-               v.btnChangeGame.PerformClick()
-               Pump(500)
+               ChangeGame(v.btnChangeGame)
                sTeeTimes = ReadPageHTMLToString("/Datafiles/TeeTimes.html")
                sCardPage = ReadPageHTMLToString("/Datafiles/ScoreCards.html")
            End Sub)
@@ -252,6 +246,17 @@ Public Class JobsTeeSheets
         Next
     End Sub
 
+    ' Changes the sent sheet's game to Four Man Best Ball - 90% with the page's Change the Game button.
+    Private Shared Sub ChangeGame(ByVal btn As ToolStripButton)
+        OnModal(Of frmSelectGame)(Sub(g)
+                                      g.RadioButton4.Checked = True
+                                      g.cmbGames.Text = "Four Man Best Ball - 90% Handicaps"
+                                      g.Button1.PerformClick()
+                                  End Sub)
+        btn.PerformClick()
+        Pump(500)
+    End Sub
+
     <Fact>
     Public Sub Job18_VersaTabChangesTheGameOnTheSentSheetAndItsCards()
         Dim sTeeTimes As String = "", sCards As String = ""
@@ -259,13 +264,7 @@ Public Class JobsTeeSheets
                ' One event for the eight, on the one flight that a new league has.
                SendVersaTabSheet({"'', " & String.Join(", ", sLast.Select(Function(s) "'" & s & "'"))},
                                  Sub(vt, events)
-                                     OnModal(Of frmSelectGame)(Sub(g)
-                                                                   g.RadioButton4.Checked = True
-                                                                   g.cmbGames.Text = "Four Man Best Ball - 90% Handicaps"
-                                                                   g.Button1.PerformClick()
-                                                               End Sub)
-                                     vt.btnChangeGame.PerformClick()
-                                     Pump(500)
+                                     ChangeGame(vt.btnChangeGame)
                                      sTeeTimes = ReadPageHTMLToString("/Datafiles/TeeTimes.html")
                                      sCards = ReadPageHTMLToString("/Datafiles/ScoreCards.html")
                                  End Sub)
