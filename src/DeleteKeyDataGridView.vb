@@ -9,10 +9,16 @@
 Public Class DeleteKeyDataGridView
     Inherits DataGridView
 
-    ' Under Mono a grid that had the focus before a message box does not get it back from a click.
+    ' Under Mono a grid that had the focus before a message box does not get it back from a click, and a click
+    ' on a row's header selects the row but leaves the current row where it was.
     Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
         If Not Focused Then Focus()
         MyBase.OnMouseDown(e)
+        Dim h As HitTestInfo = HitTest(e.X, e.Y)
+        If h.Type = DataGridViewHitTestType.RowHeader AndAlso h.RowIndex <> CurrentCellAddress.Y Then
+            CurrentCell = Rows(h.RowIndex).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+            Rows(h.RowIndex).Selected = True
+        End If
     End Sub
 
     Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
@@ -47,6 +53,9 @@ Public Class DeleteKeyDataGridView
                 MyBase.Remove(dataGridViewRow)
             Else
                 CType(DataGridView.BindingContext(DataGridView.DataSource, DataGridView.DataMember), CurrencyManager).RemoveAt(dataGridViewRow.Index)
+                ' Mono raises CurrentCellChanged while the grid's rows and the source are out of step, so the
+                ' handlers hear of the row that is now current once more.
+                CType(DataGridView, DeleteKeyDataGridView).OnCurrentCellChanged(EventArgs.Empty)
             End If
         End Sub
     End Class

@@ -53,7 +53,7 @@ Public Class FrmCourseEditor
     ''' </summary>
     Private Sub DataGridView1_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles DataGridView1.DataError
         MB("Incorrect Data Type", False, 0)
-        SendKeys.Send("{ESC}")
+        BeginInvoke(New Action(Sub() DataGridView1.CancelEdit()))
     End Sub
 
     Private Sub DataGridView1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView1.SelectionChanged
@@ -132,7 +132,7 @@ Public Class FrmCourseEditor
 
     Private Sub DataGridView2_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles DataGridView2.DataError
         MB("Incorrect Data Type", False, 0)
-        SendKeys.Send("{ESC}")
+        BeginInvoke(New Action(Sub() DataGridView2.CancelEdit()))
     End Sub
 
     Private Sub DataGridView2_UserDeletingRow(ByVal sender As System.Object, ByVal e As DataGridViewRowCancelEventArgs) Handles DataGridView2.UserDeletingRow

@@ -862,6 +862,9 @@ Public Class frmPostingPage
                         ' DropDown style lets the user type an amount that is not in the 0 to 500
                         ' list.
                         cbo.DropDownStyle = ComboBoxStyle.DropDown
+                        ' Under Mono the text is no longer selected after the style changes, so typing
+                        ' would go in front of the amount shown instead of replacing it.
+                        cbo.SelectAll()
 
                         ' Setting NotifyCurrentCellDirty to 'true' 
                         ' causes the OnEditingControlShowing() event  

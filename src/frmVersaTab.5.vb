@@ -296,7 +296,9 @@ Partial Public Class frmVersaTab
             WebBrowser1.Document.BackColor = Color.FromArgb(192, 255, 192)
         End If
     End Sub
-    Private Sub SplitContainer2_SplitterMoved(ByVal sender As Object, ByVal e As System.Windows.Forms.SplitterEventArgs) Handles SplitContainer2.SplitterMoved
+    ' Under Mono the panel reads 0 high until the split container shows, after the form's Enter has sized
+    ' this grid, and showing raises no SplitterMoved.
+    Private Sub SplitContainer2_SplitterMoved(ByVal sender As Object, ByVal e As System.EventArgs) Handles SplitContainer2.SplitterMoved, SplitContainer2.VisibleChanged
         DataGridView4.Height = SplitContainer2.Panel2.Height - 60
     End Sub
     Private Sub SplitContainer1_SplitterMoved(ByVal sender As Object, ByVal e As System.Windows.Forms.SplitterEventArgs) Handles SplitContainer1.SplitterMoved

@@ -37,7 +37,7 @@ Public Class JobsCoursesAndEvents
                        AnswerMB("Yes")
                        PressKey(g, Keys.Delete)                                       ' the course, with the Delete key
                        after.Add(String.Join(";", Col("SELECT Tee FROM TeesToCourses WHERE CourseID = " & sID)))
-                       after.Add(String.Join(";", Col("SELECT CourseName FROM Courses")))
+                       after.Add(String.Join(";", Col("SELECT CourseName FROM Courses ORDER BY CourseName, ID")))
                        grids.Add(String.Join(";", g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("CourseName").Value)))
                        f.btnClose.PerformClick()
                    End Sub)
@@ -50,6 +50,56 @@ Public Class JobsCoursesAndEvents
         Assert.Equal("NoData", after(3))          ' the site's answer to an empty query
         Assert.DoesNotContain("Job9", after(4))
         Assert.Equal(after(4), grids(1))
+    End Sub
+
+    ' Clicks the row's header, as the user does to pick a row.
+    Private Shared Sub ClickRowHeader(ByVal g As DataGridView, ByVal r As DataGridViewRow)
+        Dim b As Drawing.Rectangle = g.GetRowDisplayRectangle(r.Index, False)
+        ClickAt(g, New Drawing.Point(g.RowHeadersWidth \ 2, b.Y + b.Height \ 2))
+    End Sub
+
+    <Fact>
+    Public Sub Job9_CoursesPickedByRowHeaderAreDeletedWithOnlyTheirTeesAndABadRatingIsUndone()
+        Dim ids As New List(Of String), panes As New List(Of String), asked As String = "", shown As String = ""
+        Ui(Sub()
+               Main()
+               For Each c As String In {"Alder Glen", "Beech Glen", "Cedar Glen"}
+                   UpdateCourseData("0," & c)
+                   ids.Add(Col("SELECT MAX(ID) FROM Courses")(0))
+                   UpdateTeeData("0,120,70.1,Red," & ids.Last)
+               Next
+               AnswerMB("OK")           ' the caution on opening
+               OnModal(Of FrmCourseEditor)(
+                   Sub(f)
+                       Dim g As DataGridView = f.DataGridView1, t As DataGridView = f.DataGridView2
+                       Dim row As Func(Of String, DataGridViewRow) = Function(s) g.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("CourseName").Value = s)
+                       ClickRowHeader(g, row("Beech Glen"))
+                       AnswerMB("No")
+                       f.DeleteTheSelectedCourseToolStripMenuItem.PerformClick()
+                       asked = Messages.Last
+                       For Each c As String In {"Alder Glen", "Beech Glen"}     ' one after the other, with the Delete key
+                           ClickRowHeader(g, row(c))
+                           AnswerMB("Yes")
+                           PressKey(g, Keys.Delete)
+                           Pump(300)
+                           panes.Add(g.CurrentRow.Cells("ID").Value & ":" & String.Join(";", t.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("CourseID").Value)))
+                       Next
+                       AnswerMB("OK")
+                       ClickCell(t, t.Rows(0).Cells("SlopeRating"), "abc")       ' the Course Rating column
+                       ClickCell(t, t.Rows(0).Cells("Tee"))
+                       shown = t.Rows(0).Cells("SlopeRating").FormattedValue & If(t.IsCurrentCellInEditMode, " in edit", "")
+                       f.btnClose.PerformClick()
+                   End Sub)
+               Main().EditCoursesToolStripMenuItem.PerformClick()
+           End Sub)
+        Assert.Equal("Are you sure you want to Delete the Beech Glen Course and Tees?", asked)
+        For Each p As String In panes           ' the tees pane shows the current course's tees
+            Assert.Equal(p.Split(":"c)(0), p.Split(":"c)(1))
+        Next
+        Assert.Equal({"NoData", "NoData", "Red"}, ids.Select(Function(i) String.Join(";", Col("SELECT Tee FROM TeesToCourses WHERE CourseID = " & i))))
+        Assert.Equal(1, Messages.Where(Function(m) m = "Incorrect Data Type").Count())
+        Assert.Equal("70.1", shown)
+        Assert.Equal("70.1", Col("SELECT SlopeRating FROM TeesToCourses WHERE CourseID = " & ids(2))(0))
     End Sub
 
     <Fact>

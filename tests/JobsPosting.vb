@@ -61,7 +61,7 @@ Public Class JobsPosting
         pp.ToolStripButton3.PerformClick()
     End Sub
 
-    ' Adds every member with the "+" button, picks the majority tee, and fills in each one's score and Skins winnings.
+    ' Adds every member with the "+" button, picks the majority tee, and fills in each one's score and types the Skins winnings.
     Private Shared Sub FillGrid(ByVal pp As frmPostingPage, ByVal sScores As String())
         OnModal(Of frmGetMajorityTee)(Sub(t)           ' no member's tee is at the Lake Course
                                           t.cmbTees.SelectedItem = "Red"
@@ -70,7 +70,8 @@ Public Class JobsPosting
         AddParticipants(pp, Names.Select(Function(n) n.Split(","c)(0)).ToArray())
         For Each r As DataGridViewRow In pp.DataGridView1.Rows
             Dim v As String() = sScores(Array.IndexOf(Names, r.Cells("LastName").Value & "," & r.Cells("FirstName").Value)).Split("/"c)
-            r.Cells("Score").Value = v(0) : r.Cells(7).Value = v(1)
+            r.Cells("Score").Value = v(0)
+            If v(1) <> "0" Then ClickCell(pp.DataGridView1, r.Cells(7), v(1))     ' typed into the cell that shows 0
         Next
     End Sub
 
@@ -133,7 +134,8 @@ Public Class JobsPosting
                    Pump(300)
                    Dim sc As New Dictionary(Of String, String()) From {{"Palmer", {"85", "10"}}, {"Player", {"90", "5"}}, {"Snead", {"95", "0"}}}
                    For Each r As DataGridViewRow In vt.DataGridView4.Rows
-                       r.Cells("Score").Value = sc(CStr(r.Cells("LastName").Value))(0) : r.Cells(7).Value = sc(CStr(r.Cells("LastName").Value))(1)
+                       r.Cells("Score").Value = sc(CStr(r.Cells("LastName").Value))(0)
+                       If sc(CStr(r.Cells("LastName").Value))(1) <> "0" Then ClickCell(vt.DataGridView4, r.Cells(7), sc(CStr(r.Cells("LastName").Value))(1))
                    Next
                    Dim g As DataGridView = vt.DataGridView5              ' Skins: 20 in the pool, 15 won, 5 to the pot
                    g.CurrentCell = g.Rows(0).Cells("PoolSize")

@@ -57,7 +57,14 @@ Public Module Support
         ' the dialogs that this answer opens.
         handlers.Add(Function(f As Form)
                          If Not TypeOf f Is T Then Return False
-                         uiHost.BeginInvoke(New Action(Sub() act(CType(f, T))))
+                         seen(f) = Date.MaxValue     ' not closed as unanswered while the answer runs
+                         uiHost.BeginInvoke(New Action(Sub()
+                                                           Try
+                                                               act(CType(f, T))
+                                                           Finally
+                                                               If seen.ContainsKey(f) Then seen(f) = Now
+                                                           End Try
+                                                       End Sub))
                          Return True
                      End Function)
     End Sub
