@@ -16,16 +16,21 @@ Public Class DeleteKeyDataGridView
         MyBase.OnMouseDown(e)
         Dim h As HitTestInfo = HitTest(e.X, e.Y)
         If h.Type = DataGridViewHitTestType.RowHeader AndAlso h.RowIndex <> CurrentCellAddress.Y Then
-            CurrentCell = Rows(h.RowIndex).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+            MakeCurrent(Rows(h.RowIndex))
             Rows(h.RowIndex).Selected = True
         End If
+    End Sub
+
+    ' The row becomes current at its first visible cell, as when the user picks it.
+    Private Sub MakeCurrent(ByVal r As DataGridViewRow)
+        CurrentCell = r.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
     End Sub
 
     Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
         If e.KeyCode <> Keys.Delete Then Return MyBase.ProcessDataGridViewKey(e)
         If Not AllowUserToDeleteRows Then Return False
         For Each r As DataGridViewRow In SelectedRows.Cast(Of DataGridViewRow).Where(Function(x) Not x.IsNewRow).ToList()
-            If CurrentRow IsNot r Then CurrentCell = r.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+            If CurrentRow IsNot r Then MakeCurrent(r)
             Dim d As New DataGridViewRowCancelEventArgs(r)
             OnUserDeletingRow(d)
             If Not d.Cancel Then
