@@ -5,20 +5,30 @@
 ''' Rows.Remove leaves a bound row in the data source, so that the grid then shows the source's rows by
 ''' position. Here each selected row becomes the current row, which the forms' UserDeletingRow handlers
 ''' delete (the Data Editor's cancels, its KeyDown deletes), and leaves the grid unless they cancel.
+''' The grids whose rows the user picks by their headers (events, participants, pairings, members) are
+''' of this class too, for the header clicks below.
 ''' </summary>
 Public Class DeleteKeyDataGridView
     Inherits DataGridView
 
     ' Under Mono a grid that had the focus before a message box does not get it back from a click, and a click
-    ' on a row's header selects the row but leaves the current row where it was.
+    ' on a row's header selects the row but leaves the current row where it was (after a delete its
+    ' CurrentCellAddress still names the old index, so the rows are compared).
     Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
         If Not Focused Then Focus()
         MyBase.OnMouseDown(e)
         Dim h As HitTestInfo = HitTest(e.X, e.Y)
-        If h.Type = DataGridViewHitTestType.RowHeader AndAlso h.RowIndex <> CurrentCellAddress.Y Then
+        If h.Type = DataGridViewHitTestType.RowHeader AndAlso CurrentRow IsNot Rows(h.RowIndex) Then
             MakeCurrent(Rows(h.RowIndex))
             Rows(h.RowIndex).Selected = True
         End If
+    End Sub
+
+    ' Mono raises no RowHeaderMouseDoubleClick for a double-click on a row's header.
+    Protected Overrides Sub OnMouseDoubleClick(ByVal e As MouseEventArgs)
+        MyBase.OnMouseDoubleClick(e)
+        Dim h As HitTestInfo = HitTest(e.X, e.Y)
+        If h.Type = DataGridViewHitTestType.RowHeader Then OnRowHeaderMouseDoubleClick(New DataGridViewCellMouseEventArgs(-1, h.RowIndex, e.X, e.Y, e))
     End Sub
 
     ' The row becomes current at its first visible cell, as when the user picks it.

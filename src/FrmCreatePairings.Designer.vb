@@ -24,8 +24,8 @@ Partial Class FrmCreatePairings
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FrmCreatePairings))
-        Me.DataGridView1 = New System.Windows.Forms.DataGridView
-        Me.DataGridView2 = New System.Windows.Forms.DataGridView
+        Me.DataGridView1 = New GarraRo.DeleteKeyDataGridView
+        Me.DataGridView2 = New GarraRo.DeleteKeyDataGridView
         Me.btnAdd = New System.Windows.Forms.Button
         Me.btnRemove = New System.Windows.Forms.Button
         Me.RadioButton1 = New System.Windows.Forms.RadioButton
@@ -64,7 +64,7 @@ Partial Class FrmCreatePairings
         Me.btnSend = New System.Windows.Forms.Button
         Me.cboFlights = New System.Windows.Forms.ComboBox
         Me.Label9 = New System.Windows.Forms.Label
-        Me.DataGridView3 = New System.Windows.Forms.DataGridView
+        Me.DataGridView3 = New GarraRo.DeleteKeyDataGridView
         Me.Panel1 = New System.Windows.Forms.Panel
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DataGridView2, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -535,8 +535,8 @@ Partial Class FrmCreatePairings
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView2 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView1 As GarraRo.DeleteKeyDataGridView
+    Friend WithEvents DataGridView2 As GarraRo.DeleteKeyDataGridView
     Friend WithEvents btnAdd As System.Windows.Forms.Button
     Friend WithEvents btnRemove As System.Windows.Forms.Button
     Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
@@ -575,6 +575,6 @@ Partial Class FrmCreatePairings
     Friend WithEvents btnSend As System.Windows.Forms.Button
     Friend WithEvents cboFlights As System.Windows.Forms.ComboBox
     Friend WithEvents Label9 As System.Windows.Forms.Label
-    Friend WithEvents DataGridView3 As DataGridView
+    Friend WithEvents DataGridView3 As GarraRo.DeleteKeyDataGridView
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
 End Class

@@ -31,7 +31,7 @@ Partial Class frmDataEditor
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmDataEditor))
         Me.Label1 = New System.Windows.Forms.Label()
         Me.DataGridView2 = New GarraRo.DeleteKeyDataGridView()
-        Me.DataGridView1 = New System.Windows.Forms.DataGridView()
+        Me.DataGridView1 = New GarraRo.DeleteKeyDataGridView()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.SplitContainer2 = New System.Windows.Forms.SplitContainer()
@@ -363,7 +363,7 @@ Partial Class frmDataEditor
     End Sub
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents DataGridView2 As GarraRo.DeleteKeyDataGridView
-    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView1 As GarraRo.DeleteKeyDataGridView
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
     Friend WithEvents BtnUpdate As System.Windows.Forms.Button

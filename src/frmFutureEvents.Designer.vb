@@ -24,7 +24,7 @@ Partial Class frmFutureEvents
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmFutureEvents))
-        Me.DataGridView1 = New System.Windows.Forms.DataGridView
+        Me.DataGridView1 = New GarraRo.DeleteKeyDataGridView
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.DeleteEventToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.DataGridView2 = New System.Windows.Forms.DataGridView
@@ -382,7 +382,7 @@ Partial Class frmFutureEvents
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView1 As GarraRo.DeleteKeyDataGridView
     Friend WithEvents DataGridView2 As System.Windows.Forms.DataGridView
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label

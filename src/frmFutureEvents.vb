@@ -221,7 +221,7 @@ Public Class frmFutureEvents
 
         Application.DoEvents()
 
-        If iIndex = -1 Then
+        If iIndex = -1 Or iIndex > DataGridView1.RowCount - 1 Then
             If Not DataGridView1.CurrentRow Is Nothing And DataGridView1.RowCount > 0 Then
                 DataGridView1.CurrentCell = DataGridView1.Rows(0).Cells("EventCourse")
                 SelectRowInGrid(DataGridView1, 0)

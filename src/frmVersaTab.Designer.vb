@@ -22,7 +22,7 @@ Partial Class frmVersaTab
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.Button2 = New System.Windows.Forms.Button()
         Me.DataGridView2 = New System.Windows.Forms.DataGridView()
-        Me.DataGridView1 = New System.Windows.Forms.DataGridView()
+        Me.DataGridView1 = New GarraRo.DeleteKeyDataGridView()
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.DeleteEventToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Label2 = New System.Windows.Forms.Label()
@@ -1008,7 +1008,7 @@ Partial Class frmVersaTab
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents Button2 As System.Windows.Forms.Button
     Friend WithEvents DataGridView2 As System.Windows.Forms.DataGridView
-    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView1 As GarraRo.DeleteKeyDataGridView
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents cboFlights As System.Windows.Forms.ComboBox
     Friend WithEvents btnDelete As System.Windows.Forms.Button

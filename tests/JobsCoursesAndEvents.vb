@@ -52,12 +52,6 @@ Public Class JobsCoursesAndEvents
         Assert.Equal(after(4), grids(1))
     End Sub
 
-    ' Clicks the row's header, as the user does to pick a row.
-    Private Shared Sub ClickRowHeader(ByVal g As DataGridView, ByVal r As DataGridViewRow)
-        Dim b As Drawing.Rectangle = g.GetRowDisplayRectangle(r.Index, False)
-        ClickAt(g, New Drawing.Point(g.RowHeadersWidth \ 2, b.Y + b.Height \ 2))
-    End Sub
-
     <Fact>
     Public Sub Job9_CoursesPickedByRowHeaderAreDeletedWithOnlyTheirTeesAndABadRatingIsUndone()
         Dim ids As New List(Of String), panes As New List(Of String), asked As String = "", shown As String = ""
@@ -77,13 +71,14 @@ Public Class JobsCoursesAndEvents
                        AnswerMB("No")
                        f.DeleteTheSelectedCourseToolStripMenuItem.PerformClick()
                        asked = Messages.Last
-                       For Each c As String In {"Alder Glen", "Beech Glen"}     ' one after the other, with the Delete key
-                           ClickRowHeader(g, row(c))
+                       For i As Integer = 0 To 1     ' Alder Glen with the Delete key, then at once the row below the one left current (Cedar Glen) from the menu
+                           ClickRowHeader(g, If(i = 0, row("Alder Glen"), g.Rows(g.CurrentRow.Index + 1)))
                            AnswerMB("Yes")
-                           PressKey(g, Keys.Delete)
+                           If i = 0 Then PressKey(g, Keys.Delete) Else f.DeleteTheSelectedCourseToolStripMenuItem.PerformClick()
                            Pump(300)
                            panes.Add(g.CurrentRow.Cells("ID").Value & ":" & String.Join(";", t.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("CourseID").Value)))
                        Next
+                       ClickRowHeader(g, row("Beech Glen"))
                        AnswerMB("OK")
                        ClickCell(t, t.Rows(0).Cells("SlopeRating"), "abc")       ' the Course Rating column
                        ClickCell(t, t.Rows(0).Cells("Tee"))
@@ -94,12 +89,12 @@ Public Class JobsCoursesAndEvents
            End Sub)
         Assert.Equal("Are you sure you want to Delete the Beech Glen Course and Tees?", asked)
         For Each p As String In panes           ' the tees pane shows the current course's tees
-            Assert.Equal(p.Split(":"c)(0), p.Split(":"c)(1))
+            Assert.All(p.Split(":"c)(1).Split(";"c), Sub(x) Assert.Equal(p.Split(":"c)(0), x))
         Next
-        Assert.Equal({"NoData", "NoData", "Red"}, ids.Select(Function(i) String.Join(";", Col("SELECT Tee FROM TeesToCourses WHERE CourseID = " & i))))
+        Assert.Equal({"NoData", "Red", "NoData"}, ids.Select(Function(i) String.Join(";", Col("SELECT Tee FROM TeesToCourses WHERE CourseID = " & i))))
         Assert.Equal(1, Messages.Where(Function(m) m = "Incorrect Data Type").Count())
         Assert.Equal("70.1", shown)
-        Assert.Equal("70.1", Col("SELECT SlopeRating FROM TeesToCourses WHERE CourseID = " & ids(2))(0))
+        Assert.Equal("70.1", Col("SELECT SlopeRating FROM TeesToCourses WHERE CourseID = " & ids(1))(0))
     End Sub
 
     <Fact>

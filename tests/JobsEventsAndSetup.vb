@@ -1,7 +1,7 @@
 ''' <summary>Jobs 13-15: scheduled events, setting up the next event, flights and pools.</summary>
 Public Class JobsEventsAndSetup
 
-    ' Selects the grid row whose cell in that column holds the value, as a click on it would.
+    ' Selects the grid row whose cell in that column holds the value, as a click on it would (the member lists).
     Private Shared Sub Pick(ByVal g As DataGridView, ByVal sColumn As String, ByVal sValue As String)
         Dim r As DataGridViewRow = g.Rows.Cast(Of DataGridViewRow).First(Function(x) Convert.ToString(x.Cells(sColumn).Value).Trim() = sValue)
         g.CurrentCell = r.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
@@ -19,7 +19,8 @@ Public Class JobsEventsAndSetup
 
     ' Adds the event on the scheduled-events page f (frmFutureEvents or frmVersaTab) with the e-mail,
     ' gives it a guest, adds member 1302 with the Blue tee through frmAddTeeAndStatus, removes him from
-    ' the participants grid, changes the note and deletes the event; r gets what the site holds.
+    ' the participants grid, changes the note and deletes the event, the last of two, each picked by a click on its
+    ' row's header after the other's; r gets what the site holds, and the events left on the page.
     Private Shared Sub RunEvent(ByVal f As Object, ByVal sDate As Date, ByVal participants As DataGridView, ByVal guests As Func(Of String), ByVal r As List(Of String))
         Dim c As Func(Of String, Object) = Function(n) CType(f, Form).Controls.Find(n, True)(0)   ' the page's control of that name
         c("DateTimePicker2").Value = sDate
@@ -31,8 +32,16 @@ Public Class JobsEventsAndSetup
         Dim sID As String = Col("SELECT ID FROM FutureEvents WHERE EventDate = '" & sDate.ToString("yyyy-MM-dd") & "'").Single()
         r.Add(Col("SELECT CONCAT_WS('|', EventCourse, TeeTimes, Note, EventData) FROM FutureEvents WHERE ID = " & sID).Single())
         SendSQL(sCurrentLeague, "INSERT INTO Guests (FirstName, LastName, MemberNumber, EventID) VALUES ('Gus', 'Guest', 1302, " & sID & ")")
+        SendSQL(sCurrentLeague, "INSERT INTO FutureEvents (EventDate, EventCourse, Note) VALUES ('" & sDate.AddDays(-7).ToString("yyyy-MM-dd") & "', 1, 'Earlier')")
+        Dim sOther As String = Col("SELECT MAX(ID) FROM FutureEvents").Single()
+        Dim g As DataGridView = c("DataGridView1")
+        Dim PickEvent As Action = Sub()
+                                      For Each s As String In {sOther, sID}
+                                          ClickRowHeader(g, g.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells("ID").Value).Trim() = s))
+                                      Next
+                                  End Sub
         f.FillEventsGrid()
-        Pick(c("DataGridView1"), "ID", sID)
+        PickEvent()
         Pick(c("DataGridView3"), "MemberNumber", "1302")
         OnModal(Of frmAddTeeAndStatus)(Sub(d)
                                            d.cmbTees.Text = "Blue"
@@ -41,22 +50,24 @@ Public Class JobsEventsAndSetup
                                        End Sub)
         c("ButtonAddMember").PerformClick()
         r.Add(Col("SELECT EventData FROM FutureEvents WHERE ID = " & sID).Single())
-        Pick(c("DataGridView1"), "ID", sID)
+        PickEvent()
         r.Add(guests())                           ' with his host in the event
         Pick(participants, "MemberNumber", "1302")
         c("ButtonRemoveMember").PerformClick()
         r.Add(Col("SELECT EventData FROM FutureEvents WHERE ID = " & sID).Single())
-        Pick(c("DataGridView1"), "ID", sID)
+        PickEvent()
         c("tbNote").Text = "Bring hats"
         AnswerMB("Yes")
         c("Button3").PerformClick()
-        r.Add(Col("SELECT Note FROM FutureEvents WHERE ID = " & sID).Single())
-        Pick(c("DataGridView1"), "ID", sID)
+        r.Add(String.Join(";", Col("SELECT Note FROM FutureEvents WHERE ID IN (" & sID & ", " & sOther & ") ORDER BY ID")))
+        PickEvent()
         AnswerMB("Yes")
         AnswerMB("OK")                            ' tell the members
         f.DeleteEvent()
         r.Add(Col("SELECT ID FROM FutureEvents WHERE ID = " & sID).Single())
+        r.Add(String.Join(";", g.Rows.Cast(Of DataGridViewRow).Select(Function(x) If(CStr(x.Cells("ID").Value).Trim() = sOther, "Earlier", "?"))))
         SendSQL(sCurrentLeague, "DELETE FROM Guests WHERE EventID = " & sID)
+        SendSQL(sCurrentLeague, "DELETE FROM FutureEvents WHERE ID = " & sOther)
     End Sub
 
     <Fact>
@@ -76,8 +87,8 @@ Public Class JobsEventsAndSetup
                RunEvent(t, #8/1/2030#, t.DataGridView4, Function() t.tsGuestCbo.Text, v)
                ScheduledEvents(False, False)
            End Sub)
-        Assert.Equal({"1|5|Bring water|NoData", "1302_Blue_Yes", "Guest List (1)", "NoData", "Bring hats", "NoData"}, r)
-        Assert.Equal({"1|5|Bring water|NoData", "1302_Blue_Yes", "Guest List (1)", "NoData", "Bring hats", "NoData"}, v)
+        Assert.Equal({"1|5|Bring water|NoData", "1302_Blue_Yes", "Guest List (1)", "NoData", "Bring hats;Earlier", "NoData", "Earlier"}, r)
+        Assert.Equal({"1|5|Bring water|NoData", "1302_Blue_Yes", "Guest List (1)", "NoData", "Bring hats;Earlier", "NoData", "Earlier"}, v)
         Assert.Equal(CStr(iMails + 2), Outbox()(0))
         Assert.Contains("There was a New Event at Home Course on 2030-08-01", Outbox()(1))
         Assert.Contains("m@example.com", Outbox()(1))

@@ -128,9 +128,7 @@ Public Class JobsPosting
                    f.TabControl1.SelectTab("VersaTab") : Pump(300)
                    Dim vt As frmVersaTab = MyProject.Forms.frmVersaTab
                    Dim ev As DataGridViewRow = vt.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells("ID").Value) = sID)
-                   vt.DataGridView1.CurrentCell = ev.Cells("EventDate")     ' the event, as a click on it picks it
-                   vt.DataGridView1.ClearSelection()
-                   ev.Selected = True
+                   ClickRowHeader(vt.DataGridView1, ev)     ' the event, picked by its row's header
                    Pump(300)
                    Dim sc As New Dictionary(Of String, String()) From {{"Palmer", {"85", "10"}}, {"Player", {"90", "5"}}, {"Snead", {"95", "0"}}}
                    For Each r As DataGridViewRow In vt.DataGridView4.Rows
@@ -234,8 +232,7 @@ Public Class JobsPosting
                f.TabControl1.SelectTab("DataEditor")
                Dim de As frmDataEditor = MyProject.Forms.frmDataEditor
                Dim m As DataGridViewRow = de.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("LastName").Value) = "Player")
-               de.DataGridView1.CurrentCell = m.Cells("LastName")     ' the member's row, as a click on it selects it
-               m.Selected = True
+               ClickRowHeader(de.DataGridView1, m)     ' the member's row, picked by its header
                Dim g As DataGridView = de.DataGridView2
                g.CurrentCell = g.Rows(0).Cells("Score")        ' correct the first score: 90 -> 70
                g.BeginEdit(True)

@@ -73,10 +73,9 @@ Public Class JobsTeeSheets
                Pump(300)
                Dim p As FrmCreatePairings = MyProject.Forms.FrmCreatePairings
                p.ToolStripButton2.PerformClick()
-               While p.DataGridView1.Rows.Count > 0
-                   p.DataGridView1.CurrentCell = p.DataGridView1.Rows(0).Cells(1)
-                   p.btnAdd.PerformClick()
-               End While
+               For i As Integer = 1 To 8     ' the last participant each time, with a double-click on its row's header
+                   ClickRowHeader(p.DataGridView1, p.DataGridView1.Rows(p.DataGridView1.Rows.Count - 1), True)
+               Next
                p.ToolStripButton1.PerformClick()
                Pump(300)
                sHand = v.WebBrowser1.DocumentText
@@ -91,8 +90,8 @@ Public Class JobsTeeSheets
             Next
         Next
         Assert.Contains("Four Man Scramble - 100% Handicaps", sSheet)
-        ' The pairings keep the grid's order: the first four at the first time.
-        Assert.Matches("Time 1 [^<]*<.*Ash, Tom.*Dogwood, Tom.*Time 2 .*Elm, Tom.*Hazel, Tom", sHand)
+        ' The pairings keep the order of placing: the first four at the first time.
+        Assert.Matches("Time 1 [^<]*<.*Hazel, Tom.*Elm, Tom.*Time 2 .*Dogwood, Tom.*Ash, Tom", sHand)
         For Each s As String In sLast
             Assert.Contains(">" & s & ", Tom", sCards)
             Assert.Contains(">" & s & ", Tom", sHandCards)
@@ -184,8 +183,8 @@ Public Class JobsTeeSheets
             m.TabControl1.SelectTab("VersaTab") : Pump(300)
             Dim vt As frmVersaTab = MyProject.Forms.frmVersaTab
             Dim g As DataGridView = vt.DataGridView1
-            g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("ID").Value) = ids(0)).Cells("EventDate")
-            For Each r As DataGridViewRow In g.Rows     ' each flight's event, as a ctrl-click selects them
+            ClickRowHeader(g, g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("ID").Value) = ids(0)))
+            For Each r As DataGridViewRow In g.Rows     ' and each flight's event, as a ctrl-click selects them
                 r.Selected = ids.Contains(CStr(r.Cells("ID").Value))
             Next
             For Each fl In flights

@@ -122,13 +122,20 @@ Public Module Support
     ''' <summary>Clicks a control at the point, as the user does: the real pointer is put there (so Mono raises
     ''' what it raises for the user, such as MouseLeave when a grid cell's editor opens under the pointer), and the
     ''' button messages go to the control under it.</summary>
-    Public Sub ClickAt(ByVal c As Control, ByVal p As Drawing.Point)
+    Public Sub ClickAt(ByVal c As Control, ByVal p As Drawing.Point, Optional ByVal bDouble As Boolean = False)
         Cursor.Position = c.PointToScreen(p)
         Pump(100)
-        For Each iMsg As Integer In {&H201, &H202}        ' WM_LBUTTONDOWN, WM_LBUTTONUP
-            c.WindowTarget.OnMessage(Message.Create(c.Handle, iMsg, New IntPtr(If(iMsg = &H201, 1, 0)), New IntPtr(p.Y << 16 Or p.X)))
+        ' WM_LBUTTONDOWN, WM_LBUTTONUP; a double-click's second press comes as WM_LBUTTONDBLCLK
+        For Each iMsg As Integer In If(bDouble, {&H201, &H202, &H203, &H202}, {&H201, &H202})
+            c.WindowTarget.OnMessage(Message.Create(c.Handle, iMsg, New IntPtr(If(iMsg = &H202, 0, 1)), New IntPtr(p.Y << 16 Or p.X)))
             Pump(100)
         Next
+    End Sub
+
+    ''' <summary>Clicks a grid row's header (twice for a double-click), as the user does to pick the row.</summary>
+    Public Sub ClickRowHeader(ByVal g As DataGridView, ByVal r As DataGridViewRow, Optional ByVal bDouble As Boolean = False)
+        Dim b As Drawing.Rectangle = g.GetRowDisplayRectangle(r.Index, False)
+        ClickAt(g, New Drawing.Point(g.RowHeadersWidth \ 2, b.Y + b.Height \ 2), bDouble)
     End Sub
 
     ''' <summary>Clicks the middle of a grid cell, types the text and presses Enter (each key goes where the keyboard
