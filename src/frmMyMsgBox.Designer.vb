@@ -40,7 +40,6 @@ Partial Class frmMyMsgBox
         '
         'Label1
         '
-        Me.Label1.AutoSize = True
         Me.Label1.Location = New System.Drawing.Point(20, 20)
         Me.Label1.MaximumSize = New System.Drawing.Size(500, 0)
         Me.Label1.Name = "Label1"

@@ -18,4 +18,10 @@ Public Class frmMyMsgBox
         End Select
     End Sub
 
+    ' Under Mono a label that sizes itself measures narrower than the text box needs and does not wrap
+    ' at its MaximumSize; it takes the size of its text as TextBox1 lays it out, wrapped at 500 px.
+    Private Sub Label1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.TextChanged
+        Label1.Size = TextRenderer.MeasureText(Label1.Text, TextBox1.Font, Label1.MaximumSize, TextFormatFlags.WordBreak Or TextFormatFlags.TextBoxControl)
+    End Sub
+
 End Class

@@ -16,6 +16,30 @@ Public Class BuildTests
     End Sub
 
     <Fact>
+    Public Sub MessageBoxShowsAllOfItsTextAboveItsButtons()
+        Dim sLong As String = "You seem to be posting for a date that is in the future, GALVOVIO will not recognize this as your 'Last Event Date'. Do you want to continue?"
+        Dim boxes As New List(Of Drawing.Rectangle)      ' per message: TextBox1's client size, and its last character's place
+        Dim lastChars As New List(Of Drawing.Rectangle)
+        Ui(Sub()
+               For Each sMsg As String In {"Update the Selected Event?", sLong}
+                   OnModal(Of frmMyMsgBox)(Sub(f)
+                                               Dim t As TextBox = f.TextBox1
+                                               boxes.Add(New Drawing.Rectangle(0, 0, t.ClientSize.Width, Math.Min(t.ClientSize.Height, f.btnYes.Top - t.Top)))
+                                               lastChars.Add(New Drawing.Rectangle(t.GetPositionFromCharIndex(t.TextLength - 1), New Drawing.Size(1, t.Font.Height)))
+                                               f.btnYes.PerformClick()
+                                           End Sub)
+                   MB(sMsg, 4, "Continue?")
+               Next
+           End Sub)
+        For i As Integer = 0 To 1
+            Assert.True(boxes(i).Contains(lastChars(i)), boxes(i).ToString() & " " & lastChars(i).ToString())  ' the last line shows whole, above the buttons
+            Assert.InRange(boxes(i).Width, 100, 500)
+        Next
+        Assert.Equal(0, lastChars(0).Y)      ' a short message on one line
+        Assert.True(lastChars(1).Y > 0)      ' a long one wrapped
+    End Sub
+
+    <Fact>
     Public Sub DontShowAgainSwitchesTheOptionalMessageOffInTheLeagueIni()
         sIniFileName = Path.GetTempFileName()
         myOptionalMessageBoxes.ScoreCardDataMissing = True
