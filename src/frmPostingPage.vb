@@ -752,13 +752,9 @@ Public Class frmPostingPage
                 bHasPotDlgBeenDisplayed = True
             End If
         End If
-        Dim comboBox1 As ComboBox = TryCast(sender, ComboBox)
-        If Not (comboBox1 Is Nothing Or DataGridView1.CurrentCell Is Nothing) Then
-            If DataGridView1.CurrentCell.ColumnIndex > 6 Then
-                DataGridView1.CurrentCell.Value = comboBox1.Text
-                UpdateCellWithColumnTotal(DataGridView1.CurrentCell.ColumnIndex)
-            End If
-        End If
+        ' The handler is on the grid, so the committed cell's own column is re-totalled, wherever
+        ' the current cell has gone.
+        If e.ColumnIndex > 6 Then UpdateCellWithColumnTotal(e.ColumnIndex)
     End Sub
 
     Private Sub EditingComboBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)

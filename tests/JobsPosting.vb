@@ -78,14 +78,20 @@ Public Class JobsPosting
     <Fact>
     Public Sub Job19_PostingStoresScoresAndUpdatesThePages()
         Dim dDay As Date = Today.AddDays(-1)
-        Dim pools As New List(Of String), tees As String = "", dPot As Double, sTab As String = "", sNext As String = ""
+        Dim pools As New List(Of String), tees As String = "", dPot As Double, sTab As String = "", sNext As String = "", sPosted As String = ""
         Ui(Sub()
                Dim f As frmMain = Main()
                Dim pp As frmPostingPage = PostingPage(f, dDay)
                dPot = myEventData.Pot
                FillGrid(pp, {"85/10", "90/5", "95/0", "88/0"})     ' four members added with "+" in one go
                tees = String.Join(",", pp.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Tee").Value))
-               TypePoolSize(pp, 0, "20")       ' Skins: 20 in the pool, 15 won, 5 to the pot
+               TypePoolSize(pp, 0, "20")       ' Skins: 20 in the pool, 17 won, 3 to the pot
+               TypePoolSize(pp, 1, "9")        ' CTP: 9 in the pool, 3 won, 6 to the pot
+               Dim g As DataGridView = pp.DataGridView1         ' CTP 3 on the last row (the edit ended by Enter)
+               ClickCell(g, g.Rows(g.RowCount - 1).Cells(8), "3")
+               sPosted = CStr(pp.DataGridView2.Rows(1).Cells("Posted").Value)
+               ClickCell(g, g.Rows(0).Cells(7), "2", False)     ' Skins 2 on the first (ended by a click elsewhere)
+               ClickCell(g, g.Rows(1).Cells("LastName"))
                For Each r As DataGridViewRow In pp.DataGridView2.Rows
                    If r.Visible Then pools.Add(String.Join(";", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value))))
                Next
@@ -99,11 +105,12 @@ Public Class JobsPosting
                pp.ToolStripButton6.PerformClick()
            End Sub)
         Assert.Equal("Red,Red,Red,Red", tees)    ' the majority tee picked
-        Assert.Equal({"Skins;20;15;5", "CTP;0;0;0", "Totals;$20.00;$15.00;$5.00"}, pools.ToArray())
-        Assert.True(dPot = 5, String.Join(" / ", Messages))
+        Assert.Equal("3", sPosted)               ' the pools grid follows each amount as its edit ends
+        Assert.Equal({"Skins;20;17;3", "CTP;9;3;6", "Totals;$29.00;$20.00;$9.00"}, pools.ToArray())
+        Assert.True(dPot = 9, String.Join(" / ", Messages))
         Assert.Equal("NextEvent", sTab)
         Dim sDay As String = dDay.ToString("yyyy-MM-dd")
-        Assert.Equal({"Hogan|88|20|0", "Palmer|85|23|10", "Player|90|18|5", "Snead|95|13|0"},
+        Assert.Equal({"Hogan|88|20|2", "Palmer|85|23|10", "Player|90|18|5", "Snead|95|13|0"},
                      Rows("SELECT p.LastName, r.Score, r.Points, r.P1 FROM RoundData r JOIN PersonalData p ON p.MemberNumber = r.MemberNumber JOIN Courses c ON c.ID = r.CourseID WHERE c.CourseName = 'Lake Course' AND r.RoundDate = '" & sDay & "' ORDER BY p.LastName").ToArray())
         Assert.Equal("Player,Snead", sNext)
         Assert.Equal(Today.AddDays(6), CDate(Rows("SELECT NextEventDate FROM EventData")(0)))

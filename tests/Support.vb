@@ -132,8 +132,9 @@ Public Module Support
     End Sub
 
     ''' <summary>Clicks the middle of a grid cell, types the text and presses Enter (each key goes where the keyboard
-    ''' sends it: to the cell's editor once it is open), then moves the pointer off the grid, as the user does.</summary>
-    Public Sub ClickCell(ByVal g As DataGridView, ByVal c As DataGridViewCell, Optional ByVal sText As String = Nothing)
+    ''' sends it: to the cell's editor once it is open), then moves the pointer off the grid, as the user does. Without
+    ''' bEnter the edit stays open under the pointer, for a click elsewhere to end it.</summary>
+    Public Sub ClickCell(ByVal g As DataGridView, ByVal c As DataGridViewCell, Optional ByVal sText As String = Nothing, Optional ByVal bEnter As Boolean = True)
         Dim r As Drawing.Rectangle = g.GetCellDisplayRectangle(c.ColumnIndex, c.RowIndex, False)
         ClickAt(g, New Drawing.Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
         If sText IsNot Nothing Then
@@ -143,6 +144,7 @@ Public Module Support
                 If Not t.PreProcessMessage(m) Then t.WindowTarget.OnMessage(m)
                 Pump(100)
             Next
+            If Not bEnter Then Exit Sub
             PressKey(If(CType(g.EditingControl, Control), g), Keys.Enter)
         End If
         Cursor.Position = g.PointToScreen(New Drawing.Point(r.X, -3))
