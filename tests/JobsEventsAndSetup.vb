@@ -1,9 +1,14 @@
 ''' <summary>Jobs 13-15: scheduled events, setting up the next event, flights and pools.</summary>
 Public Class JobsEventsAndSetup
 
+    ' The grid row whose cell in that column holds the value.
+    Private Shared Function RowOf(ByVal g As DataGridView, ByVal sColumn As String, ByVal sValue As String) As DataGridViewRow
+        Return g.Rows.Cast(Of DataGridViewRow).First(Function(x) Convert.ToString(x.Cells(sColumn).Value).Trim() = sValue)
+    End Function
+
     ' Selects the grid row whose cell in that column holds the value, as a click on it would (the member lists).
     Private Shared Sub Pick(ByVal g As DataGridView, ByVal sColumn As String, ByVal sValue As String)
-        Dim r As DataGridViewRow = g.Rows.Cast(Of DataGridViewRow).First(Function(x) Convert.ToString(x.Cells(sColumn).Value).Trim() = sValue)
+        Dim r As DataGridViewRow = RowOf(g, sColumn, sValue)
         g.CurrentCell = r.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
         g.ClearSelection()
         r.Selected = True
@@ -37,7 +42,7 @@ Public Class JobsEventsAndSetup
         Dim g As DataGridView = c("DataGridView1")
         Dim PickEvent As Action = Sub()
                                       For Each s As String In {sOther, sID}
-                                          ClickRowHeader(g, g.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells("ID").Value).Trim() = s))
+                                          ClickRowHeader(g, RowOf(g, "ID", s))
                                       Next
                                   End Sub
         f.FillEventsGrid()

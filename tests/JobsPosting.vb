@@ -139,8 +139,9 @@ Public Class JobsPosting
                    Pump(300)
                    Dim sc As New Dictionary(Of String, String()) From {{"Palmer", {"85", "10"}}, {"Player", {"90", "5"}}, {"Snead", {"95", "0"}}}
                    For Each r As DataGridViewRow In vt.DataGridView4.Rows
-                       r.Cells("Score").Value = sc(CStr(r.Cells("LastName").Value))(0)
-                       If sc(CStr(r.Cells("LastName").Value))(1) <> "0" Then ClickCell(vt.DataGridView4, r.Cells(7), sc(CStr(r.Cells("LastName").Value))(1))
+                       Dim v As String() = sc(CStr(r.Cells("LastName").Value))
+                       r.Cells("Score").Value = v(0)
+                       If v(1) <> "0" Then ClickCell(vt.DataGridView4, r.Cells(7), v(1))
                    Next
                    Dim g As DataGridView = vt.DataGridView5              ' Skins: 20 in the pool, 15 won, 5 to the pot
                    g.CurrentCell = g.Rows(0).Cells("PoolSize")
