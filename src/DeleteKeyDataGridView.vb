@@ -13,15 +13,15 @@ Public Class DeleteKeyDataGridView
 
     ' Under Mono a grid that had the focus before a message box does not get it back from a click, and a click
     ' on a row's header selects the row but leaves the current row where it was (after a delete its
-    ' CurrentCellAddress still names the old index, so the rows are compared).
+    ' CurrentCellAddress still names the old index, so the rows are compared). Here the row becomes current
+    ' first, keeping the selection, so that the click's selection changes name the new row, as on .NET.
     Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
         If Not Focused Then Focus()
-        MyBase.OnMouseDown(e)
         Dim h As HitTestInfo = HitTest(e.X, e.Y)
         If h.Type = DataGridViewHitTestType.RowHeader AndAlso CurrentRow IsNot Rows(h.RowIndex) Then
-            MakeCurrent(Rows(h.RowIndex))
-            Rows(h.RowIndex).Selected = True
+            SetCurrentCellAddressCore(Rows(h.RowIndex).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible).ColumnIndex, h.RowIndex, True, False, True)
         End If
+        MyBase.OnMouseDown(e)
     End Sub
 
     ' Mono raises no RowHeaderMouseDoubleClick for a double-click on a row's header.

@@ -393,6 +393,8 @@ Partial Public Class frmVersaTab
     ''' </summary>
     Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
         Dim iFnd As Integer, iCount As Integer
+        ' The send refills the events grid at this row, the sheet's event, as Setup Events' sheet hands its row over.
+        If DataGridView1.CurrentRow IsNot Nothing Then iIndex = DataGridView1.CurrentRow.Index
 
         ' One selected event per flight is required. A single flight is handled here, and several
         ' go to CreateMultipleEvents.

@@ -165,25 +165,41 @@ Public Class JobsTeeSheets
     End Sub
 
     ''' <summary>
-    ''' Schedules an event for each flight (its note, then its players' last names) 40 days ahead; with scheduled
-    ''' events and VersaTab on, selects them on the VersaTab page, creates their sheet as a four-man scramble, sends
-    ''' it and runs act; then removes the events and puts the settings back.
+    ''' Schedules an event for each flight (its note, then its players' last names) 40 days ahead, after an earlier
+    ''' one; with scheduled events and VersaTab on, updates the earlier event, the first row, on the VersaTab page,
+    ''' then picks the flights' events by the first one's row header (which asks nothing and leaves the site's sheet
+    ''' as it was), creates their sheet as a four-man scramble, sends it (the site's next event is theirs) and runs
+    ''' act; then removes the events and puts the settings back.
     ''' </summary>
     Private Shared Sub SendVersaTabSheet(ByVal flights() As String, ByVal act As Action(Of frmVersaTab, ArrayList))
         Dim m As frmMain = Main()
         SignUpEight(m)
         Dim sVersa As String = GetIniSetting("False", sIniFileName, "Settings", "UseVersaTab")
         Dim bFuture As Boolean = myEventData.UseFutureEvents
+        SendSQL("demoleague", "INSERT INTO FutureEvents (EventDate, EventCourse, TeeTimes, Note) VALUES (CURDATE() + INTERVAL 20 DAY, 1, 2, 'Earlier')")
         For Each fl In flights
             SendSQL("demoleague", "INSERT INTO FutureEvents (EventDate, EventCourse, TeeTimes, Note, EventData) SELECT CURDATE() + INTERVAL 40 DAY, 1, 2, " & fl.Split(","c)(0) & ", GROUP_CONCAT(CONCAT(MemberNumber, '_White_Yes') SEPARATOR '~') FROM PersonalData WHERE LastName IN (" & fl.Substring(fl.IndexOf(",") + 1) & ")")
         Next
         Dim ids As ArrayList = Rows("SELECT ID FROM FutureEvents WHERE EventDate = CURDATE() + INTERVAL 40 DAY ORDER BY ID")
         Try
+            BufferUploadTextToFile("DataFiles/TeeTimes.html", "<html><body>Last week's sheet</body></html>", False)
+            For i As Integer = 1 To 3
+                AnswerMB("No")     ' overwrite the site's sheet with the not-yet-created notice? (the earlier event, current as the page loads)
+            Next
             m = ScheduledEvents(True, True)
             m.TabControl1.SelectTab("VersaTab") : Pump(300)
             Dim vt As frmVersaTab = MyProject.Forms.frmVersaTab
+            vt.tbNote.Text = "Earlier, changed"
+            AnswerMB("Yes")    ' update the selected event?
+            AnswerMB("No") : AnswerMB("No")    ' overwrite? (the grid refilled at the earlier event)
+            vt.Button3.PerformClick()
+            Pump(300)
+            Messages.Clear()
+            Dim sSheet As String = ReadPageHTMLToString("/Datafiles/TeeTimes.html")
             Dim g As DataGridView = vt.DataGridView1
             ClickRowHeader(g, g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("ID").Value) = ids(0)))
+            Assert.Empty(Messages)
+            Assert.Equal(sSheet, ReadPageHTMLToString("/Datafiles/TeeTimes.html"))
             For Each r As DataGridViewRow In g.Rows     ' and each flight's event, as a ctrl-click selects them
                 r.Selected = ids.Contains(CStr(r.Cells("ID").Value))
             Next
@@ -195,17 +211,16 @@ Public Class JobsTeeSheets
                                           End Sub)
             Next
             AnswerMB("OK")     ' "not yet Added any 4 Person Games"
-            For Each fl In flights
-                AnswerMB("No")     ' overwrite the site's tee sheet with the not-yet-created notice? (each flight's event)
-            Next
             vt.ToolStripButton4.PerformClick()
             Pump(300)
+            AnswerMB("No")     ' overwrite? (the earlier event, current while the send refills the grid)
             AnswerMB("No")     ' print?
             vt.ToolStripButton1.PerformClick()
             Pump(300)
+            Assert.Equal(Col("SELECT CURDATE() + INTERVAL 40 DAY"), Col("SELECT NextEventDate FROM EventData"))
             act(vt, ids)
         Finally
-            SendSQL("demoleague", "DELETE FROM FutureEvents WHERE EventDate = CURDATE() + INTERVAL 40 DAY")
+            SendSQL("demoleague", "DELETE FROM FutureEvents WHERE EventDate IN (CURDATE() + INTERVAL 20 DAY, CURDATE() + INTERVAL 40 DAY)")
             myEventData.UseFutureEvents = bFuture : UpdateEventData()
             WriteIniSetting(sVersa, sIniFileName, "Settings", "UseVersaTab")
             m.Close() : Pump(300)
