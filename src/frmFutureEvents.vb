@@ -247,6 +247,7 @@ Public Class frmFutureEvents
             Dim sNote As String = tbNote.Text.Trim.Replace("'", "`")
             Dim sNewDate As String = DateTimePicker2.Value.Date.ToShortDateString
             Dim sTime As String = DateTimePicker1.Text
+            Dim sTeeTimes As String = CBOTimes.Text
             Dim sOrder As String = ""
             Dim TheDate As Date
             TheDate = Convert.ToDateTime(sNewDate)
@@ -301,7 +302,7 @@ Public Class frmFutureEvents
                         Next
                         strMessage = "There was a New Event at " & myCourse.Name & " on " & sNewDate & _
                                     " at " & sTime & " Added to your " & myEventData.LeagueName & " Web Site. There were " & _
-                                    CBOTimes.Text & " Tee Times procured by your GarraRo Administrator."
+                                    sTeeTimes & " Tee Times procured by your GarraRo Administrator."
                         If sNote <> "" Then
                             sNote = "The Following Note was also Added: " & sNote
                         End If

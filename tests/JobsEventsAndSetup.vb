@@ -22,12 +22,14 @@ Public Class JobsEventsAndSetup
         Return {CStr(files.Length), If(files.Length = 0, "", IO.File.ReadAllText(files.Last()))}
     End Function
 
-    ' Adds the event on the scheduled-events page f (frmFutureEvents or frmVersaTab) with the e-mail,
-    ' gives it a guest, adds member 1302 with the Blue tee through frmAddTeeAndStatus, removes him from
-    ' the participants grid, changes the note and deletes the event, the last of two, each picked by a click on its
+    ' Adds the event with 5 tee times on the scheduled-events page f (frmFutureEvents or frmVersaTab) with the e-mail,
+    ' a week after one with none (the first row), gives it a guest, adds member 1302 with the Blue tee through
+    ' frmAddTeeAndStatus, removes him from the participants grid, changes the note and deletes the event, the last of two, each picked by a click on its
     ' row's header after the other's; r gets what the site holds, and the events left on the page.
     Private Shared Sub RunEvent(ByVal f As Object, ByVal sDate As Date, ByVal participants As DataGridView, ByVal guests As Func(Of String), ByVal r As List(Of String))
         Dim c As Func(Of String, Object) = Function(n) CType(f, Form).Controls.Find(n, True)(0)   ' the page's control of that name
+        SendSQL(sCurrentLeague, "INSERT INTO FutureEvents (EventDate, EventCourse, Note) VALUES ('" & sDate.AddDays(-7).ToString("yyyy-MM-dd") & "', 1, 'Earlier')")
+        Dim sOther As String = Col("SELECT MAX(ID) FROM FutureEvents").Single()
         c("DateTimePicker2").Value = sDate
         c("cmbCourses").SelectedIndex = c("cmbCourses").FindStringExact("Home Course")
         c("CBOTimes").Text = "5"
@@ -37,8 +39,6 @@ Public Class JobsEventsAndSetup
         Dim sID As String = Col("SELECT ID FROM FutureEvents WHERE EventDate = '" & sDate.ToString("yyyy-MM-dd") & "'").Single()
         r.Add(Col("SELECT CONCAT_WS('|', EventCourse, TeeTimes, Note, EventData) FROM FutureEvents WHERE ID = " & sID).Single())
         SendSQL(sCurrentLeague, "INSERT INTO Guests (FirstName, LastName, MemberNumber, EventID) VALUES ('Gus', 'Guest', 1302, " & sID & ")")
-        SendSQL(sCurrentLeague, "INSERT INTO FutureEvents (EventDate, EventCourse, Note) VALUES ('" & sDate.AddDays(-7).ToString("yyyy-MM-dd") & "', 1, 'Earlier')")
-        Dim sOther As String = Col("SELECT MAX(ID) FROM FutureEvents").Single()
         Dim g As DataGridView = c("DataGridView1")
         Dim PickEvent As Action = Sub()
                                       For Each s As String In {sOther, sID}
@@ -77,7 +77,7 @@ Public Class JobsEventsAndSetup
 
     <Fact>
     Public Sub Job13_ScheduledEventIsAddedMailedFilledUpdatedAndDeleted()
-        Dim r As New List(Of String), v As New List(Of String)
+        Dim r As New List(Of String), v As New List(Of String), sMail As String = ""
         Dim iMails As Integer = CInt(Outbox()(0))
         Ui(Sub()
                Main()
@@ -86,15 +86,17 @@ Public Class JobsEventsAndSetup
                Main().TabControl1.SelectTab("FutureEvents")
                Dim f As frmFutureEvents = MyProject.Forms.frmFutureEvents
                RunEvent(f, #7/4/2030#, f.DataGridView2, Function() f.tsGuestList.Text, r)
+               sMail = Outbox()(1)
                ScheduledEvents(True, True)
                Main().TabControl1.SelectTab("VersaTab")
                Dim t As frmVersaTab = MyProject.Forms.frmVersaTab
                RunEvent(t, #8/1/2030#, t.DataGridView4, Function() t.tsGuestCbo.Text, v)
                ScheduledEvents(False, False)
            End Sub)
-        Assert.Equal({"1|5|Bring water|NoData", "1302_Blue_Yes", "Guest List (1)", "NoData", "Bring hats;Earlier", "NoData", "Earlier"}, r)
-        Assert.Equal({"1|5|Bring water|NoData", "1302_Blue_Yes", "Guest List (1)", "NoData", "Bring hats;Earlier", "NoData", "Earlier"}, v)
+        Assert.Equal({"1|5|Bring water|NoData", "1302_Blue_Yes", "Guest List (1)", "NoData", "Earlier;Bring hats", "NoData", "Earlier"}, r)
+        Assert.Equal({"1|5|Bring water|NoData", "1302_Blue_Yes", "Guest List (1)", "NoData", "Earlier;Bring hats", "NoData", "Earlier"}, v)
         Assert.Equal(CStr(iMails + 2), Outbox()(0))
+        Assert.Matches("on 2030-07-04 .* There were 5 Tee Times", sMail)      ' not the first row's count
         Assert.Contains("There was a New Event at Home Course on 2030-08-01", Outbox()(1))
         Assert.Contains("m@example.com", Outbox()(1))
     End Sub
