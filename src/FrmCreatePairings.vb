@@ -1132,6 +1132,7 @@ Public Class FrmCreatePairings
         ' page break to the score-card text instead.
         If bFirst Then
             'reset varibles for saving score cards and other
+            iFlightCount = 1
             sSavedScoreCards = ""
             sScoreCardText = ""
             sHTML = ""
@@ -1303,6 +1304,7 @@ Public Class FrmCreatePairings
     ''' Any change of tee-time count rebuilds both grids and discards placements.
     ''' </summary>
     Private Sub CmbNumOfTimes_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbNumOfTimes.SelectedIndexChanged
+        If bImportingFutureEvent Then Exit Sub
         ResetGrid1()
         ConfigureDataGrid2()
     End Sub

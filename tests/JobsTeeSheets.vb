@@ -99,6 +99,51 @@ Public Class JobsTeeSheets
     End Sub
 
     <Fact>
+    Public Sub Job16_SetupEventsMakesOneSheetForTwoFlightsFromEventsOfOtherTeeTimeCounts()
+        Dim sSheet As String = "", sAsked As String = ""
+        Ui(Sub()
+               Dim m As frmMain = Main()
+               SignUpEight(m)
+               Dim sFlights As String = CStr(myFlights.qty)
+               For Each fl In {"2, 'Ash', 'Birch', 'Cedar', 'Dogwood'", "3, 'Elm', 'Fir', 'Gum', 'Hazel'"}   ' each flight's tee times and players
+                   SendSQL("demoleague", "INSERT INTO FutureEvents (EventDate, EventCourse, TeeTimes, EventData) SELECT CURDATE() + INTERVAL 40 DAY, 1, " & fl.Split(","c)(0) & ", GROUP_CONCAT(CONCAT(MemberNumber, '_White_Yes') SEPARATOR '~') FROM PersonalData WHERE LastName IN (" & fl.Substring(fl.IndexOf(",") + 1) & ")")
+               Next
+               Dim ids As ArrayList = Rows("SELECT ID FROM FutureEvents WHERE EventDate = CURDATE() + INTERVAL 40 DAY ORDER BY ID")
+               Try
+                   m = ScheduledEvents(True, False)
+                   m.TabControl1.SelectTab("NextEvent") : Pump(300)
+                   Dim p As FrmCreatePairings = MyProject.Forms.FrmCreatePairings
+                   ' The first flight's event picked in the toolbar's box, then two flights.
+                   p.ToolStripComboBox1.SelectedIndex = p.ToolStripComboBox1.Items.Cast(Of EventInfo).ToList().FindIndex(Function(x) CStr(x.ID) = ids(0))
+                   p.cboFlights.SelectedIndex = p.cboFlights.FindStringExact("2")
+                   For Each sID As String In ids
+                       ' The second flight's event picked by a click on its row's header; each player placed with a double-click.
+                       If sID <> ids(0) Then ClickRowHeader(p.DataGridView3, p.DataGridView3.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("ID").Value) = sID))
+                       For i As Integer = 1 To 4
+                           ClickRowHeader(p.DataGridView1, p.DataGridView1.Rows(p.DataGridView1.Rows.Count - 1), True)
+                       Next
+                       OnModal(Of frmSelectGame)(Sub(g) g.Button1.PerformClick())
+                       AnswerMB(If(sID = ids(0), "OK", "Yes"))     ' first event complete; flights complete: send to the viewer?
+                       If sID = ids(0) Then p.btnCreate1.PerformClick() Else p.btnAppend.PerformClick()
+                       Pump(300)
+                   Next
+                   sSheet = MyProject.Forms.frmViewer.WebBrowser1.DocumentText
+                   sAsked = String.Join(" / ", Messages)
+               Finally
+                   SendSQL("demoleague", "DELETE FROM FutureEvents WHERE EventDate = CURDATE() + INTERVAL 40 DAY")
+                   SendSQL("demoleague", "UPDATE Flights SET FlightData = '" & sFlights & "' WHERE FlightNumber = 0")
+                   GetFlights()
+                   AnswerMB("No")     ' update the sheet to the web site?
+                   ScheduledEvents(False, False)
+               End Try
+           End Sub)
+        Assert.Contains("Flights Complete", sAsked)
+        For Each s As String In sLast
+            Assert.Contains(">" & s & ", Tom", sSheet)     ' both flights on the sheet
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Job17_SendPublishesTheSheetAndCardsAndSavedDataMakesThemAgain()
         Dim sSheet As String = "", sCards As String = "", sTeeTimes As String = "", sCardPage As String = "", sAgain As String = "", sPrevious As String = ""
         Ui(Sub()
