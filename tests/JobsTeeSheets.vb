@@ -59,6 +59,15 @@ Public Class JobsTeeSheets
         Pump(300)
     End Sub
 
+    ''' <summary>Schedules an event 40 days ahead for each flight (its tee times, its note, then its players' last names); returns their IDs.</summary>
+    Private Shared Function ScheduleFlights(ByVal flights() As String) As ArrayList
+        For Each fl In flights
+            Dim f() As String = fl.Split(New Char() {","c}, 3)
+            SendSQL("demoleague", "INSERT INTO FutureEvents (EventDate, EventCourse, TeeTimes, Note, EventData) SELECT CURDATE() + INTERVAL 40 DAY, 1, " & f(0) & ", " & f(1) & ", GROUP_CONCAT(CONCAT(MemberNumber, '_White_Yes') SEPARATOR '~') FROM PersonalData WHERE LastName IN (" & f(2) & ")")
+        Next
+        Return Rows("SELECT ID FROM FutureEvents WHERE EventDate = CURDATE() + INTERVAL 40 DAY ORDER BY ID")
+    End Function
+
     <Fact>
     Public Sub Job16_TeeSheetListsEverySignedUpPlayerInABCDGroupsAndByHandFromPairings()
         Dim sSheet As String = "", sCards As String = "", sHand As String = "", sHandCards As String = ""
@@ -105,10 +114,7 @@ Public Class JobsTeeSheets
                Dim m As frmMain = Main()
                SignUpEight(m)
                Dim sFlights As String = CStr(myFlights.qty)
-               For Each fl In {"2, 'Ash', 'Birch', 'Cedar', 'Dogwood'", "3, 'Elm', 'Fir', 'Gum', 'Hazel'"}   ' each flight's tee times and players
-                   SendSQL("demoleague", "INSERT INTO FutureEvents (EventDate, EventCourse, TeeTimes, EventData) SELECT CURDATE() + INTERVAL 40 DAY, 1, " & fl.Split(","c)(0) & ", GROUP_CONCAT(CONCAT(MemberNumber, '_White_Yes') SEPARATOR '~') FROM PersonalData WHERE LastName IN (" & fl.Substring(fl.IndexOf(",") + 1) & ")")
-               Next
-               Dim ids As ArrayList = Rows("SELECT ID FROM FutureEvents WHERE EventDate = CURDATE() + INTERVAL 40 DAY ORDER BY ID")
+               Dim ids As ArrayList = ScheduleFlights({"2, '', 'Ash', 'Birch', 'Cedar', 'Dogwood'", "3, '', 'Elm', 'Fir', 'Gum', 'Hazel'"})
                Try
                    m = ScheduledEvents(True, False)
                    m.TabControl1.SelectTab("NextEvent") : Pump(300)
@@ -210,11 +216,11 @@ Public Class JobsTeeSheets
     End Sub
 
     ''' <summary>
-    ''' Schedules an event for each flight (its note, then its players' last names) 40 days ahead, after an earlier
-    ''' one; with scheduled events and VersaTab on, updates the earlier event, the first row, on the VersaTab page,
-    ''' then picks the flights' events by the first one's row header (which asks nothing and leaves the site's sheet
-    ''' as it was), creates their sheet as a four-man scramble, sends it (the site's next event is theirs) and runs
-    ''' act; then removes the events and puts the settings back.
+    ''' Schedules an event for each flight (as ScheduleFlights) after an earlier one; with scheduled events and VersaTab
+    ''' on, updates the earlier event, the first row, on the VersaTab page, then picks the flights' events by the first
+    ''' one's row header (which asks nothing and leaves the site's sheet as it was), creates their sheet as a four-man
+    ''' scramble, sends it (the site's next event is theirs) and runs act; then removes the events and puts the
+    ''' settings back.
     ''' </summary>
     Private Shared Sub SendVersaTabSheet(ByVal flights() As String, ByVal act As Action(Of frmVersaTab, ArrayList))
         Dim m As frmMain = Main()
@@ -222,10 +228,7 @@ Public Class JobsTeeSheets
         Dim sVersa As String = GetIniSetting("False", sIniFileName, "Settings", "UseVersaTab")
         Dim bFuture As Boolean = myEventData.UseFutureEvents
         SendSQL("demoleague", "INSERT INTO FutureEvents (EventDate, EventCourse, TeeTimes, Note) VALUES (CURDATE() + INTERVAL 20 DAY, 1, 2, 'Earlier')")
-        For Each fl In flights
-            SendSQL("demoleague", "INSERT INTO FutureEvents (EventDate, EventCourse, TeeTimes, Note, EventData) SELECT CURDATE() + INTERVAL 40 DAY, 1, 2, " & fl.Split(","c)(0) & ", GROUP_CONCAT(CONCAT(MemberNumber, '_White_Yes') SEPARATOR '~') FROM PersonalData WHERE LastName IN (" & fl.Substring(fl.IndexOf(",") + 1) & ")")
-        Next
-        Dim ids As ArrayList = Rows("SELECT ID FROM FutureEvents WHERE EventDate = CURDATE() + INTERVAL 40 DAY ORDER BY ID")
+        Dim ids As ArrayList = ScheduleFlights(flights)
         Try
             BufferUploadTextToFile("DataFiles/TeeTimes.html", "<html><body>Last week's sheet</body></html>", False)
             For i As Integer = 1 To 3
@@ -281,7 +284,7 @@ Public Class JobsTeeSheets
                SendSQL("demoleague", "UPDATE Flights SET FlightData = '2' WHERE FlightNumber = 0")   ' two flights
                GetFlights()
                Try
-                   SendVersaTabSheet({"'Flight A: early', 'Ash', 'Birch', 'Cedar', 'Dogwood'", "'Flight B: late', 'Elm', 'Fir', 'Gum', 'Hazel'"},
+                   SendVersaTabSheet({"2, 'Flight A: early', 'Ash', 'Birch', 'Cedar', 'Dogwood'", "2, 'Flight B: late', 'Elm', 'Fir', 'Gum', 'Hazel'"},
                                      Sub(vt, events)
                                          ids = events
                                          sTeeTimes = ReadPageHTMLToString("/Datafiles/TeeTimes.html")
@@ -321,7 +324,7 @@ Public Class JobsTeeSheets
         Dim sTeeTimes As String = "", sCards As String = ""
         Ui(Sub()
                ' One event for the eight, on the one flight that a new league has.
-               SendVersaTabSheet({"'', " & String.Join(", ", sLast.Select(Function(s) "'" & s & "'"))},
+               SendVersaTabSheet({"2, '', " & String.Join(", ", sLast.Select(Function(s) "'" & s & "'"))},
                                  Sub(vt, events)
                                      ChangeGame(vt.btnChangeGame)
                                      sTeeTimes = ReadPageHTMLToString("/Datafiles/TeeTimes.html")
