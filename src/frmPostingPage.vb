@@ -847,7 +847,9 @@ Public Class frmPostingPage
 
         If DataGridView1.CurrentCell IsNot Nothing Then
 
-            If e.CellStyle.Tag = "editable" Then
+            ' Under Mono a list takes each typed key alone ("85" finds 80, then 55), so the Score
+            ' editor takes typed text as the pool editors do; only its items are kept.
+            If e.CellStyle.Tag = "editable" Or DataGridView1.CurrentCell.OwningColumn.Name = "Score" Then
 
                 Dim dgv As DataGridView = DirectCast(sender, DataGridView)
 

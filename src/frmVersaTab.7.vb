@@ -130,6 +130,9 @@ Partial Public Class frmVersaTab
                     If (comboBox IsNot Nothing) Then
                         '***Set this to mimic begin edit, this changes outcome drastically
                         comboBox.DropDownStyle = ComboBoxStyle.DropDown
+                        ' Under Mono the text is no longer selected after the style changes, so typing
+                        ' would go in front of the value shown instead of replacing it.
+                        comboBox.SelectAll()
 
                         'Tell the DataGridView to notify the comboBox when selection has changed, that makes the DataGridViewComboBoxCell
                         ''     trigger the CurrentCellDirtyStateChanged event and thus you can catch and handle this event

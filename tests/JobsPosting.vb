@@ -61,7 +61,7 @@ Public Class JobsPosting
         pp.ToolStripButton3.PerformClick()
     End Sub
 
-    ' Adds every member with the "+" button, picks the majority tee, and fills in each one's score and types the Skins winnings.
+    ' Adds every member with the "+" button, picks the majority tee, and types each one's score and Skins winnings.
     Private Shared Sub FillGrid(ByVal pp As frmPostingPage, ByVal sScores As String())
         OnModal(Of frmGetMajorityTee)(Sub(t)           ' no member's tee is at the Lake Course
                                           t.cmbTees.SelectedItem = "Red"
@@ -70,8 +70,8 @@ Public Class JobsPosting
         AddParticipants(pp, Names.Select(Function(n) n.Split(","c)(0)).ToArray())
         For Each r As DataGridViewRow In pp.DataGridView1.Rows
             Dim v As String() = sScores(Array.IndexOf(Names, r.Cells("LastName").Value & "," & r.Cells("FirstName").Value)).Split("/"c)
-            r.Cells("Score").Value = v(0)
-            If v(1) <> "0" Then ClickCell(pp.DataGridView1, r.Cells(7), v(1))     ' typed into the cell that shows 0
+            ClickCell(pp.DataGridView1, r.Cells("Score"), v(0))     ' typed over the 0 a cell shows
+            If v(1) <> "0" Then ClickCell(pp.DataGridView1, r.Cells(7), v(1))
         Next
     End Sub
 
@@ -83,7 +83,7 @@ Public Class JobsPosting
                Dim f As frmMain = Main()
                Dim pp As frmPostingPage = PostingPage(f, dDay)
                dPot = myEventData.Pot
-               FillGrid(pp, {"85/10", "90/5", "95/0", "88/0"})     ' four members added with "+" in one go
+               FillGrid(pp, {"85/10", "90/5", "102/0", "88/0"})    ' four members added with "+" in one go
                tees = String.Join(",", pp.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Tee").Value))
                TypePoolSize(pp, 0, "20")       ' Skins: 20 in the pool, 17 won, 3 to the pot
                TypePoolSize(pp, 1, "9")        ' CTP: 9 in the pool, 3 won, 6 to the pot
@@ -110,7 +110,7 @@ Public Class JobsPosting
         Assert.True(dPot = 9, String.Join(" / ", Messages))
         Assert.Equal("NextEvent", sTab)
         Dim sDay As String = dDay.ToString("yyyy-MM-dd")
-        Assert.Equal({"Hogan|88|20|2", "Palmer|85|23|10", "Player|90|18|5", "Snead|95|13|0"},
+        Assert.Equal({"Hogan|88|20|2", "Palmer|85|23|10", "Player|90|18|5", "Snead|102|6|0"},
                      Rows("SELECT p.LastName, r.Score, r.Points, r.P1 FROM RoundData r JOIN PersonalData p ON p.MemberNumber = r.MemberNumber JOIN Courses c ON c.ID = r.CourseID WHERE c.CourseName = 'Lake Course' AND r.RoundDate = '" & sDay & "' ORDER BY p.LastName").ToArray())
         Assert.Equal("Player,Snead", sNext)
         Assert.Equal(Today.AddDays(6), CDate(Rows("SELECT NextEventDate FROM EventData")(0)))
@@ -137,11 +137,12 @@ Public Class JobsPosting
                    Dim ev As DataGridViewRow = vt.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells("ID").Value) = sID)
                    ClickRowHeader(vt.DataGridView1, ev)     ' the event, picked by its row's header
                    Pump(300)
-                   Dim sc As New Dictionary(Of String, String()) From {{"Palmer", {"85", "10"}}, {"Player", {"90", "5"}}, {"Snead", {"95", "0"}}}
-                   For Each r As DataGridViewRow In vt.DataGridView4.Rows
+                   Dim sc As New Dictionary(Of String, String()) From {{"Palmer", {"85", "10"}}, {"Player", {"90", "5"}}, {"Snead", {"102", "0"}}}
+                   Dim g4 As DataGridView = vt.DataGridView4
+                   For Each r As DataGridViewRow In g4.Rows
                        Dim v As String() = sc(CStr(r.Cells("LastName").Value))
-                       r.Cells("Score").Value = v(0)
-                       If v(1) <> "0" Then ClickCell(vt.DataGridView4, r.Cells(7), v(1))
+                       ClickCell(g4, r.Cells("Score"), v(0))         ' typed over the 0 a cell shows
+                       If v(1) <> "0" Then ClickCell(g4, r.Cells(7), v(1))
                    Next
                    Dim g As DataGridView = vt.DataGridView5              ' Skins: 20 in the pool, 15 won, 5 to the pot
                    g.CurrentCell = g.Rows(0).Cells("PoolSize")
@@ -164,7 +165,7 @@ Public Class JobsPosting
            End Sub)
         Assert.Equal({"Skins;20;15;5", "CTP;0;0;0", "Totals;$20.00;$15.00;$5.00"}, pools.ToArray())
         Assert.True(dPot = 5, String.Join(" / ", Messages))
-        Assert.Equal({"Palmer|85|10|White", "Player|90|5|White", "Snead|95|0|White"},
+        Assert.Equal({"Palmer|85|10|White", "Player|90|5|White", "Snead|102|0|White"},
                      Rows("SELECT p.LastName, r.Score, r.P1, t.Tee FROM RoundData r JOIN PersonalData p ON p.MemberNumber = r.MemberNumber JOIN TeesToCourses t ON t.CourseID = r.CourseID AND t.CourseRating = r.CourseRating WHERE r.CourseID = 1 AND r.RoundDate = CURDATE() - INTERVAL 3 DAY ORDER BY p.LastName").ToArray())
         Assert.Equal({"NoData"}, Rows("SELECT ID FROM FutureEvents WHERE ID = " & sID).ToArray())     ' the event posted for is deleted
         Assert.Contains("Snead", ReadPageHTMLToString("/Datafiles/Handicaps.html"))
