@@ -1563,7 +1563,7 @@ Public Class frmPostingPage
                                     Else
                                         For iCol = 5 To DataGridView1.Columns.Count - 1 ' - 6 doesn't include column handicap
                                             If Val(rowValues(iCol)) > 0 Then
-                                                iBadRow = i
+                                                iBadRow = i + 1
                                                 ' Setting the loop counter to Rows.Count ends the
                                                 ' outer For after this pass, so iBadRow keeps the
                                                 ' first bad row found.
@@ -1580,7 +1580,7 @@ Public Class frmPostingPage
                                     Else
                                         For iCol = 5 To DataGridView1.Columns.Count - 1 ' - 6 doesn't include column handicap
                                             If Val(rowValues(iCol)) > 0 Then
-                                                iBadRow = i
+                                                iBadRow = i + 1
                                                 i = DataGridView1.Rows.Count
                                                 Exit For
                                             End If
@@ -1738,7 +1738,7 @@ Public Class frmPostingPage
                                 x.Focus()
                                 Functions.MB("Tee not set. Please select a Tee for this and all Participants", False, 0)
                             ElseIf iBadRow > 0 Then
-                                DataGridView1.Rows.Item(iBadRow).Selected = True
+                                DataGridView1.Rows.Item(iBadRow - 1).Selected = True
                                 Dim x = Me
                                 x.Focus()
                                 Functions.MB("Bad score. A participant cannot win money and not have a score, or the score posted is out of range. If no score was turned in, you must decide to post an average or above average score, or set all winnings to '0'.", False, 0)

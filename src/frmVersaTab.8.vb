@@ -188,10 +188,10 @@ Partial Public Class frmVersaTab
                                     Else
                                         For i = 6 To DataGridView4.Columns.Count - 1
                                             If (Val(rowA(i)) > 0) Then
-                                                j = Row
+                                                j = Row + 1
                                                 ' Setting the loop variable to the row count ends
                                                 ' the outer loop after this row, so j keeps the
-                                                ' index of the first bad row found.
+                                                ' 1-based position of the first bad row found.
                                                 Row = DataGridView4.Rows.Count
                                                 Exit For
                                             End If
@@ -207,7 +207,7 @@ Partial Public Class frmVersaTab
                                     Else
                                         For i = 6 To DataGridView4.Columns.Count - 1
                                             If (Val(rowA(i)) > 0) Then
-                                                j = Row
+                                                j = Row + 1
                                                 Row = DataGridView4.Rows.Count
                                                 Exit For
                                             End If
@@ -400,7 +400,7 @@ Partial Public Class frmVersaTab
 
                             ElseIf j > 0 Then
 
-                                DataGridView4.Rows(j).Selected = True
+                                DataGridView4.Rows(j - 1).Selected = True
                                 Me.Focus()
                                 Call MB("Bad score. A participant cannot win money and not have a score, or the score posted is out of range. If no score was turned in, you must decide to post an average or above average score, or set all winnings to '0'.", False, 0)
                             End If

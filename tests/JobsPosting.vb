@@ -79,6 +79,7 @@ Public Class JobsPosting
     Public Sub Job19_PostingStoresScoresAndUpdatesThePages()
         Dim dDay As Date = Today.AddDays(-1)
         Dim pools As New List(Of String), tees As String = "", dPot As Double, sTab As String = "", sNext As String = "", sPosted As String = ""
+        Dim sDay As String = dDay.ToString("yyyy-MM-dd"), sRounds As String = "SELECT COUNT(*) FROM RoundData WHERE RoundDate = '" & sDay & "'", bad As String = ""
         Ui(Sub()
                Dim f As frmMain = Main()
                Dim pp As frmPostingPage = PostingPage(f, dDay)
@@ -95,6 +96,12 @@ Public Class JobsPosting
                For Each r As DataGridViewRow In pp.DataGridView2.Rows
                    If r.Visible Then pools.Add(String.Join(";", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value))))
                Next
+               Dim sBefore As String = Rows(sRounds)(0)
+               ClickCell(g, g.Rows(0).Cells("Score"), "200")       ' a bad score in the first row: nothing is posted
+               AnswerMB("OK")
+               pp.ToolStripButton4.PerformClick()
+               bad = String.Join("|", Rows(sRounds)(0) = sBefore, Messages.Where(Function(m) m.StartsWith("Bad score")).Count())
+               ClickCell(g, g.Rows(0).Cells("Score"), "88")
                AnswerMB("Yes")                 ' compute and update the site pages
                pp.ToolStripButton4.PerformClick()
                sTab = f.TabControl1.SelectedTab.Name
@@ -109,7 +116,7 @@ Public Class JobsPosting
         Assert.Equal({"Skins;20;17;3", "CTP;9;3;6", "Totals;$29.00;$20.00;$9.00"}, pools.ToArray())
         Assert.True(dPot = 9, String.Join(" / ", Messages))
         Assert.Equal("NextEvent", sTab)
-        Dim sDay As String = dDay.ToString("yyyy-MM-dd")
+        Assert.Equal("True|1", bad)             ' RoundData as it was, and the message
         Assert.Equal({"Hogan|88|20|2", "Palmer|85|23|10", "Player|90|18|5", "Snead|102|6|0"},
                      Rows("SELECT p.LastName, r.Score, r.Points, r.P1 FROM RoundData r JOIN PersonalData p ON p.MemberNumber = r.MemberNumber JOIN Courses c ON c.ID = r.CourseID WHERE c.CourseName = 'Lake Course' AND r.RoundDate = '" & sDay & "' ORDER BY p.LastName").ToArray())
         Assert.Equal("Player,Snead", sNext)
@@ -119,7 +126,7 @@ Public Class JobsPosting
 
     <Fact>
     Public Sub Job19_VersaTabPostsTheScheduledEventsScoresAndWinnings()
-        Dim sVersa As String = "", dPot As Double, sID As String = "", pools As New List(Of String)
+        Dim sVersa As String = "", dPot As Double, sID As String = "", pools As New List(Of String), bad As String = ""
         Ui(Sub()
                Dim f As frmMain = Main()
                AddMembers(f)
@@ -152,6 +159,13 @@ Public Class JobsPosting
                    For Each r As DataGridViewRow In g.Rows
                        If r.Visible Then pools.Add(String.Join(";", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value))))
                    Next
+                   Dim sRounds As String = "SELECT COUNT(*) FROM RoundData WHERE RoundDate = CURDATE() - INTERVAL 3 DAY"
+                   Dim sBefore As String = Rows(sRounds)(0)
+                   ClickCell(g4, g4.Rows(0).Cells("Score"), "200")     ' a bad score in the first row: nothing is posted
+                   AnswerMB("OK")
+                   vt.ToolStripButton15.PerformClick()
+                   bad = String.Join("|", Rows(sRounds)(0) = sBefore, Messages.Where(Function(m) m.StartsWith("Bad score")).Count(), Rows("SELECT COUNT(*) FROM FutureEvents WHERE ID = " & sID)(0))
+                   ClickCell(g4, g4.Rows(0).Cells("Score"), "85")
                    dPot = myEventData.Pot
                    AnswerMB("Yes")                 ' compute and update the site pages
                    AnswerMB("Yes")                 ' delete the scheduled event posted for
@@ -165,6 +179,7 @@ Public Class JobsPosting
            End Sub)
         Assert.Equal({"Skins;20;15;5", "CTP;0;0;0", "Totals;$20.00;$15.00;$5.00"}, pools.ToArray())
         Assert.True(dPot = 5, String.Join(" / ", Messages))
+        Assert.Equal("True|1|1", bad)           ' RoundData as it was, the message, and the event kept
         Assert.Equal({"Palmer|85|10|White", "Player|90|5|White", "Snead|102|0|White"},
                      Rows("SELECT p.LastName, r.Score, r.P1, t.Tee FROM RoundData r JOIN PersonalData p ON p.MemberNumber = r.MemberNumber JOIN TeesToCourses t ON t.CourseID = r.CourseID AND t.CourseRating = r.CourseRating WHERE r.CourseID = 1 AND r.RoundDate = CURDATE() - INTERVAL 3 DAY ORDER BY p.LastName").ToArray())
         Assert.Equal({"NoData"}, Rows("SELECT ID FROM FutureEvents WHERE ID = " & sID).ToArray())     ' the event posted for is deleted
