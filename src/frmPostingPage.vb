@@ -358,6 +358,8 @@ Public Class frmPostingPage
                     Next
                     Application.DoEvents()
                     bLoadingSavedData = True
+                    ' The pools grid first, so that each loaded pool cell's re-total finds its row.
+                    If sSavedPoolData <> "" Then Functions.LoadDGVFromDelimitedString(sSavedPoolData, DataGridView2, "~", -1)
                     ' Saved data taken before a course change is loaded with 3 as the last
                     ' argument instead of -1. The flag is then cleared.
                     If bCourseChanged Then
@@ -365,7 +367,6 @@ Public Class frmPostingPage
                     Else
                         Functions.LoadDGVFromDelimitedString(sSavedPostingData, DataGridView1, "~", -1)
                     End If
-                    If sSavedPoolData <> "" Then Functions.LoadDGVFromDelimitedString(sSavedPoolData, DataGridView2, "~", -1)
                     ' Rows saved without a course ID get the selected course, since posting needs
                     ' a Course on every row.
                     For r As Integer = 0 To DataGridView1.Rows.Count - 1
@@ -753,8 +754,8 @@ Public Class frmPostingPage
             End If
         End If
         ' The handler is on the grid, so the committed cell's own column is re-totalled, wherever
-        ' the current cell has gone.
-        If e.ColumnIndex > 6 Then UpdateCellWithColumnTotal(e.ColumnIndex)
+        ' the current cell has gone; as for a pool size edit, hidden pools are left alone.
+        If e.ColumnIndex > 6 AndAlso DataGridView1.Columns(e.ColumnIndex).Visible Then UpdateCellWithColumnTotal(e.ColumnIndex)
     End Sub
 
     Private Sub EditingComboBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)

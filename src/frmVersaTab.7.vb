@@ -68,6 +68,8 @@ Partial Public Class frmVersaTab
 
     '***CellValueChanged
     Private Sub DataGridView4_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView4.CellValueChanged
+        ' The committed cell's own pool column is re-totalled, wherever the current cell has gone.
+        If e.ColumnIndex > 6 Then UpdateCellWithColumnTotal(e.ColumnIndex)
     End Sub
 
 #End Region

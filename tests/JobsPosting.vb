@@ -144,6 +144,13 @@ Public Class JobsPosting
                    Dim ev As DataGridViewRow = vt.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells("ID").Value) = sID)
                    ClickRowHeader(vt.DataGridView1, ev)     ' the event, picked by its row's header
                    Pump(300)
+                   Dim g As DataGridView = vt.DataGridView5              ' Skins: 20 in the pool, 15 won, 5 to the pot; CTP: 10, 3, 7
+                   For i As Integer = 0 To 1
+                       g.CurrentCell = g.Rows(i).Cells("PoolSize")
+                       g.BeginEdit(True)
+                       g.EditingControl.Text = {"20", "10"}(i)
+                       g.EndEdit()
+                   Next
                    Dim sc As New Dictionary(Of String, String()) From {{"Palmer", {"85", "10"}}, {"Player", {"90", "5"}}, {"Snead", {"102", "0"}}}
                    Dim g4 As DataGridView = vt.DataGridView4
                    For Each r As DataGridViewRow In g4.Rows
@@ -151,11 +158,8 @@ Public Class JobsPosting
                        ClickCell(g4, r.Cells("Score"), v(0))         ' typed over the 0 a cell shows
                        If v(1) <> "0" Then ClickCell(g4, r.Cells(7), v(1))
                    Next
-                   Dim g As DataGridView = vt.DataGridView5              ' Skins: 20 in the pool, 15 won, 5 to the pot
-                   g.CurrentCell = g.Rows(0).Cells("PoolSize")
-                   g.BeginEdit(True)
-                   g.EditingControl.Text = "20"
-                   g.EndEdit()
+                   ClickCell(g4, g4.Rows(1).Cells(8), "3", False)     ' Player's CTP, ended by a click in another column
+                   ClickCell(g4, g4.Rows(0).Cells(7))
                    For Each r As DataGridViewRow In g.Rows
                        If r.Visible Then pools.Add(String.Join(";", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value))))
                    Next
@@ -177,8 +181,8 @@ Public Class JobsPosting
                    f.Close() : Pump(300)
                End Try
            End Sub)
-        Assert.Equal({"Skins;20;15;5", "CTP;0;0;0", "Totals;$20.00;$15.00;$5.00"}, pools.ToArray())
-        Assert.True(dPot = 5, String.Join(" / ", Messages))
+        Assert.Equal({"Skins;20;15;5", "CTP;10;3;7", "Totals;$30.00;$18.00;$12.00"}, pools.ToArray())
+        Assert.True(dPot = 12, String.Join(" / ", Messages))
         Assert.Equal("True|1|1", bad)           ' RoundData as it was, the message, and the event kept
         Assert.Equal({"Palmer|85|10|White", "Player|90|5|White", "Snead|102|0|White"},
                      Rows("SELECT p.LastName, r.Score, r.P1, t.Tee FROM RoundData r JOIN PersonalData p ON p.MemberNumber = r.MemberNumber JOIN TeesToCourses t ON t.CourseID = r.CourseID AND t.CourseRating = r.CourseRating WHERE r.CourseID = 1 AND r.RoundDate = CURDATE() - INTERVAL 3 DAY ORDER BY p.LastName").ToArray())
@@ -188,7 +192,7 @@ Public Class JobsPosting
 
     <Fact>
     Public Sub Job20_SavedPostingGridIsRestoredAfterARestart()
-        Dim saved As String = "", restored As String = "", sPool As String = ""
+        Dim saved As String = "", restored As String = "", sPool As String = "", logs As String() = Nothing
         Ui(Sub()
                Dim f As frmMain = Main()
                Dim pp As frmPostingPage = PostingPage(f, Today.AddDays(-2))
@@ -199,9 +203,12 @@ Public Class JobsPosting
                f.TabControl1.SelectTab("DataEditor")
                f.Close()                       ' the saved data goes to the site with the event data
                Pump(300)
+               Dim sLog As String = sWriteToPath & "\Errors\errlog.txt"
+               Dim sText As String = If(IO.File.Exists(sLog), IO.File.ReadAllText(sLog), "")
                AnswerMB("Yes")                 ' the posting page offers the saved data as it loads: import it
                f = Main()
                f.TabControl1.SelectTab("PostResults")
+               logs = {sText, If(IO.File.Exists(sLog), IO.File.ReadAllText(sLog), "")}
                pp = MyProject.Forms.frmPostingPage
                restored = GridText(pp.DataGridView1)
                sPool = CStr(pp.DataGridView2.Rows(0).Cells("PoolSize").Value)
@@ -210,6 +217,7 @@ Public Class JobsPosting
         Assert.Contains("|81|4|", saved)
         Assert.Equal(saved, restored)
         Assert.Equal("12", sPool)
+        Assert.Equal(logs(0), logs(1))          ' the import logs no error
     End Sub
 
     ' Each row's member, tee, score and winnings.
