@@ -358,6 +358,8 @@ Public Class frmPostingPage
                     Next
                     Application.DoEvents()
                     bLoadingSavedData = True
+                    ' The pools grid first, so that each loaded pool cell's re-total finds its row.
+                    If sSavedPoolData <> "" Then Functions.LoadDGVFromDelimitedString(sSavedPoolData, DataGridView2, "~", -1)
                     ' Saved data taken before a course change is loaded with 3 as the last
                     ' argument instead of -1. The flag is then cleared.
                     If bCourseChanged Then
@@ -365,7 +367,6 @@ Public Class frmPostingPage
                     Else
                         Functions.LoadDGVFromDelimitedString(sSavedPostingData, DataGridView1, "~", -1)
                     End If
-                    If sSavedPoolData <> "" Then Functions.LoadDGVFromDelimitedString(sSavedPoolData, DataGridView2, "~", -1)
                     ' Rows saved without a course ID get the selected course, since posting needs
                     ' a Course on every row.
                     For r As Integer = 0 To DataGridView1.Rows.Count - 1
@@ -753,8 +754,8 @@ Public Class frmPostingPage
             End If
         End If
         ' The handler is on the grid, so the committed cell's own column is re-totalled, wherever
-        ' the current cell has gone.
-        If e.ColumnIndex > 6 Then UpdateCellWithColumnTotal(e.ColumnIndex)
+        ' the current cell has gone; as for a pool size edit, hidden pools are left alone.
+        If e.ColumnIndex > 6 AndAlso DataGridView1.Columns(e.ColumnIndex).Visible Then UpdateCellWithColumnTotal(e.ColumnIndex)
     End Sub
 
     Private Sub EditingComboBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
@@ -847,7 +848,9 @@ Public Class frmPostingPage
 
         If DataGridView1.CurrentCell IsNot Nothing Then
 
-            If e.CellStyle.Tag = "editable" Then
+            ' Under Mono a list takes each typed key alone ("85" finds 80, then 55), so the Score
+            ' editor takes typed text as the pool editors do; only its items are kept.
+            If e.CellStyle.Tag = "editable" Or DataGridView1.CurrentCell.OwningColumn.Name = "Score" Then
 
                 Dim dgv As DataGridView = DirectCast(sender, DataGridView)
 
@@ -1561,7 +1564,7 @@ Public Class frmPostingPage
                                     Else
                                         For iCol = 5 To DataGridView1.Columns.Count - 1 ' - 6 doesn't include column handicap
                                             If Val(rowValues(iCol)) > 0 Then
-                                                iBadRow = i
+                                                iBadRow = i + 1
                                                 ' Setting the loop counter to Rows.Count ends the
                                                 ' outer For after this pass, so iBadRow keeps the
                                                 ' first bad row found.
@@ -1578,7 +1581,7 @@ Public Class frmPostingPage
                                     Else
                                         For iCol = 5 To DataGridView1.Columns.Count - 1 ' - 6 doesn't include column handicap
                                             If Val(rowValues(iCol)) > 0 Then
-                                                iBadRow = i
+                                                iBadRow = i + 1
                                                 i = DataGridView1.Rows.Count
                                                 Exit For
                                             End If
@@ -1736,7 +1739,7 @@ Public Class frmPostingPage
                                 x.Focus()
                                 Functions.MB("Tee not set. Please select a Tee for this and all Participants", False, 0)
                             ElseIf iBadRow > 0 Then
-                                DataGridView1.Rows.Item(iBadRow).Selected = True
+                                DataGridView1.Rows.Item(iBadRow - 1).Selected = True
                                 Dim x = Me
                                 x.Focus()
                                 Functions.MB("Bad score. A participant cannot win money and not have a score, or the score posted is out of range. If no score was turned in, you must decide to post an average or above average score, or set all winnings to '0'.", False, 0)

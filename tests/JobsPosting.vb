@@ -61,7 +61,7 @@ Public Class JobsPosting
         pp.ToolStripButton3.PerformClick()
     End Sub
 
-    ' Adds every member with the "+" button, picks the majority tee, and fills in each one's score and types the Skins winnings.
+    ' Adds every member with the "+" button, picks the majority tee, and types each one's score and Skins winnings.
     Private Shared Sub FillGrid(ByVal pp As frmPostingPage, ByVal sScores As String())
         OnModal(Of frmGetMajorityTee)(Sub(t)           ' no member's tee is at the Lake Course
                                           t.cmbTees.SelectedItem = "Red"
@@ -70,8 +70,8 @@ Public Class JobsPosting
         AddParticipants(pp, Names.Select(Function(n) n.Split(","c)(0)).ToArray())
         For Each r As DataGridViewRow In pp.DataGridView1.Rows
             Dim v As String() = sScores(Array.IndexOf(Names, r.Cells("LastName").Value & "," & r.Cells("FirstName").Value)).Split("/"c)
-            r.Cells("Score").Value = v(0)
-            If v(1) <> "0" Then ClickCell(pp.DataGridView1, r.Cells(7), v(1))     ' typed into the cell that shows 0
+            ClickCell(pp.DataGridView1, r.Cells("Score"), v(0))     ' typed over the 0 a cell shows
+            If v(1) <> "0" Then ClickCell(pp.DataGridView1, r.Cells(7), v(1))
         Next
     End Sub
 
@@ -79,11 +79,12 @@ Public Class JobsPosting
     Public Sub Job19_PostingStoresScoresAndUpdatesThePages()
         Dim dDay As Date = Today.AddDays(-1)
         Dim pools As New List(Of String), tees As String = "", dPot As Double, sTab As String = "", sNext As String = "", sPosted As String = ""
+        Dim sDay As String = dDay.ToString("yyyy-MM-dd"), sRounds As String = "SELECT COUNT(*) FROM RoundData WHERE RoundDate = '" & sDay & "'", bad As String = ""
         Ui(Sub()
                Dim f As frmMain = Main()
                Dim pp As frmPostingPage = PostingPage(f, dDay)
                dPot = myEventData.Pot
-               FillGrid(pp, {"85/10", "90/5", "95/0", "88/0"})     ' four members added with "+" in one go
+               FillGrid(pp, {"85/10", "90/5", "102/0", "88/0"})    ' four members added with "+" in one go
                tees = String.Join(",", pp.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Tee").Value))
                TypePoolSize(pp, 0, "20")       ' Skins: 20 in the pool, 17 won, 3 to the pot
                TypePoolSize(pp, 1, "9")        ' CTP: 9 in the pool, 3 won, 6 to the pot
@@ -95,6 +96,12 @@ Public Class JobsPosting
                For Each r As DataGridViewRow In pp.DataGridView2.Rows
                    If r.Visible Then pools.Add(String.Join(";", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value))))
                Next
+               Dim sBefore As String = Rows(sRounds)(0)
+               ClickCell(g, g.Rows(0).Cells("Score"), "200")       ' a bad score in the first row: nothing is posted
+               AnswerMB("OK")
+               pp.ToolStripButton4.PerformClick()
+               bad = String.Join("|", Rows(sRounds)(0) = sBefore, Messages.Where(Function(m) m.StartsWith("Bad score")).Count())
+               ClickCell(g, g.Rows(0).Cells("Score"), "88")
                AnswerMB("Yes")                 ' compute and update the site pages
                pp.ToolStripButton4.PerformClick()
                sTab = f.TabControl1.SelectedTab.Name
@@ -109,8 +116,8 @@ Public Class JobsPosting
         Assert.Equal({"Skins;20;17;3", "CTP;9;3;6", "Totals;$29.00;$20.00;$9.00"}, pools.ToArray())
         Assert.True(dPot = 9, String.Join(" / ", Messages))
         Assert.Equal("NextEvent", sTab)
-        Dim sDay As String = dDay.ToString("yyyy-MM-dd")
-        Assert.Equal({"Hogan|88|20|2", "Palmer|85|23|10", "Player|90|18|5", "Snead|95|13|0"},
+        Assert.Equal("True|1", bad)             ' RoundData as it was, and the message
+        Assert.Equal({"Hogan|88|20|2", "Palmer|85|23|10", "Player|90|18|5", "Snead|102|6|0"},
                      Rows("SELECT p.LastName, r.Score, r.Points, r.P1 FROM RoundData r JOIN PersonalData p ON p.MemberNumber = r.MemberNumber JOIN Courses c ON c.ID = r.CourseID WHERE c.CourseName = 'Lake Course' AND r.RoundDate = '" & sDay & "' ORDER BY p.LastName").ToArray())
         Assert.Equal("Player,Snead", sNext)
         Assert.Equal(Today.AddDays(6), CDate(Rows("SELECT NextEventDate FROM EventData")(0)))
@@ -119,7 +126,7 @@ Public Class JobsPosting
 
     <Fact>
     Public Sub Job19_VersaTabPostsTheScheduledEventsScoresAndWinnings()
-        Dim sVersa As String = "", dPot As Double, sID As String = "", pools As New List(Of String)
+        Dim sVersa As String = "", dPot As Double, sID As String = "", pools As New List(Of String), bad As String = ""
         Ui(Sub()
                Dim f As frmMain = Main()
                AddMembers(f)
@@ -137,20 +144,32 @@ Public Class JobsPosting
                    Dim ev As DataGridViewRow = vt.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells("ID").Value) = sID)
                    ClickRowHeader(vt.DataGridView1, ev)     ' the event, picked by its row's header
                    Pump(300)
-                   Dim sc As New Dictionary(Of String, String()) From {{"Palmer", {"85", "10"}}, {"Player", {"90", "5"}}, {"Snead", {"95", "0"}}}
-                   For Each r As DataGridViewRow In vt.DataGridView4.Rows
-                       Dim v As String() = sc(CStr(r.Cells("LastName").Value))
-                       r.Cells("Score").Value = v(0)
-                       If v(1) <> "0" Then ClickCell(vt.DataGridView4, r.Cells(7), v(1))
+                   Dim g As DataGridView = vt.DataGridView5              ' Skins: 20 in the pool, 15 won, 5 to the pot; CTP: 10, 3, 7
+                   For i As Integer = 0 To 1
+                       g.CurrentCell = g.Rows(i).Cells("PoolSize")
+                       g.BeginEdit(True)
+                       g.EditingControl.Text = {"20", "10"}(i)
+                       g.EndEdit()
                    Next
-                   Dim g As DataGridView = vt.DataGridView5              ' Skins: 20 in the pool, 15 won, 5 to the pot
-                   g.CurrentCell = g.Rows(0).Cells("PoolSize")
-                   g.BeginEdit(True)
-                   g.EditingControl.Text = "20"
-                   g.EndEdit()
+                   Dim sc As New Dictionary(Of String, String()) From {{"Palmer", {"85", "10"}}, {"Player", {"90", "5"}}, {"Snead", {"102", "0"}}}
+                   Dim g4 As DataGridView = vt.DataGridView4
+                   For Each r As DataGridViewRow In g4.Rows
+                       Dim v As String() = sc(CStr(r.Cells("LastName").Value))
+                       ClickCell(g4, r.Cells("Score"), v(0))         ' typed over the 0 a cell shows
+                       If v(1) <> "0" Then ClickCell(g4, r.Cells(7), v(1))
+                   Next
+                   ClickCell(g4, g4.Rows(1).Cells(8), "3", False)     ' Player's CTP, ended by a click in another column
+                   ClickCell(g4, g4.Rows(0).Cells(7))
                    For Each r As DataGridViewRow In g.Rows
                        If r.Visible Then pools.Add(String.Join(";", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value))))
                    Next
+                   Dim sRounds As String = "SELECT COUNT(*) FROM RoundData WHERE RoundDate = CURDATE() - INTERVAL 3 DAY"
+                   Dim sBefore As String = Rows(sRounds)(0)
+                   ClickCell(g4, g4.Rows(0).Cells("Score"), "200")     ' a bad score in the first row: nothing is posted
+                   AnswerMB("OK")
+                   vt.ToolStripButton15.PerformClick()
+                   bad = String.Join("|", Rows(sRounds)(0) = sBefore, Messages.Where(Function(m) m.StartsWith("Bad score")).Count(), Rows("SELECT COUNT(*) FROM FutureEvents WHERE ID = " & sID)(0))
+                   ClickCell(g4, g4.Rows(0).Cells("Score"), "85")
                    dPot = myEventData.Pot
                    AnswerMB("Yes")                 ' compute and update the site pages
                    AnswerMB("Yes")                 ' delete the scheduled event posted for
@@ -162,9 +181,10 @@ Public Class JobsPosting
                    f.Close() : Pump(300)
                End Try
            End Sub)
-        Assert.Equal({"Skins;20;15;5", "CTP;0;0;0", "Totals;$20.00;$15.00;$5.00"}, pools.ToArray())
-        Assert.True(dPot = 5, String.Join(" / ", Messages))
-        Assert.Equal({"Palmer|85|10|White", "Player|90|5|White", "Snead|95|0|White"},
+        Assert.Equal({"Skins;20;15;5", "CTP;10;3;7", "Totals;$30.00;$18.00;$12.00"}, pools.ToArray())
+        Assert.True(dPot = 12, String.Join(" / ", Messages))
+        Assert.Equal("True|1|1", bad)           ' RoundData as it was, the message, and the event kept
+        Assert.Equal({"Palmer|85|10|White", "Player|90|5|White", "Snead|102|0|White"},
                      Rows("SELECT p.LastName, r.Score, r.P1, t.Tee FROM RoundData r JOIN PersonalData p ON p.MemberNumber = r.MemberNumber JOIN TeesToCourses t ON t.CourseID = r.CourseID AND t.CourseRating = r.CourseRating WHERE r.CourseID = 1 AND r.RoundDate = CURDATE() - INTERVAL 3 DAY ORDER BY p.LastName").ToArray())
         Assert.Equal({"NoData"}, Rows("SELECT ID FROM FutureEvents WHERE ID = " & sID).ToArray())     ' the event posted for is deleted
         Assert.Contains("Snead", ReadPageHTMLToString("/Datafiles/Handicaps.html"))
@@ -172,7 +192,7 @@ Public Class JobsPosting
 
     <Fact>
     Public Sub Job20_SavedPostingGridIsRestoredAfterARestart()
-        Dim saved As String = "", restored As String = "", sPool As String = ""
+        Dim saved As String = "", restored As String = "", sPool As String = "", logs As String() = Nothing
         Ui(Sub()
                Dim f As frmMain = Main()
                Dim pp As frmPostingPage = PostingPage(f, Today.AddDays(-2))
@@ -183,9 +203,12 @@ Public Class JobsPosting
                f.TabControl1.SelectTab("DataEditor")
                f.Close()                       ' the saved data goes to the site with the event data
                Pump(300)
+               Dim sLog As String = sWriteToPath & "\Errors\errlog.txt"
+               Dim sText As String = If(IO.File.Exists(sLog), IO.File.ReadAllText(sLog), "")
                AnswerMB("Yes")                 ' the posting page offers the saved data as it loads: import it
                f = Main()
                f.TabControl1.SelectTab("PostResults")
+               logs = {sText, If(IO.File.Exists(sLog), IO.File.ReadAllText(sLog), "")}
                pp = MyProject.Forms.frmPostingPage
                restored = GridText(pp.DataGridView1)
                sPool = CStr(pp.DataGridView2.Rows(0).Cells("PoolSize").Value)
@@ -194,6 +217,7 @@ Public Class JobsPosting
         Assert.Contains("|81|4|", saved)
         Assert.Equal(saved, restored)
         Assert.Equal("12", sPool)
+        Assert.Equal(logs(0), logs(1))          ' the import logs no error
     End Sub
 
     ' Each row's member, tee, score and winnings.
