@@ -19,7 +19,7 @@ Public Class DeleteKeyDataGridView
         If Not Focused Then Focus()
         Dim h As HitTestInfo = HitTest(e.X, e.Y)
         If h.Type = DataGridViewHitTestType.RowHeader AndAlso CurrentRow IsNot Rows(h.RowIndex) Then
-            SetCurrentCellAddressCore(Rows(h.RowIndex).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible).ColumnIndex, h.RowIndex, True, False, True)
+            SetCurrentCellAddressCore(FirstVisibleCell(Rows(h.RowIndex)).ColumnIndex, h.RowIndex, True, False, True)
         End If
         MyBase.OnMouseDown(e)
     End Sub
@@ -31,16 +31,16 @@ Public Class DeleteKeyDataGridView
         If h.Type = DataGridViewHitTestType.RowHeader Then OnRowHeaderMouseDoubleClick(New DataGridViewCellMouseEventArgs(-1, h.RowIndex, e.X, e.Y, e))
     End Sub
 
-    ' The row becomes current at its first visible cell, as when the user picks it.
-    Private Sub MakeCurrent(ByVal r As DataGridViewRow)
-        CurrentCell = r.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
-    End Sub
+    ' A row becomes current at its first visible cell, as when the user picks it.
+    Private Function FirstVisibleCell(ByVal r As DataGridViewRow) As DataGridViewCell
+        Return r.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+    End Function
 
     Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
         If e.KeyCode <> Keys.Delete Then Return MyBase.ProcessDataGridViewKey(e)
         If Not AllowUserToDeleteRows Then Return False
         For Each r As DataGridViewRow In SelectedRows.Cast(Of DataGridViewRow).Where(Function(x) Not x.IsNewRow).ToList()
-            If CurrentRow IsNot r Then MakeCurrent(r)
+            If CurrentRow IsNot r Then CurrentCell = FirstVisibleCell(r)
             Dim d As New DataGridViewRowCancelEventArgs(r)
             OnUserDeletingRow(d)
             If Not d.Cancel Then
