@@ -14,12 +14,18 @@ Public Class DeleteKeyDataGridView
     ' Under Mono a grid that had the focus before a message box does not get it back from a click, and a click
     ' on a row's header selects the row but leaves the current row where it was (after a delete its
     ' CurrentCellAddress still names the old index, so the rows are compared). Here the row becomes current
-    ' first, keeping the selection, so that the click's selection changes name the new row, as on .NET.
+    ' first, so that the click's selection changes name the new row, as on .NET. A bound grid's new position
+    ' clears the selection, and a Ctrl-click adds the row to it, so for Ctrl the selection is kept where several
+    ' rows may be selected, and cleared where one may, for the click to select its row alone, as on .NET.
     Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
         If Not Focused Then Focus()
         Dim h As HitTestInfo = HitTest(e.X, e.Y)
         If h.Type = DataGridViewHitTestType.RowHeader AndAlso CurrentRow IsNot Rows(h.RowIndex) Then
+            Dim kept As List(Of DataGridViewRow) = SelectedRows.Cast(Of DataGridViewRow).ToList()
             SetCurrentCellAddressCore(FirstVisibleCell(Rows(h.RowIndex)).ColumnIndex, h.RowIndex, True, False, True)
+            If ModifierKeys.HasFlag(Keys.Control) Then
+                If MultiSelect Then kept.ForEach(Sub(r) r.Selected = True) Else ClearSelection()
+            End If
         End If
         MyBase.OnMouseDown(e)
     End Sub
@@ -67,7 +73,10 @@ Public Class DeleteKeyDataGridView
             If DataGridView.DataSource Is Nothing Then
                 MyBase.Remove(dataGridViewRow)
             Else
+                ' Mono clears the selection as the source moves, so the other selected rows are selected again.
+                Dim kept As List(Of DataGridViewRow) = DataGridView.SelectedRows.Cast(Of DataGridViewRow).Where(Function(r) r IsNot dataGridViewRow).ToList()
                 CType(DataGridView.BindingContext(DataGridView.DataSource, DataGridView.DataMember), CurrencyManager).RemoveAt(dataGridViewRow.Index)
+                kept.ForEach(Sub(r) r.Selected = True)
                 ' Mono raises CurrentCellChanged while the grid's rows and the source are out of step, so the
                 ' handlers hear of the row that is now current once more.
                 CType(DataGridView, DeleteKeyDataGridView).OnCurrentCellChanged(EventArgs.Empty)

@@ -274,7 +274,7 @@ Public Class frmFutureEvents
                     bOK = False
                     If MB("An Event for that Date Already Exists! Do you want to Continue?", 4, "Continue?") = 6 Then
                         SQL = "Insert Into FutureEvents (EventDate, EventData, EventCourse, EventTime, TeeTimes, Note, SavedOrder) Values ('" & _
-                       sNewDate & "', 'NoData', " & myCourse.ID & ", '" & sTime & "', " & CInt(Val(CBOTimes.Text)) & ", '" & tbNote.Text.Trim.Replace("'", "''") & "', '" & sOrder & "')"
+                       sNewDate & "', 'NoData', " & myCourse.ID & ", '" & sTime & "', " & CInt(Val(sTeeTimes)) & ", '" & sNote & "', '" & sOrder & "')"
                         SendSQL(myEventData.LeagueName.Replace(" ", "").ToLower, SQL)
                         bOK = True
                         FillEventsGrid()

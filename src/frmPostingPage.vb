@@ -1733,8 +1733,8 @@ Public Class frmPostingPage
                                         Label5.Text = "Total Pot to Date = " & Format(myEventData.Pot, "$0.00")
                                     End If
                                 End If
-                            ElseIf iWarningRow = 1 Then
-                                DataGridView1.Rows.Item(iWarningRow).Selected = True
+                            ElseIf iWarningRow > 0 Then
+                                DataGridView1.Rows.Item(iWarningRow - 1).Selected = True
                                 Dim x = Me
                                 x.Focus()
                                 Functions.MB("Tee not set. Please select a Tee for this and all Participants", False, 0)

@@ -204,6 +204,7 @@ Partial Public Class frmVersaTab
                     ' Replace changes every occurrence of the old game text, on the tee sheet
                     ' and the score cards alike.
                     If InStr(WebBrowser1.DocumentText, sOldGame) <> 0 Then
+                        GALVOVIOVariables.sSavedScoreCards = GALVOVIOVariables.sSavedScoreCards.Replace(sOldGame, sNewGame)
                         ' An unposted sheet is changed only on screen and in the held
                         ' score-card text, and both go out on the next send.
                         If GALVOVIOVariables.bTeeTimesGeneratedButNotPosted Then

@@ -393,8 +393,8 @@ Partial Public Class frmVersaTab
 
                                 End If
 
-                            ElseIf k = 1 Then
-                                DataGridView4.Rows(k).Selected = True
+                            ElseIf k > 0 Then
+                                DataGridView4.Rows(k - 1).Selected = True
                                 Me.Focus()
                                 Call MB("Tee not set. Please select a Tee for this and all Participants", False, 0)
 

@@ -709,6 +709,7 @@ Public Class frmViewer
                     Dim sNewGame As String = sSavedLastGame
                     If InStr(WebBrowser1.DocumentText, sOldGame) <> 0 Then
                         Dim sNewHTML As String
+                        sSavedScoreCards = sSavedScoreCards.Replace(sOldGame, sNewGame)
                         ' For an unsent sheet only the local page and sScoreCardText change, and
                         ' Send uploads them later.
                         If bTeeTimesGeneratedButNotPosted Then

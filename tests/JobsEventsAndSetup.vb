@@ -23,7 +23,7 @@ Public Class JobsEventsAndSetup
     End Function
 
     ' Adds the event with 5 tee times on the scheduled-events page f (frmFutureEvents or frmVersaTab) with the e-mail,
-    ' a week after one with none (the first row), gives it a guest, adds member 1302 with the Blue tee through
+    ' a week after one with none (the first row), and one with 3 on that one's date, gives it a guest, adds member 1302 with the Blue tee through
     ' frmAddTeeAndStatus, removes him from the participants grid, changes the note and deletes the event, the last of two, each picked by a click on its
     ' row's header after the other's; r gets what the site holds, and the events left on the page.
     Private Shared Sub RunEvent(ByVal f As Object, ByVal sDate As Date, ByVal participants As DataGridView, ByVal guests As Func(Of String), ByVal r As List(Of String))
@@ -38,6 +38,15 @@ Public Class JobsEventsAndSetup
         c("Button1").PerformClick()
         Dim sID As String = Col("SELECT ID FROM FutureEvents WHERE EventDate = '" & sDate.ToString("yyyy-MM-dd") & "'").Single()
         r.Add(Col("SELECT CONCAT_WS('|', EventCourse, TeeTimes, Note, EventData) FROM FutureEvents WHERE ID = " & sID).Single())
+        Dim sSame As String = " FROM FutureEvents WHERE EventDate = '" & sDate.AddDays(-7).ToString("yyyy-MM-dd") & "' AND ID <> " & sOther
+        c("DateTimePicker2").Value = sDate.AddDays(-7)      ' a second event on the Earlier one's date
+        c("CBOTimes").Text = "3"
+        c("tbNote").Text = "Second tee"
+        AnswerMB("Yes")                           ' add it all the same
+        AnswerMB("No")                            ' no e-mail
+        c("Button1").PerformClick()
+        r.Add(Col("SELECT CONCAT_WS('|', TeeTimes, Note)" & sSame).Single())
+        SendSQL(sCurrentLeague, "DELETE" & sSame)
         SendSQL(sCurrentLeague, "INSERT INTO Guests (FirstName, LastName, MemberNumber, EventID) VALUES ('Gus', 'Guest', 1302, " & sID & ")")
         Dim g As DataGridView = c("DataGridView1")
         Dim PickEvent As Action = Sub()
@@ -93,8 +102,8 @@ Public Class JobsEventsAndSetup
                RunEvent(t, #8/1/2030#, t.DataGridView4, Function() t.tsGuestCbo.Text, v)
                ScheduledEvents(False, False)
            End Sub)
-        Assert.Equal({"1|5|Bring water|NoData", "1302_Blue_Yes", "Guest List (1)", "NoData", "Earlier;Bring hats", "NoData", "Earlier"}, r)
-        Assert.Equal({"1|5|Bring water|NoData", "1302_Blue_Yes", "Guest List (1)", "NoData", "Earlier;Bring hats", "NoData", "Earlier"}, v)
+        Assert.Equal({"1|5|Bring water|NoData", "3|Second tee", "1302_Blue_Yes", "Guest List (1)", "NoData", "Earlier;Bring hats", "NoData", "Earlier"}, r)
+        Assert.Equal({"1|5|Bring water|NoData", "3|Second tee", "1302_Blue_Yes", "Guest List (1)", "NoData", "Earlier;Bring hats", "NoData", "Earlier"}, v)
         Assert.Equal(CStr(iMails + 2), Outbox()(0))
         Assert.Matches("on 2030-07-04 .* There were 5 Tee Times", sMail)      ' not the first row's count
         Assert.Contains("There was a New Event at Home Course on 2030-08-01", Outbox()(1))
@@ -155,8 +164,11 @@ Public Class JobsEventsAndSetup
                Main()
                Dim saved As String() = {Col(sPools).Single(), CStr(myFlights.qty), GetIniSetting("1", sIniFileName, "Settings", "SortBy")}
                OnModal(Of frmFlights)(Sub(f)
-                                          f.cboFlights.SelectedItem = 2
                                           Dim g As DataGridView = f.DataGridView1
+                                          f.cboFlights.SelectedItem = 2
+                                          f.cboFlights.SelectedItem = 1       ' back to the new league's one flight
+                                          r.Add(String.Join(";", g.Rows.Cast(Of DataGridViewRow).Select(Function(x) x.Cells("FlightName").Value)))
+                                          f.cboFlights.SelectedItem = 2
                                           g.Rows(0).Cells("FlightName").Value = "North"
                                           g.Rows(1).Cells("FlightName").Value = ""
                                           f.OK.PerformClick()         ' refused: a blank name
@@ -186,7 +198,7 @@ Public Class JobsEventsAndSetup
                GetPools(myPools)
                WriteIniSetting(saved(2), sIniFileName, "Settings", "SortBy")
            End Sub)
-        Assert.Equal({"0#2;2#1,North,1," & #8:00:00 AM#.ToShortTimeString() & "|2,South,1," & #9:10:00 AM#.ToShortTimeString() & " 2",
+        Assert.Equal({"A", "0#2;1#1,A,1,8:00 AM;2#1,North,1," & #8:00:00 AM#.ToShortTimeString() & "|2,South,1," & #9:10:00 AM#.ToShortTimeString() & " 2",
                       "1|Skins|0|Closest|Pool3|Pool 6 1 Skins 2", "Row 2 has a bad Value. It cannot be blank."}, r)
     End Sub
 

@@ -61,10 +61,10 @@ Public Class JobsPosting
         pp.ToolStripButton3.PerformClick()
     End Sub
 
-    ' Adds every member with the "+" button, picks the majority tee, and types each one's score and Skins winnings.
-    Private Shared Sub FillGrid(ByVal pp As frmPostingPage, ByVal sScores As String())
+    ' Adds every member with the "+" button, picks or types the majority tee, and types each one's score and Skins winnings.
+    Private Shared Sub FillGrid(ByVal pp As frmPostingPage, ByVal sScores As String(), ByVal sTee As String)
         OnModal(Of frmGetMajorityTee)(Sub(t)           ' no member's tee is at the Lake Course
-                                          t.cmbTees.SelectedItem = "Red"
+                                          t.cmbTees.Text = sTee
                                           t.Button1.PerformClick()
                                       End Sub)
         AddParticipants(pp, Names.Select(Function(n) n.Split(","c)(0)).ToArray())
@@ -79,24 +79,29 @@ Public Class JobsPosting
     Public Sub Job19_PostingStoresScoresAndUpdatesThePages()
         Dim dDay As Date = Today.AddDays(-1)
         Dim pools As New List(Of String), tees As String = "", dPot As Double, sTab As String = "", sNext As String = "", sPosted As String = ""
-        Dim sDay As String = dDay.ToString("yyyy-MM-dd"), sRounds As String = "SELECT COUNT(*) FROM RoundData WHERE RoundDate = '" & sDay & "'", bad As String = ""
+        Dim sDay As String = dDay.ToString("yyyy-MM-dd"), sRounds As String = "SELECT COUNT(*) FROM RoundData WHERE RoundDate = '" & sDay & "'", bad As String = "", blank As String = ""
         Ui(Sub()
                Dim f As frmMain = Main()
                Dim pp As frmPostingPage = PostingPage(f, dDay)
                dPot = myEventData.Pot
-               FillGrid(pp, {"85/10", "90/5", "102/0", "88/0"})    ' four members added with "+" in one go
-               tees = String.Join(",", pp.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Tee").Value))
+               AnswerMB("OK")                  ' a tee must be set
+               FillGrid(pp, {"85/10", "90/5", "102/0", "88/0"}, " ")    ' four members added with "+" in one go, a space typed for the tee
+               Dim g As DataGridView = pp.DataGridView1
+               Dim sBefore As String = Rows(sRounds)(0)
+               AnswerMB("OK")
+               pp.ToolStripButton4.PerformClick()                      ' no tee: nothing is posted, the last blank row is shown
+               blank = String.Join("|", Rows(sRounds)(0) = sBefore, Messages.Where(Function(m) m.StartsWith("Tee not set")).Count(), String.Join(",", g.SelectedRows.Cast(Of DataGridViewRow).Select(Function(r) r.Index)))
+               pp.ToolStripDropDownButton1.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = "Set all Tees to Red").PerformClick()
+               tees = String.Join(",", g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Tee").Value))
                TypePoolSize(pp, 0, "20")       ' Skins: 20 in the pool, 17 won, 3 to the pot
                TypePoolSize(pp, 1, "9")        ' CTP: 9 in the pool, 3 won, 6 to the pot
-               Dim g As DataGridView = pp.DataGridView1         ' CTP 3 on the last row (the edit ended by Enter)
-               ClickCell(g, g.Rows(g.RowCount - 1).Cells(8), "3")
+               ClickCell(g, g.Rows(g.RowCount - 1).Cells(8), "3")      ' CTP 3 on the last row (the edit ended by Enter)
                sPosted = CStr(pp.DataGridView2.Rows(1).Cells("Posted").Value)
                ClickCell(g, g.Rows(0).Cells(7), "2", False)     ' Skins 2 on the first (ended by a click elsewhere)
                ClickCell(g, g.Rows(1).Cells("LastName"))
                For Each r As DataGridViewRow In pp.DataGridView2.Rows
                    If r.Visible Then pools.Add(String.Join(";", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value))))
                Next
-               Dim sBefore As String = Rows(sRounds)(0)
                ClickCell(g, g.Rows(0).Cells("Score"), "200")       ' a bad score in the first row: nothing is posted
                AnswerMB("OK")
                pp.ToolStripButton4.PerformClick()
@@ -111,7 +116,8 @@ Public Class JobsPosting
                sNext = String.Join(",", pp.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("LastName").Value))
                pp.ToolStripButton6.PerformClick()
            End Sub)
-        Assert.Equal("Red,Red,Red,Red", tees)    ' the majority tee picked
+        Assert.Equal("True|1|3", blank)         ' RoundData as it was, the message, and the last row selected
+        Assert.Equal("Red,Red,Red,Red", tees)    ' the tee set for all
         Assert.Equal("3", sPosted)               ' the pools grid follows each amount as its edit ends
         Assert.Equal({"Skins;20;17;3", "CTP;9;3;6", "Totals;$29.00;$20.00;$9.00"}, pools.ToArray())
         Assert.True(dPot = 9, String.Join(" / ", Messages))
@@ -126,14 +132,14 @@ Public Class JobsPosting
 
     <Fact>
     Public Sub Job19_VersaTabPostsTheScheduledEventsScoresAndWinnings()
-        Dim sVersa As String = "", dPot As Double, sID As String = "", pools As New List(Of String), bad As String = ""
+        Dim sVersa As String = "", dPot As Double, sID As String = "", pools As New List(Of String), bad As String = "", blank As String = ""
         Ui(Sub()
                Dim f As frmMain = Main()
                AddMembers(f)
                myPools.P(0).used = True : myPools.P(0).name = "Skins"
                myPools.P(1).used = True : myPools.P(1).name = "CTP"
                SavePools(myPools)
-               SendSQL("demoleague", "INSERT INTO FutureEvents (EventDate, EventCourse, EventData) SELECT CURDATE() - INTERVAL 3 DAY, 1, GROUP_CONCAT(CONCAT(MemberNumber, '_White_Yes') SEPARATOR '~') FROM PersonalData WHERE LastName IN ('Palmer', 'Player', 'Snead')")
+               SendSQL("demoleague", "INSERT INTO FutureEvents (EventDate, EventCourse, EventData) SELECT CURDATE() - INTERVAL 3 DAY, 1, GROUP_CONCAT(CONCAT(MemberNumber, IF(LastName = 'Snead', '_ _Yes', '_White_Yes')) SEPARATOR '~') FROM PersonalData WHERE LastName IN ('Palmer', 'Player', 'Snead')")
                sID = Rows("SELECT MAX(ID) FROM FutureEvents")(0)
                Dim bFuture As Boolean = myEventData.UseFutureEvents
                sVersa = GetIniSetting("False", sIniFileName, "Settings", "UseVersaTab")
@@ -165,6 +171,10 @@ Public Class JobsPosting
                    Next
                    Dim sRounds As String = "SELECT COUNT(*) FROM RoundData WHERE RoundDate = CURDATE() - INTERVAL 3 DAY"
                    Dim sBefore As String = Rows(sRounds)(0)
+                   AnswerMB("OK")
+                   vt.ToolStripButton15.PerformClick()              ' Snead's saved tee is blank: nothing is posted, his row is shown
+                   blank = String.Join("|", Rows(sRounds)(0) = sBefore, Messages.Where(Function(m) m.StartsWith("Tee not set")).Count(), String.Join(",", g4.SelectedRows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("LastName").Value)))
+                   ClickCell(g4, g4.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("LastName").Value) = "Snead").Cells("Tee"), "White")
                    ClickCell(g4, g4.Rows(0).Cells("Score"), "200")     ' a bad score in the first row: nothing is posted
                    AnswerMB("OK")
                    vt.ToolStripButton15.PerformClick()
@@ -183,6 +193,7 @@ Public Class JobsPosting
            End Sub)
         Assert.Equal({"Skins;20;15;5", "CTP;10;3;7", "Totals;$30.00;$18.00;$12.00"}, pools.ToArray())
         Assert.True(dPot = 12, String.Join(" / ", Messages))
+        Assert.Equal("True|1|Snead", blank)     ' RoundData as it was, the message, and his row selected
         Assert.Equal("True|1|1", bad)           ' RoundData as it was, the message, and the event kept
         Assert.Equal({"Palmer|85|10|White", "Player|90|5|White", "Snead|102|0|White"},
                      Rows("SELECT p.LastName, r.Score, r.P1, t.Tee FROM RoundData r JOIN PersonalData p ON p.MemberNumber = r.MemberNumber JOIN TeesToCourses t ON t.CourseID = r.CourseID AND t.CourseRating = r.CourseRating WHERE r.CourseID = 1 AND r.RoundDate = CURDATE() - INTERVAL 3 DAY ORDER BY p.LastName").ToArray())
@@ -196,7 +207,7 @@ Public Class JobsPosting
         Ui(Sub()
                Dim f As frmMain = Main()
                Dim pp As frmPostingPage = PostingPage(f, Today.AddDays(-2))
-               FillGrid(pp, {"81/4", "82/0", "83/0", "84/0"})
+               FillGrid(pp, {"81/4", "82/0", "83/0", "84/0"}, "Red")
                TypePoolSize(pp, 0, "12")
                saved = GridText(pp.DataGridView1)
                AnswerMB("Yes")                 ' leaving the page: save the posting data
@@ -251,7 +262,7 @@ Public Class JobsPosting
     Public Sub Job21_CorrectingAndDeletingScoresRecomputesTheHandicap()
         Dim sDel As String = "Delete From RoundData Where MemberNumber In (Select MemberNumber From PersonalData Where LastName = 'Player')"
         Dim sIndex As String = "SELECT SlopeIndex FROM PersonalData WHERE LastName = 'Player'"
-        Dim after As String = "", gridIDs As String = "", iKept As Integer
+        Dim after As String = "", gridIDs As String = "", iKept As Integer, members As String = ""
         Ui(Sub()
                Dim f As frmMain = Main()
                AddMembers(f)
@@ -264,29 +275,33 @@ Public Class JobsPosting
                f.TabControl1.SelectTab("DataEditor")
                Dim de As frmDataEditor = MyProject.Forms.frmDataEditor
                Dim m As DataGridViewRow = de.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("LastName").Value) = "Player")
-               ClickRowHeader(de.DataGridView1, m)     ' the member's row, picked by its header
+               ClickRowHeader(de.DataGridView1, de.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(r) r IsNot m))
+               CtrlClickRowHeader(de.DataGridView1, m)     ' the member's row, picked by its header with Ctrl in a one-row grid
+               members = String.Join(";", de.DataGridView1.SelectedRows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("LastName").Value))
                Dim g As DataGridView = de.DataGridView2
                g.CurrentCell = g.Rows(0).Cells("Score")        ' correct the first score: 90 -> 70
                g.BeginEdit(True)
                g.EditingControl.Text = "70"
                g.EndEdit()
                after = Rows(sIndex)(0)
-               g.CurrentCell = g.Rows(1).Cells("Score")
-               g.Rows(1).Selected = True                       ' and delete the second: No first, then Yes
+               ClickRowHeader(g, g.Rows(1))                   ' the second score: No
                AnswerMB("No")
                PressKey(g, Keys.Delete)
                iKept = g.Rows.Count
+               ClickRowHeader(g, g.Rows(1))
+               CtrlClickRowHeader(g, g.Rows(3))               ' then the second and fourth together: Yes
                AnswerMB("Yes")
                PressKey(g, Keys.Delete)
                gridIDs = String.Join(",", g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("ID").Value).OrderBy(Function(x) CInt(x)))
            End Sub)
         Dim scores As ArrayList = Rows("SELECT Score FROM RoundData WHERE MemberNumber In (Select MemberNumber From PersonalData Where LastName = 'Player') ORDER BY Score")
+        Assert.Equal("Player", members)
         Assert.Equal(5, iKept)
-        Assert.Equal({"70", "90", "90", "90"}, scores.ToArray())
+        Assert.Equal({"70", "90", "90"}, scores.ToArray())
         Assert.Equal(String.Join(",", Col("SELECT ID FROM RoundData WHERE MemberNumber In (Select MemberNumber From PersonalData Where LastName = 'Player') ORDER BY ID")), gridIDs)     ' the grid lost that row only
         ' Five 90s from 69.8/118 give differentials of 19.3; with one 70 (0.2) the index falls well below.
         Assert.InRange(CDbl(after), 0.1, 15.0)
-        Assert.Contains(Messages, Function(m) m.Contains("Delete this Score"))
+        Assert.Contains(Messages, Function(m) m.Contains("Delete these Scores"))
     End Sub
 
     <Fact>

@@ -181,7 +181,7 @@ Public Class JobsTeeSheets
 
     <Fact>
     Public Sub Job18_NoteTimesAndGameEditedOnTheSentSheetReachTheSite()
-        Dim sShown As String = "", sTeeTimes As String = "", sCardPage As String = ""
+        Dim sShown As String = "", sTeeTimes As String = "", sCardPage As String = "", sAgain As String = ""
         Ui(Sub()
                Dim v As frmViewer = CreateSheet(Main())
                Send(v)
@@ -207,12 +207,15 @@ Public Class JobsTeeSheets
                ChangeGame(v.btnChangeGame)
                sTeeTimes = ReadPageHTMLToString("/Datafiles/TeeTimes.html")
                sCardPage = ReadPageHTMLToString("/Datafiles/ScoreCards.html")
+               sAgain = SendAgain(v.ToolStripButton1)
            End Sub)
         Assert.Contains("Time 1 " & #7:55:00 AM#.ToShortTimeString & " <", sShown)   ' chosen in the time editor
         Assert.Contains("Time 2 " & #8:10:00 AM#.ToShortTimeString & " <", sShown)   ' the interval set to 10 minutes
         Assert.Contains("Carts path only", sTeeTimes)
         Assert.Contains("Four Man Best Ball - 90% Handicaps", sTeeTimes)
         Assert.Contains("Four Man Best Ball - 90% Handicaps", sCardPage)
+        Assert.Contains("Four Man Best Ball - 90% Handicaps", sAgain)     ' the cards made again from saved data
+        Assert.DoesNotContain("Scramble", sAgain)
     End Sub
 
     ''' <summary>
@@ -319,9 +322,17 @@ Public Class JobsTeeSheets
         Pump(500)
     End Sub
 
+    ' Sends the sheet already sent once more with the page's Send button: its cards are made again from saved data.
+    Private Shared Function SendAgain(ByVal btn As ToolStripButton) As String
+        AnswerMB("Yes")    ' not generated a new sheet since the last: send anyway?
+        btn.PerformClick()
+        Pump(300)
+        Return ReadPageHTMLToString("/Datafiles/ScoreCards.html")
+    End Function
+
     <Fact>
     Public Sub Job18_VersaTabChangesTheGameOnTheSentSheetAndItsCards()
-        Dim sTeeTimes As String = "", sCards As String = ""
+        Dim sTeeTimes As String = "", sCards As String = "", sAgain As String = ""
         Ui(Sub()
                ' One event for the eight, on the one flight that a new league has.
                SendVersaTabSheet({"2, '', " & String.Join(", ", sLast.Select(Function(s) "'" & s & "'"))},
@@ -329,6 +340,7 @@ Public Class JobsTeeSheets
                                      ChangeGame(vt.btnChangeGame)
                                      sTeeTimes = ReadPageHTMLToString("/Datafiles/TeeTimes.html")
                                      sCards = ReadPageHTMLToString("/Datafiles/ScoreCards.html")
+                                     sAgain = SendAgain(vt.ToolStripButton1)
                                  End Sub)
            End Sub)
         For Each s As String In sLast
@@ -337,6 +349,8 @@ Public Class JobsTeeSheets
         Assert.Contains("Four Man Best Ball - 90% Handicaps", sTeeTimes)
         Assert.Contains("Four Man Best Ball - 90% Handicaps", sCards)
         Assert.DoesNotContain("Scramble", sCards)
+        Assert.Contains("Four Man Best Ball - 90% Handicaps", sAgain)     ' the cards made again from saved data
+        Assert.DoesNotContain("Scramble", sAgain)
     End Sub
 
     <Fact>

@@ -138,6 +138,25 @@ Public Module Support
         ClickAt(g, New Drawing.Point(g.RowHeadersWidth \ 2, b.Y + b.Height \ 2), bDouble)
     End Sub
 
+    ' The X keyboard, where Mono reads the modifier keys of a click: XTest presses a key there as xdotool does.
+    Private Declare Function XOpenDisplay Lib "libX11.so.6" (ByVal sName As IntPtr) As IntPtr
+    Private Declare Function XKeysymToKeycode Lib "libX11.so.6" (ByVal d As IntPtr, ByVal keysym As IntPtr) As Byte
+    Private Declare Function XFlush Lib "libX11.so.6" (ByVal d As IntPtr) As Integer
+    Private Declare Function XTestFakeKeyEvent Lib "libXtst.so.6" (ByVal d As IntPtr, ByVal keycode As UInteger, ByVal bPress As Boolean, ByVal delay As IntPtr) As Integer
+
+    ''' <summary>Holds Ctrl down while clicking a grid row's header, as the user does to add the row to those selected.</summary>
+    Public Sub CtrlClickRowHeader(ByVal g As DataGridView, ByVal r As DataGridViewRow)
+        Static d As IntPtr = XOpenDisplay(IntPtr.Zero)
+        Dim k As Byte = XKeysymToKeycode(d, New IntPtr(&HFFE3))       ' Control_L
+        Cursor.Position = g.PointToScreen(New Drawing.Point(g.RowHeadersWidth \ 2, 0))
+        For Each bDown As Boolean In {True, False}
+            XTestFakeKeyEvent(d, k, bDown, IntPtr.Zero)
+            XFlush(d)
+            Pump(200)
+            If bDown Then ClickRowHeader(g, r)
+        Next
+    End Sub
+
     ''' <summary>Clicks the middle of a grid cell, types the text and presses Enter (each key goes where the keyboard
     ''' sends it: to the cell's editor once it is open), then moves the pointer off the grid, as the user does. Without
     ''' bEnter the edit stays open under the pointer, for a click elsewhere to end it.</summary>

@@ -65,7 +65,7 @@ CREATE TABLE SpecialEvents (
   EventFormat VARCHAR(255) NOT NULL DEFAULT '', Participants TEXT NOT NULL DEFAULT '', Declined TEXT NOT NULL DEFAULT '',
   Completed TINYINT(1) NOT NULL DEFAULT 0, Committee TEXT NOT NULL DEFAULT '');
 -- First rows: one course with two tees (events point at course 1), the single EventData/LeagueInfo/Pools rows,
--- the Flights count row (FlightNumber 0: one flight), the ACR flag row (MemberNumber 0) and the client's default game.
+-- the Flights count row (FlightNumber 0: one flight) and that flight's layout row, the ACR flag row (MemberNumber 0) and the client's default game.
 INSERT INTO Courses (ID, CourseName) VALUES (1, 'Home Course');
 INSERT INTO TeesToCourses (CourseRating, SlopeRating, Tee, CourseID, Yardages, Handicaps, Pars) VALUES
   (118, 69.8, 'White', 1, '360-155-510-390-410-170-495-345-400-365-180-520-380-405-160-500-350-395', '7-17-3-11-1-15-5-13-9-8-18-4-12-2-16-6-14-10', 72),
@@ -74,6 +74,6 @@ INSERT INTO EventData (ID, LastEventDate, LastEventCourse, NextEventDate, NextEv
   VALUES (1, CURDATE(), 1, CURDATE() + INTERVAL 7 DAY, 1, MAKEDATE(YEAR(CURDATE()), 1));
 INSERT INTO LeagueInfo (ID, TeeSheetHeader, TeeSheetPlayer, TeeSheetNote) VALUES (1, 'Tee Sheet', 'Player', 'Have fun');
 INSERT INTO Pools (ID) VALUES (1);
-INSERT INTO Flights (FlightNumber, FlightData) VALUES (0, '1');
+INSERT INTO Flights (FlightNumber, FlightData) VALUES (0, '1'), (1, '1,A,1,8:00 AM');
 INSERT INTO ACRs (MemberNumber, ACR) VALUES (0, 0);
 INSERT INTO Games (Format, TeamSize) VALUES ('Two Man Best Ball - 80% Handicaps. Pay 2 Places.', 2);
