@@ -248,6 +248,7 @@ Public Class frmFutureEvents
             Dim sNewDate As String = DateTimePicker2.Value.Date.ToShortDateString
             Dim sTime As String = DateTimePicker1.Text
             Dim sTeeTimes As String = CBOTimes.Text
+            Dim sTypedNote As String = tbNote.Text.Trim.Replace("'", "''")
             Dim sOrder As String = ""
             Dim TheDate As Date
             TheDate = Convert.ToDateTime(sNewDate)
@@ -274,7 +275,7 @@ Public Class frmFutureEvents
                     bOK = False
                     If MB("An Event for that Date Already Exists! Do you want to Continue?", 4, "Continue?") = 6 Then
                         SQL = "Insert Into FutureEvents (EventDate, EventData, EventCourse, EventTime, TeeTimes, Note, SavedOrder) Values ('" & _
-                       sNewDate & "', 'NoData', " & myCourse.ID & ", '" & sTime & "', " & CInt(Val(sTeeTimes)) & ", '" & sNote & "', '" & sOrder & "')"
+                       sNewDate & "', 'NoData', " & myCourse.ID & ", '" & sTime & "', " & CInt(Val(sTeeTimes)) & ", '" & sTypedNote & "', '" & sOrder & "')"
                         SendSQL(myEventData.LeagueName.Replace(" ", "").ToLower, SQL)
                         bOK = True
                         FillEventsGrid()
