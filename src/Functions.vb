@@ -1077,7 +1077,12 @@ Public Module Functions
         If Not DataGridView.CurrentCell Is Nothing Then
             For iRow As Integer = 0 To DataGridView.Rows.Count - 1
                 DataGridView.CurrentCell = DataGridView(iCol, iRow)
-                If DataGridView.Rows(iRow).Cells(iCol).Value = Nothing Then DataGridView.Rows(iRow).Cells(iCol).Value = sStr
+                If DataGridView.Rows(iRow).Cells(iCol).Value = Nothing Then
+                    ' Closes unsaved the editor that a CellEnter may have opened on the empty cell,
+                    ' so that its empty text is not committed over the value.
+                    DataGridView.CancelEdit()
+                    DataGridView.Rows(iRow).Cells(iCol).Value = sStr
+                End If
             Next
         End If
     End Sub

@@ -1389,11 +1389,14 @@ Public Class frmPostingPage
                     ' length check below needs.
                     If pArray.Length = 6 Then list(0) = list(0) & "|"
                     pArray = Split(list(0), "|")
-                    If Not pArray(1) = "" And pArray.Length >= 7 Then
+                    If pArray.Length >= 7 AndAlso Not pArray(1) = "" Then
                         myFutureEvent.ID = CInt(pArray(0))
                         If myFutureEventList.Count > 0 Then
                             SetFutureEvent(myFutureEventList, myFutureEvent.ID)
                         End If
+                    Else
+                        ' The site's one-field "NoData": no scheduled event on this date.
+                        myFutureEvent.ID = -1
                     End If
                 End If
             End If

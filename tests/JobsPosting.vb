@@ -78,7 +78,7 @@ Public Class JobsPosting
     <Fact>
     Public Sub Job19_PostingStoresScoresAndUpdatesThePages()
         Dim dDay As Date = Today.AddDays(-1)
-        Dim pools As New List(Of String), tees As String = "", dPot As Double, sTab As String = "", sNext As String = "", sPosted As String = ""
+        Dim pools As New List(Of String), tees As String = "", dPot As Double, sTab As String = "", sNext As String = "", sPosted As String = "", sEvent As String = ""
         Dim sDay As String = dDay.ToString("yyyy-MM-dd"), sRounds As String = "SELECT COUNT(*) FROM RoundData WHERE RoundDate = '" & sDay & "'", bad As String = "", blank As String = ""
         Ui(Sub()
                Dim f As frmMain = Main()
@@ -115,6 +115,25 @@ Public Class JobsPosting
                AddParticipants(pp, {"Player", "Snead"})     ' the next round: only these two, none of the posted four
                sNext = String.Join(",", pp.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("LastName").Value))
                pp.ToolStripButton6.PerformClick()
+               ' With scheduled events the next event's one is attached as the page opens; the round is posted for a date that has none.
+               SendSQL("demoleague", "INSERT INTO FutureEvents (EventDate, EventCourse) SELECT NextEventDate, NextEventCourse FROM EventData")
+               SendSQL("demoleague", "UPDATE PersonalData SET Tee = 'Red' WHERE LastName = 'Snead'")    ' Player's White is not at the Lake Course
+               Try
+                   f = ScheduledEvents(True, False)
+                   pp = PostingPage(f, dDay.AddDays(-3))
+                   AnswerMB("OK")              ' a tee must be set
+                   AddParticipants(pp, {"Player", "Snead"})
+                   pp.ToolStripDropDownButton1.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = "Set Blank Tees to Yellow").PerformClick()
+                   ClickCell(pp.DataGridView1, pp.DataGridView1.Rows(0).Cells("Score"), "90")
+                   ClickCell(pp.DataGridView1, pp.DataGridView1.Rows(1).Cells("Score"), "102")
+                   Messages.Clear()
+                   AnswerMB("Yes")             ' compute and update the site pages
+                   pp.ToolStripButton4.PerformClick()
+                   sEvent = String.Join("|", Rows("SELECT COUNT(*) FROM FutureEvents WHERE EventDate = (SELECT NextEventDate FROM EventData)")(0), String.Join(" / ", Messages))
+               Finally
+                   SendSQL("demoleague", "UPDATE PersonalData SET Tee = 'White' WHERE LastName = 'Snead'")
+                   ScheduledEvents(False, False)
+               End Try
            End Sub)
         Assert.Equal("True|1|3", blank)         ' RoundData as it was, the message, and the last row selected
         Assert.Equal("Red,Red,Red,Red", tees)    ' the tee set for all
@@ -128,6 +147,11 @@ Public Class JobsPosting
         Assert.Equal("Player,Snead", sNext)
         Assert.Equal(Today.AddDays(6), CDate(Rows("SELECT NextEventDate FROM EventData")(0)))
         Assert.Contains("Snead", ReadPageHTMLToString("/Datafiles/Handicaps.html"))
+        Assert.Equal({"Player|90|Yellow", "Snead|102|Red"},      ' the blank tee set from the menu, the other kept
+                     Rows("SELECT p.LastName, r.Score, t.Tee FROM RoundData r JOIN PersonalData p ON p.MemberNumber = r.MemberNumber JOIN TeesToCourses t ON t.CourseID = r.CourseID AND t.CourseRating = r.CourseRating JOIN Courses c ON c.ID = r.CourseID WHERE c.CourseName = 'Lake Course' AND r.RoundDate = '" & dDay.AddDays(-3).ToString("yyyy-MM-dd") & "' ORDER BY p.LastName").ToArray())
+        Assert.StartsWith("1|", sEvent)                         ' the next event's scheduled event kept,
+        Assert.DoesNotContain("Error", sEvent)                  ' no error,
+        Assert.DoesNotContain("Scheduled Event", sEvent)        ' and no question about deleting it
     End Sub
 
     <Fact>
