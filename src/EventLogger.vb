@@ -26,6 +26,8 @@ Public Class EventLogger
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            objEventLog.Dispose()
         End Try
     End Function
 
