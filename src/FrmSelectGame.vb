@@ -97,6 +97,8 @@ Public Class frmSelectGame
                             If errorResponse IsNot Nothing Then
                                 Dim reader As StreamReader = New StreamReader(errorResponse.GetResponseStream())
                                 Dim errorText As String = reader.ReadToEnd()
+                                reader.Close()
+                                errorResponse.Close()
                             End If
                             Dim sMessage As String = "Unable to Upload content..." & strAddGame
                             MB(sMessage, False, 0)
