@@ -31,6 +31,7 @@ Partial Module ReportRoutines
             ' steps back so the entry that moved into slot z is checked too. iCount tracks the
             ' remaining count.
             For z = 0 To tempmember.Count - 1
+                If z >= tempmember.Count Then Exit For
                 bIsGuest = False
                 OneLine2 = Split(tempmember(z), "|")
                 For y = 0 To myList.Count - 1
@@ -98,8 +99,8 @@ Partial Module ReportRoutines
                     End If
                     ' With more than one flight, every guest is treated as following a member, so
                     ' none is added as an unaccompanied player.
-                    If myFlights.qty > 1 Then
-                        myGuests(i).followsmember = True ' only need this NOT to be the problem in MP flight 1 events
+                    If myFlights.qty > 1 AndAlso i > 0 Then
+                        myGuests(i - 1).followsmember = True ' only need this NOT to be the problem in MP flight 1 events
                     End If
                 Next
 
@@ -138,9 +139,9 @@ Partial Module ReportRoutines
                     'player with a linked guest
                     CompName = " " + sParts(1) + ", " + sParts(2)
                     If myEventData.UsePersonalHdcp Then
-                        UseHdcp = sParts(6) + "|" + sParts(7)
+                        UseHdcp = sParts(6)
                     Else
-                        UseHdcp = sParts(5) + "|" + sParts(7)
+                        UseHdcp = sParts(5)
                     End If
                     DblNumber = sParts(3)
                     Select Case DblNumber
@@ -192,10 +193,10 @@ Partial Module ReportRoutines
 
             ' With team size 3 and a player count that divides by 3, there is one blank per team
             ' so each tee time holds a threesome. Example: 12 players gives 4 teams and 4 blanks,
-            ' which needs at least 4 tee times. This count does not subtract iMissing.
-            If ((iCount + att.Count + ALateList.Count + AEarlyList.Count) Mod iTeamSize = 0) And (iTeamSize = 3) Then
-                If myEventData.Times >= CInt((iCount + att.Count + ALateList.Count + AEarlyList.Count) / iTeamSize) Then
-                    iExtraPersons = CInt((iCount + att.Count + ALateList.Count + AEarlyList.Count) / iTeamSize)
+            ' which needs at least 4 tee times. This count also subtracts iMissing.
+            If (((iCount + att.Count + ALateList.Count + AEarlyList.Count) - iMissing) Mod iTeamSize = 0) And (iTeamSize = 3) Then
+                If myEventData.Times >= CInt(((iCount + att.Count + ALateList.Count + AEarlyList.Count) - iMissing) / iTeamSize) Then
+                    iExtraPersons = CInt(((iCount + att.Count + ALateList.Count + AEarlyList.Count) - iMissing) / iTeamSize)
                 Else
                     ' The flag is shared with the warning below. Once set, neither the prompt nor
                     ' the warning appears again from this routine. Answering Yes applies the
@@ -203,7 +204,7 @@ Partial Module ReportRoutines
                     If Not bNotEnoughTeeTimesBeenDisplayed Then
                         Dim iReply As Integer = MB("GarraRo attempted to create threesomes to fit your team size, but there we not enough tee times to do so. If there are more tee times availble Click 'Yes'", MessageBoxButtons.YesNo, "Enough Tee Times?")
                         bNotEnoughTeeTimesBeenDisplayed = True
-                        If iReply = DialogResult.Yes Then iExtraPersons = CInt((iCount + att.Count + ALateList.Count + AEarlyList.Count) / iTeamSize)
+                        If iReply = DialogResult.Yes Then iExtraPersons = CInt(((iCount + att.Count + ALateList.Count + AEarlyList.Count) - iMissing) / iTeamSize)
                     End If
                 End If
             End If
