@@ -21,7 +21,8 @@ Partial Module ReportRoutines
                 If iLoc > -1 Then
                     sNewString &= sWorkingString.Substring(0, iLoc) & "<br/>"
                 Else
-                    sNewString = sWorkingString
+                    sWorkingString = sNewString & sWorkingString
+                    sNewString = ""
                     Exit Do
                 End If
 
@@ -112,7 +113,7 @@ Partial Module ReportRoutines
                 MySlopeList.Clear()
                 For Each S As String In TeeArray
                     Dim words As String() = S.Split(New Char() {","c})
-                    If UBound(words) = 4 Or UBound(words) = 6 Or UBound(words) = 7 Then
+                    If UBound(words) = 7 Then
                         ' The field order here is relied on at 219-253. Index 0 is scaled by
                         ' iAvgCourseRate, index 2 minus index 3 is the rating-over-par term, and
                         ' index 1 is matched against the majority tee.
@@ -352,8 +353,6 @@ Partial Module ReportRoutines
                         CreateTeeTimeHTML += HTMLEndPrintableTable()
                         If MyList.Count > 24 Then
                             CreateTeeTimeHTML += HTMLInsertPageBreakH6WithBreak()
-                            CreateTeeTimeHTML += HTMLStartPrintableTable("0", "c", True, True, False, "")
-                            CreateTeeTimeHTML += HTMLDefineCellsWidthAndJust(sCellText)
                             iRowNums = CreateTeeTimeHTMLHeader(sTeeNote, CreateTeeTimeHTML, myEventData.NextDate, "")
 
 
@@ -385,7 +384,7 @@ Partial Module ReportRoutines
 
                     If Trim(CStr(MyList(iIndex))) <> "" Then
                         MyTeeTimeList.Add(MyList(iIndex).ToString.Replace("?????", ""))
-                        CreateTeeTimeHTML += HTMLStartRowOfCells(MyList(iIndex).ToString.Substring(0, MyList(iIndex).ToString.IndexOf("|?????")), "0", 1)
+                        CreateTeeTimeHTML += HTMLStartRowOfCells(If(MyList(iIndex).ToString.Contains("|?????"), MyList(iIndex).ToString.Substring(0, MyList(iIndex).ToString.IndexOf("|?????")), MyList(iIndex).ToString), "0", 1)
                         CreateTeeTimeHTML += HTMLAppendCells(sOriginalPlayerText, 0)
                         CreateTeeTimeHTML += HTMLEndRowOfCells()
                     Else
@@ -428,9 +427,6 @@ Partial Module ReportRoutines
                     iBirdieGridFill = 30
                     CreateTeeTimeHTML += HTMLEndPrintableTable()
                     CreateTeeTimeHTML += HTMLInsertPageBreakH6WithBreak()
-
-                    CreateTeeTimeHTML += HTMLStartPrintableTable("0", "c", True, True, False, "")
-                    CreateTeeTimeHTML += HTMLDefineCellsWidthAndJust(sCellText)
 
                     iRowNums = CreateTeeTimeHTMLHeader(sTeeNote, CreateTeeTimeHTML, myEventData.NextDate, "")
 
@@ -548,7 +544,7 @@ Partial Module ReportRoutines
         iLineCount += 2
         sText &= CenterText(78, "Today`s Event") & vbCrLf
         iLineCount += 1
-        sText &= CenterText(78, sSelectedGame & " " & sHeaderLine5) & vbCrLf
+        sText &= CenterText(78, sHeaderLine5) & vbCrLf
         iLineCount += 1
         If Trim(sNoteToAdd) <> "" Then
             sText &= CenterText(78, sNoteToAdd) & vbCrLf
