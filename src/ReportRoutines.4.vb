@@ -91,9 +91,9 @@ Partial Module ReportRoutines
                 iRowCount += 1
                 ' iRowCount counts title rows, member rows and one blank row per four members, so
                 ' each group of four adds 5. Starting from 2, it first reaches 48 after ten groups
-                ' (2 + 50 = 52), so a page holds 40 members. When Members.Count is a multiple of
-                ' 40, no page break is ever inserted.
-                If iRowCount >= 48 And Members.Count Mod 40 <> 0 Then
+                ' (2 + 50 = 52), so a page holds 40 members. No page break follows the last
+                ' member.
+                If iRowCount >= 48 And I < Members.Count - 1 Then
                     sText &= HTMLFunctions.HTMLEndPrintableTable()
                     sText &= HTMLFunctions.HTMLInsertPageBreakH6WithBreak()
                     iRowCount = 0
@@ -186,11 +186,10 @@ ErrorHandler:
                                 sCourse = Course(1)
                                 sCourseNum = Course(0)
                             Else
-                                ' Contains is a substring test, so a course whose name appears
-                                ' inside one already listed is not added. Every other distinct
-                                ' course from that date is joined with commas in both sCourse and
-                                ' sCourseNum.
-                                If sCourse.Contains(Course(1)) = False Then
+                                ' The name is matched whole against those already listed. Every
+                                ' distinct course from that date is joined with commas in both
+                                ' sCourse and sCourseNum.
+                                If (", " & sCourse & ", ").Contains(", " & Course(1) & ", ") = False Then
                                     sCourse &= ", " & Course(1)
                                     sCourseNum &= ", " & Course(0)
                                 End If
@@ -247,10 +246,12 @@ ErrorHandler:
             For I = 0 To Weeks.Count - 1
                 Application.DoEvents()
                 Result = Split(Weeks(I), ",")
+                sName = ""
+                sTee = ""
                 For J = 0 To Members.Count - 1
                     sGetMembers = Split(Members(J), ",")
-                    ' sName and sTee are not cleared for each row, so a row with no matching
-                    ' member or tee shows the previous row's value.
+                    ' sName and sTee are cleared for each row, so a row with no matching
+                    ' member or tee shows a blank value.
                     If Trim(Result(0)) = Trim(sGetMembers(0)) Then
                         sName = sGetMembers(1) & ", " & sGetMembers(2)
                         Exit For
@@ -292,6 +293,12 @@ ErrorHandler:
                     If iLine >= 38 Then
                         sText &= HTMLFunctions.HTMLEndPrintableTable()
                         iLine = PostResultsHeader(sText, myEventData.LastDate, sCourse)
+                        If Weeks.Count - I > 29 Then
+                            sText &= HTMLFunctions.HTMLStartPrintableTable("0", "c", True, True, False, "")
+                        Else
+                            sText &= HTMLFunctions.HTMLStartPrintableTable("0", "c", False, True, False, "")
+                        End If
+                        sText &= HTMLFunctions.HTMLDefineCellsWidthAndJust(sTabDef)
                         Select Case myEventData.LeagueType
                             Case 1
                                 sText &= HTMLFunctions.HTMLStartRowOfCells("Name~l|Tee~c|Score~c", "30", 0)
@@ -305,12 +312,6 @@ ErrorHandler:
                         Next k
                         sText &= HTMLFunctions.HTMLEndRowOfCells()
                         iLine += 1
-                        If Weeks.Count - I > 29 Then
-                            sText &= HTMLFunctions.HTMLStartPrintableTable("0", "c", True, True, False, "")
-                        Else
-                            sText &= HTMLFunctions.HTMLStartPrintableTable("0", "c", False, True, False, "")
-                        End If
-                        sText &= HTMLFunctions.HTMLDefineCellsWidthAndJust(sTabDef)
                     End If
                 End If
             Next I
@@ -502,14 +503,13 @@ ErrorHandler:
                         If myPools.qty > 1 Then
                             sText &= HTMLFunctions.HTMLAppendCells("Total~r", 0)
                         End If
+                        If myEventData.LeagueName = "Trunk Slammers" Or _
+                            myEventData.LeagueName = "Hillbilly Golf" Or _
+                            myEventData.LeagueName = "Hillbilly Golf" Then
+                            sText &= HTMLFunctions.HTMLAppendCells("Per Event~r", 0)
+                        End If
                         sText &= HTMLFunctions.HTMLEndRowOfCells()
                         iLine += 1
-                        If arList.Count - I > 29 Then
-                            sText &= HTMLFunctions.HTMLStartPrintableTable("0", "c", True, True, False, "")
-                        Else
-                            sText &= HTMLFunctions.HTMLStartPrintableTable("0", "c", False, True, False, "")
-                        End If
-                        sText &= HTMLFunctions.HTMLDefineCellsWidthAndJust(sTabDef)
                     End If
                 End If
             End If
