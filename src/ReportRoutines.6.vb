@@ -74,12 +74,12 @@ Partial Module ReportRoutines
                 Dim iLeagueType As Integer = myEventData.LeagueType
                 Dim aryTeeInformation As String() = ary_teeinfo.ToArray(GetType(String))
                 aryTeeRatingsArray.Clear() 'Now put the stripped data into aryTeeRatingsArray
-                ' Entries with 5, 7 or 8 comma fields are reordered to fields 1,3,2,7. Later code
+                ' Entries with 8 comma fields are reordered to fields 1,3,2,7. Later code
                 ' reads field 0 as the value divided by iAvgCourseRate, and subtracts field 3 from
                 ' field 2.
                 For Each sTeeInfoEntry As String In aryTeeInformation
                     aryPlayerName = sTeeInfoEntry.Split(",")
-                    If UBound(aryPlayerName) = 4 Or UBound(aryPlayerName) = 6 Or UBound(aryPlayerName) = 7 Then
+                    If UBound(aryPlayerName) = 7 Then
                         aryTeeRatingsArray.Add(Trim(aryPlayerName(1)) & "," & Trim(aryPlayerName(3)) & "," & Trim(aryPlayerName(2)) & "," & Trim(aryPlayerName(7)))
                     End If
                     If Not bFoundIt Then
@@ -176,6 +176,7 @@ Partial Module ReportRoutines
                     ' Time and Versus lines are cut at their first comma, so "Time 1,x" becomes
                     ' "Time 1". A line starting with a comma, ",A,B,C,D,E", becomes "A,B|C|E".
                     For iCounterOne As Integer = 0 To MyList.Count - 1
+                        If iCounterOne > MyList.Count - 1 Then Exit For
                         If Left(MyList(iCounterOne), 4) = "Time" Or Left(MyList(iCounterOne), 6) = "Versus" Then
                             iFound = InStr(MyList(iCounterOne), ",")
                             MyList(iCounterOne) = Microsoft.VisualBasic.Left(MyList(iCounterOne), iFound - 1)
@@ -194,7 +195,7 @@ Partial Module ReportRoutines
                         End If
                         ' An all-empty row ends up as ",||". It is kept as an empty slot, not
                         ' removed, so it later prints as a fill-in line.
-                        If MyList(iCounterOne) = ",||" Then MyList(iCounterOne) = ""
+                        If iCounterOne >= 0 AndAlso MyList(iCounterOne) = ",||" Then MyList(iCounterOne) = ""
                     Next
                     Dim iComputedHDCP As Integer = 0
                     Dim iAssigneddHDCP As Integer = 0
@@ -409,8 +410,6 @@ Partial Module ReportRoutines
                         i_BirdieSpacing = 30
                         sHTMLOutput = sHTMLOutput + HTMLEndPrintableTable()
                         sHTMLOutput = sHTMLOutput + HTMLInsertPageBreakH6WithBreak()
-                        sHTMLOutput = sHTMLOutput + HTMLStartPrintableTable("0", "c", True, True, False, "")
-                        sHTMLOutput = sHTMLOutput + HTMLDefineCellsWidthAndJust(sPlayerFormatString)
                         iRefreshHeaderIndex = CreateTeeTimeHTMLHeader(sCreatingTeeTimesString, sHTMLOutput, myEventData.NextDate, "")
                         sHTMLOutput = sHTMLOutput + HTMLStartPrintableTable("0", "c", True, True, False, "")
                         sHTMLOutput = sHTMLOutput + HTMLDefineCellsWidthAndJust(sPlayerFormatString)
