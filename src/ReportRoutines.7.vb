@@ -174,7 +174,6 @@ Partial Module ReportRoutines
         ' Starts a new page when fewer than 7 lines remain, so the footer and first player block
         ' are not left at the foot of a page.
         If x > iLinesPerPage - 6 Then
-            HandicapHTML &= HTMLFunctions.HTMLEndPrintableTable()
             HandicapHTML &= HTMLFunctions.HTMLInsertPageBreakH6WithBreak()
             x = 0
             u = u + 1
@@ -622,6 +621,7 @@ CreateHandicapHTMLReportERR:
         iPageNum = 1
 
         objWriter = New StreamWriter(sFile)
+        Try
 
         ' The header reports the lines it wrote (9), so counting starts after it.
         LineCount = PrintSignUpHeaderToFile(objWriter, iPageNum, Today.ToShortDateString)
@@ -652,7 +652,7 @@ CreateHandicapHTMLReportERR:
             sTemp = sName & sPoolMarkers
 
             objWriter.Write("   " & sTemp & vbCrLf & vbCrLf)
-            LineCount = LineCount + 1
+            LineCount = LineCount + 2
 
             ' Check for page break
             If LineCount >= 54 Then
@@ -669,7 +669,9 @@ CreateHandicapHTMLReportERR:
 
         Next
 
-        objWriter.Close()
+        Finally
+            objWriter.Close()
+        End Try
 
     End Sub
 
@@ -764,6 +766,7 @@ CreateHandicapHTMLReportERR:
         iPageNum = 1
 
         objWriter = New StreamWriter(sFile)
+        Try
 
         LineCount = PrintRosterHeaderToFile(objWriter, iPageNum, Today.ToShortDateString)
 
@@ -788,7 +791,7 @@ CreateHandicapHTMLReportERR:
             Else
                 sAddress = drPlayers(6) & " " & drPlayers(7) & " " & drPlayers(8) & " " & drPlayers(9) & " " & drPlayers(10)
             End If
-            sAddress = Left(sAddress, 60)
+            sAddress = Left(sAddress, 50)
             sName = Left(drPlayers(17), 10)
             sPhone = Left(drPlayers(13), 15)
             sEmail = Left(drPlayers(11), 15)
@@ -814,13 +817,14 @@ CreateHandicapHTMLReportERR:
                     Next
 
                     ' Put in the next header
-                    LineCount = 0
-                    PrintRosterHeaderToFile(objWriter, iPageNum, Today.ToShortDateString)
+                    LineCount = PrintRosterHeaderToFile(objWriter, iPageNum, Today.ToShortDateString)
                 End If
             End If
         Next
 
-        objWriter.Close()
+        Finally
+            objWriter.Close()
+        End Try
 
     End Sub
 
@@ -854,6 +858,7 @@ CreateHandicapHTMLReportERR:
         iPageNum = 1
 
         objWriter = New StreamWriter(sFile)
+        Try
 
         LineCount = PrintHandicapsHeaderToFile(objWriter, iPageNum, Today.ToShortDateString)
 
@@ -896,7 +901,9 @@ CreateHandicapHTMLReportERR:
             End If
         Next
 
-        objWriter.Close()
+        Finally
+            objWriter.Close()
+        End Try
 
     End Sub
 
