@@ -39,6 +39,7 @@ Partial Module ReportRoutines
         Dim aryDollars() As Double : Dim iDollar As Integer = 0 : Dim iFieldWidth As Integer = 0 : Dim iEventColumnWidth As Integer = 10
 
         Dim myFile As New StreamWriter(sFile)
+        Try
 
         iRow = PrintWinningsHeaderToFile(myFile, iPage, Today.ToShortDateString)
 
@@ -164,7 +165,9 @@ Partial Module ReportRoutines
                 End If
             End If
         Next
-        myFile.Close()
+        Finally
+            myFile.Close()
+        End Try
 
     End Sub
     Private Function PrintWinningsHeaderToFile(ByVal TextFile As StreamWriter, ByVal iPage As Integer, ByVal dDate As String) As Integer
@@ -229,7 +232,7 @@ Partial Module ReportRoutines
 
         For x = 0 To WorkArray.Length - 2
             If x = 0 Then
-                WrkString &= WorkArray(x) & "~l"
+                WrkString &= WorkArray(x) & "~l|"
             Else
                 WrkString &= WorkArray(x) & "~c|"
             End If
