@@ -395,6 +395,8 @@ Public Class frmAddEvent
                 ' The error body is read and discarded; the user sees a fixed message.
                 Dim responseReader As New System.IO.StreamReader(ex.Response.GetResponseStream())
                 responseReader.ReadToEnd()
+                responseReader.Close()
+                ex.Response.Close()
             End If
 
             MB("Unable to upload content", False, 0)
