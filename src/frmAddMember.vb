@@ -112,6 +112,7 @@ Public Class frmAddMember
                     txtPW.Text = "password"
                     txtLast.Focus()
                     bMemberAdded = True
+                    txtMemberNumber.Text = CInt(txtMemberNumber.Text) + 1
                 Else
                     Dim strSecurityHash As String = ""
                     strSecurityHash = GetMD5Hash("YOUR_SECURITY_KEY")
@@ -127,7 +128,7 @@ Public Class frmAddMember
                     newStream.Write(postByteArray, 0, postByteArray.Length)
                     newStream.Close()
                     Dim ResponseStream As Stream = myWebRequest.GetResponse().GetResponseStream()
-                    Dim reader As StreamReader = New StreamReader(ResponseStream)
+                    Using reader As StreamReader = New StreamReader(ResponseStream)
 
                     Call MB(Uri.UnescapeDataString(reader.ReadLine), False, 0)
                     bDataEditorNeedsRefreshed = True
@@ -139,12 +140,13 @@ Public Class frmAddMember
                     txtLast.Focus()
                     bMemberAdded = True
                     txtMemberNumber.Text = CInt(txtMemberNumber.Text) + 1
-                    reader.Close()
+                    End Using
                 End If
             Catch WebEx As System.Net.WebException
                 If WebEx.Response IsNot Nothing Then
-                    Dim responseReader As StreamReader = New StreamReader(WebEx.Response.GetResponseStream())
-                    Dim internalContent As String = responseReader.ReadToEnd()
+                    Using responseReader As StreamReader = New StreamReader(WebEx.Response.GetResponseStream())
+                        Dim internalContent As String = responseReader.ReadToEnd()
+                    End Using
                 End If
                 MB("Unable to upload content..." & strPage, False, 0)
                 Dim EL As New ErrorLogger
