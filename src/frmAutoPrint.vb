@@ -170,6 +170,8 @@ Public Class frmAutoPrint
                     ' printed.
                     If pageready = 2 Then
                         MB("GALVOVIO could not connect with one or more of the pages you requested to print. Printing Aborted!", False, 0)
+                        bAutoPrinting = False
+                        frmMain.ToolStripStatusLabel5.Text = StatusLabelText
                         Return
                     End If
 
