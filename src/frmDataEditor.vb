@@ -40,6 +40,7 @@ Public Class frmDataEditor
         If (DataGridView2.Columns.Count > 0) Then DataGridView2.Columns.Clear()
         If (DataGridView2.Rows.Count > 0) Then DataGridView2.Rows.Clear()
 
+        RemoveHandler DataGridView1.CellMouseClick, AddressOf DataGridView1_CellMouseClick
         AddHandler DataGridView1.CellMouseClick, AddressOf DataGridView1_CellMouseClick
 
         LoadArrayFromPage("/GetDistinctTees.asp?", tees, False)
@@ -80,7 +81,6 @@ Public Class frmDataEditor
                             cbc.Items.Add("M")
                             cbc.Items.Add("L")
                             cbc.Items.Add("XL")
-                            cbc.Items.Add("XXL")
                             cbc.Items.Add("XXL")
                             cbc.Items.Add("XXXL")
                             DataGridView1.Columns.Add(cbc)
@@ -329,7 +329,7 @@ Public Class frmDataEditor
     ''' <remarks></remarks>
     Private Sub DataGridView1_CellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles DataGridView1.CellBeginEdit
         If (DataGridView1.CurrentCell IsNot Nothing) Then
-            original_value1 = DataGridView1.CurrentCell.Value.ToString
+            original_value1 = Convert.ToString(DataGridView1.CurrentCell.Value)
         End If
     End Sub
     ''' <summary>
@@ -475,7 +475,9 @@ Public Class frmDataEditor
         End If
     End Sub
     Private Sub DataGridView2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView2.MouseLeave
-        DataGridView1.EndEdit()
+        ' Under Mono the editing control shown under the pointer raises MouseLeave too: the pointer has not left.
+        If DataGridView2.ClientRectangle.Contains(DataGridView2.PointToClient(Cursor.Position)) Then Exit Sub
+        DataGridView2.EndEdit()
         BtnUpdate.PerformClick()
     End Sub
     Private Sub DataGridView2_UserDeletingRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles DataGridView2.UserDeletingRow
@@ -552,7 +554,12 @@ Public Class frmDataEditor
         ' Every control is recreated. InitializeComponent reassigns the WithEvents fields, which
         ' rewires the Handles clauses, and the Load handler is then called directly to refill the
         ' grids.
+        Dim oldControls(Me.Controls.Count - 1) As Control
+        Me.Controls.CopyTo(oldControls, 0)
         Me.Controls.Clear()
+        For Each oldControl As Control In oldControls
+            oldControl.Dispose()
+        Next
         InitializeComponent()
         frmDataEditor_Load(e, e)
         frmMain.PictureBox2.Visible = False
