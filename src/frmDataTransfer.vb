@@ -98,6 +98,7 @@ Public Class frmDataTransfer
             cmbOtherMembers.Items.Clear()
             ' LoadArrayFromPage reads from sWebsitePath, so this points the next read at the other
             ' league.
+            Try
             sWebsitePath = GetIniSetting("No String", sIniFileName, "Settings", "WebAddress")
 
             Dim sMemberData As New ArrayList
@@ -120,8 +121,10 @@ Public Class frmDataTransfer
             ' The other league's address is kept here before the restore, so TransferData can
             ' switch back to it later.
             sAccessableLeagueSite = sWebsitePath
+            Finally
             sIniFileName = sTempIniFileName
             sWebsitePath = sTempWebsite
+            End Try
 
         Else
             sIniFileName = sTempIniFileName
@@ -191,7 +194,7 @@ Public Class frmDataTransfer
                 PostData += "&d20=" + Uri.EscapeDataString(sValue(20))
                 ' Field 21 must parse as a date and is sent as yyyy-MM-dd, for example 3/5/2020
                 ' becomes 2020-03-05 under a month-first culture. A parse failure is not a
-                ' WebException, so it leaves this method.
+                ' WebException, so it is caught separately below.
                 PostData += "&d21=" + Uri.EscapeDataString(Convert.ToDateTime(sValue(21)).ToString("yyyy-MM-dd"))
                 PostData += "&d22=" + Uri.EscapeDataString(sValue(22))
                 PostData += "&d23=" + Uri.EscapeDataString(sValue(23))
@@ -251,8 +254,16 @@ Public Class frmDataTransfer
 
                     Dim reader = New StreamReader(WebResponse)
                     Dim sErrorResponse = reader.ReadToEnd()
+                    reader.Close()
+                    ex.Response.Close()
                 End If
 
+                MB("Unable to upload content..." + sUploadFile)
+
+                Dim myError As New ErrorLogger
+                myError.WriteToErrorLog(ex.Message, ex.StackTrace, "Error")
+
+            Catch ex As FormatException
                 MB("Unable to upload content..." + sUploadFile)
 
                 Dim myError As New ErrorLogger
@@ -355,6 +366,7 @@ Public Class frmDataTransfer
             Dim sMyLeagueSite As String = sWebsitePath
 
             If chkPersonal.Checked Then
+                Dim bAdded As Boolean = False
                 ' 3. use the selected member to add him
                 If Int(iNextMember) > 0 Then
                     FromMemberNumber.Clear()
@@ -368,12 +380,12 @@ Public Class frmDataTransfer
                     'looks like we got it so add the member
                     If FromMemberNumber.Count = 1 Then
                         ' The member is added only when exactly one record came back.
-                        AddMember(iNextMember, FromMemberNumber(0))
+                        bAdded = AddMember(iNextMember, FromMemberNumber(0))
                     End If
 
                 End If
 
-                If chkScores.Checked Then
+                If chkScores.Checked AndAlso bAdded Then
                     If MB("Are you sure you want to transfer " + sFirst + " " + sLast + "'s Scores? All Score Course Numbers will be set to Course '" + myDefaultCourseInfo(0) + "' (your leagues first course number) because each GALVOVIO league has different numbers for Courses. The Course Number can be edited in the Data Editor", 4, "Are you sure?") = vbYes Then
                         Dim sTmpScoredata() As String
                         sWebsitePath = sAccessableLeagueSite
