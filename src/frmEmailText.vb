@@ -99,7 +99,7 @@ Public Class frmEmailText
         Try
 
             'Setup the mail client
-            Dim client As New System.Net.Mail.SmtpClient()
+            Using client As New System.Net.Mail.SmtpClient()
 
             'User credentials
             client.Credentials = New System.Net.NetworkCredential("league.sender@mail.example", "SMTP_PASSWORD_PLACEHOLDER")
@@ -125,6 +125,7 @@ Public Class frmEmailText
 
                 MsgBox("Text Message sent successfully!")
 
+            End Using
             End Using
 
         Catch ex As Exception
