@@ -109,7 +109,7 @@ Public Class frmFlights
         arrFlightData = Split(myFlights.data, "|")
         ' Saved data is applied only when its record count matches the flight count. Otherwise the
         ' default rows stay.
-        If arrFlightData.Length = myFlights.qty Then
+        If arrFlightData.Length = myFlights.qty AndAlso myFlights.data <> "NoData" Then
             For iRow = 0 To arrFlightData.Length - 1
                 iCell = 0
                 arrTempData = Split(arrFlightData(iRow), ",")
@@ -163,7 +163,7 @@ Public Class frmFlights
             For Each row1 In DataGridView1.Rows
                 ' ctr2 and ctr1 keep the 1-based number of the last bad row, so only one row of
                 ' each kind is reported.
-                If row1.Cells("FlightName").Value.ToString.Trim() = vbNullString Then ctr2 = idx + 1
+                If row1.Cells("FlightName").Value.ToString.Trim() = vbNullString OrElse row1.Cells("FlightName").Value.ToString.IndexOfAny(New Char() {","c, "|"c}) >= 0 Then ctr2 = idx + 1
                 If Not IsDate(row1.Cells("FirstTime").Value.ToString.Trim()) Then
                     ctr1 = idx + 1
                 Else
@@ -228,7 +228,7 @@ Public Class frmFlights
                 Me.Close()
             Else
                 Dim sMsg As String = ""
-                If ctr2 > 0 Then sMsg = "Row " & ctr2 & " has a bad Value. It cannot be blank."
+                If ctr2 > 0 Then sMsg = "Row " & ctr2 & " has a bad Value. It cannot be blank" & If(DataGridView1.Rows(ctr2 - 1).Cells("FlightName").Value.ToString.Trim() = vbNullString, ".", " or contain a comma or a | character.")
                 If ctr1 > 0 Then
                     If ctr2 > 0 Then
                         sMsg &= vbNewLine & vbNewLine & "Row " & ctr1 & " has a bad Value. It must follow this convention - 8:00 AM"
