@@ -317,6 +317,7 @@ Public Class frmFutureEvents
         Catch ex As Exception
             Dim myErrorLogger As New ErrorLogger
             myErrorLogger.WriteToErrorLog(ex.Message, ex.StackTrace, "Error")
+            MB("Unable to Complete the New Event: " & ex.Message, False, 0)
         End Try
         frmMain.ToolStripStatusLabel5.Text = sCurStat
     End Sub
@@ -607,6 +608,7 @@ Public Class frmFutureEvents
             iIndex = DataGridView1.CurrentRow.Index
         Else
             iIndex = -1
+            Exit Sub
         End If
         Dim ID As String = DataGridView1.CurrentRow.Cells("ID").Value.ToString
         Dim myCourse As CourseInfo = DirectCast(cmbCourses.SelectedItem, CourseInfo)
@@ -628,7 +630,11 @@ Public Class frmFutureEvents
                         Dim sParticipant() As String
                         Dim sNewEvent As String = ""
                         If EventData = "NoData" And CInt(iMemberNumber) > 0 Then
-                            sNewEvent = iMemberNumber & "_" & sTee & "_" & sStatus
+                            If sStatus = "Yes" Or sStatus = "Early" Or sStatus = "Late" Then
+                                sNewEvent = iMemberNumber & "_" & sTee & "_" & sStatus
+                            Else
+                                sNewEvent = "NoData"
+                            End If
                         Else
                             sEvent = Split(EventData, "~")
                             '
@@ -676,9 +682,9 @@ Public Class frmFutureEvents
 
     Private Sub DataGridView2_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataGridView2.SelectionChanged
         If DataGridView2.SelectedRows.Count > 0 Then
-            ButtonAddMember.Enabled = True
+            ButtonRemoveMember.Enabled = True
         Else
-            ButtonAddMember.Enabled = False
+            ButtonRemoveMember.Enabled = False
         End If
     End Sub
 
@@ -699,6 +705,7 @@ Public Class frmFutureEvents
             iIndex = DataGridView1.CurrentRow.Index
         Else
             iIndex = -1
+            Exit Sub
         End If
         Dim ID As String = DataGridView1.CurrentRow.Cells("ID").Value.ToString
         For Each selectedRow As DataGridViewRow In DataGridView2.SelectedRows
