@@ -166,7 +166,6 @@ Public Class frmGHIN
                             cbocolSS.Items.Add("L")
                             cbocolSS.Items.Add("XL")
                             cbocolSS.Items.Add("XXL")
-                            cbocolSS.Items.Add("XXL")
                             cbocolSS.Items.Add("XXXL")
 
                             DataGridView1.Columns.Add(cbocolSS)
@@ -296,10 +295,13 @@ Public Class frmGHIN
 
         If DataGridView1.Columns("PersonalHandicap").Index = e.ColumnIndex Then
             'e.Value Is value to be formatted...
-            e.Value = CType(e.Value, System.Decimal).ToString("f1")
+            Dim dHandicap As Decimal
+            If e.Value Is Nothing OrElse Decimal.TryParse(e.Value.ToString, dHandicap) Then
+                e.Value = dHandicap.ToString("f1")
 
-            ' This line tells the grid that value is formatted
-            e.FormattingApplied = True
+                ' This line tells the grid that value is formatted
+                e.FormattingApplied = True
+            End If
         End If
 
     End Sub
