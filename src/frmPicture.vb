@@ -9,6 +9,12 @@ Public Class frmPicture
         hlpevent.Handled = True
     End Sub
 
+    Private Sub frmPicture_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        Dim img As System.Drawing.Image = Me.BackgroundImage
+        Me.BackgroundImage = Nothing
+        If img IsNot Nothing Then img.Dispose()
+    End Sub
+
     Private Sub frmPicture_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim randNums() As Integer
@@ -28,7 +34,9 @@ Public Class frmPicture
         ' Only the first random number picks the picture; if that path is missing, the form keeps
         ' no background image.
         If IO.File.Exists(PicFiles(randNums(0))) Then
-            Me.BackgroundImage = System.Drawing.Bitmap.FromFile(PicFiles(randNums(0)))
+            Using img As System.Drawing.Image = System.Drawing.Bitmap.FromFile(PicFiles(randNums(0)))
+                Me.BackgroundImage = New System.Drawing.Bitmap(img)
+            End Using
         End If
 
     End Sub
