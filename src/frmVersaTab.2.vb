@@ -26,6 +26,7 @@ Partial Public Class frmVersaTab
             If bLocalVersion = True Then
                 WebBrowser1.Navigate(sWriteToPath & myEventData.LeagueName.Replace(" ", "") & "\Datafiles\TeeTimes.html")
                 sCurrentDocument = "TeeTimes"
+                bViewerNeedsRefreshed = False
             Else
                 Dim iNo As Integer = GetRandomNumber(1, 1000)
                 If sMyHTMLString <> "" Then
@@ -301,6 +302,7 @@ Partial Public Class frmVersaTab
         Catch ex As Exception
             Dim l1 As New ErrorLogger()
             l1.WriteToErrorLog(ex.Message, ex.StackTrace, "Error")
+            MB("Error Adding New Event: " & ex.Message, False, 0)
         End Try
         frmMain.ToolStripStatusLabel5.Text = currentText
     End Sub
