@@ -262,6 +262,7 @@ Partial Public Class frmVersaTab
             iIndex = DataGridView1.CurrentRow.Index
         Else
             iIndex = -1
+            Exit Sub
         End If
 
         Dim sID As String = DataGridView1.CurrentRow.Cells("ID").Value.ToString
@@ -290,7 +291,7 @@ Partial Public Class frmVersaTab
                     If sMemberNumberList.Count = 1 Then
                         Dim sList As String = sMemberNumberList.Item(0)
                         sNewData = ""
-                        If sList = "NoData" And CInt(sMemberNumber) > 0 Then
+                        If sList = "NoData" And CInt(sMemberNumber) > 0 And (sStatus = "Yes" Or sStatus = "Early" Or sStatus = "Late") Then
                             sNewData = sMemberNumber & "_" & sTee & "_" & sStatus
                         Else
                             Dim sDataArray() As String = Split(sList, "~")
@@ -381,6 +382,7 @@ Partial Public Class frmVersaTab
             iIndex = DataGridView1.CurrentRow.Index
         Else
             iIndex = -1
+            Exit Sub
         End If
         Dim sID As String = DataGridView1.CurrentRow.Cells("ID").Value.ToString
 
