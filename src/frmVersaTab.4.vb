@@ -196,7 +196,7 @@ Partial Public Class frmVersaTab
         ' Only a fully complete document ends the wait. Frame-level completions leave the handler
         ' attached.
         If WebBrowser1.ReadyState = WebBrowserReadyState.Complete Then
-            pageready = 1
+            If pageready < 2 Then pageready = 1
             RemoveHandler WebBrowser1.DocumentCompleted, AddressOf PageWaiter
         End If
     End Sub
@@ -554,7 +554,7 @@ Partial Public Class frmVersaTab
 
                     ' Only records with exactly nine pipe-separated fields whose last field equals
                     ' the future event's ID are added. Other records are skipped.
-                    If UBound(TempGuest) = 8 And Trim(TempGuest(8)) = myFutureEvent.ID.ToString Then
+                    If UBound(TempGuest) = 8 AndAlso Trim(TempGuest(8)) = myFutureEvent.ID.ToString Then
                         AddMe(0) = "0"              ' MembershipNumber
                         AddMe(1) = TempGuest(2)     ' FirstName
                         AddMe(2) = TempGuest(1)     ' LastName
