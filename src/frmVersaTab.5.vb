@@ -213,6 +213,8 @@ Partial Public Class frmVersaTab
                 ' with a 17 px scrollbar.
                 If DataGridView4.Width <> iTop + 4 Then
                     iTop = iTop + 4 + SystemInformation.VerticalScrollBarWidth
+                Else
+                    iTop = iTop + 4
                 End If
 
                 ' Layout is only redone when the width actually changes.
