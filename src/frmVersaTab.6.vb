@@ -82,9 +82,8 @@ Partial Public Class frmVersaTab
                     ' runs, so this adds the last piece; every piece ends with vbCr.
                     sTotalText = sTotalText & HTMLarray2(i) & vbCr
                     WebBrowser1.DocumentText = sTotalText
-                    ' What gets uploaded is the text read back from the browser after it
-                    ' loaded the locked copy, not sTotalText itself.
-                    sTemp = WebBrowser1.DocumentText.ToString()
+                    ' What gets uploaded is the locked copy built above in sTotalText.
+                    sTemp = sTotalText
                     Application.DoEvents()
                     BufferUploadTextToFile("DataFiles/TeeTimes.html", sTemp, True)
                     iResponse = 7
@@ -441,7 +440,7 @@ Partial Public Class frmVersaTab
             Application.DoEvents()
             WebBrowser1.Navigate(GALVOVIOVariables.sWebsitePath & "/Datafiles/Results.html?" & iRand)
         End If
-        GALVOVIOVariables.sCurrentDocument = "Handicaps"
+        GALVOVIOVariables.sCurrentDocument = "Results"
     End Sub
 
     Private Sub StandingsToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StandingsToolStripMenuItem1.Click
