@@ -229,18 +229,18 @@ Partial Public Class frmVersaTab
     Private Sub EditingComboBox_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
 
         ''***this is for editing a combobox
-        If DataGridView1.CurrentCell IsNot Nothing Then
+        If DataGridView4.CurrentCell IsNot Nothing Then
 
             ' Columns after 5 accept digits and a decimal point, while column 5 accepts whole
             ' digits only. Backspace and Enter always pass through. Setting KeyChar to Chr(0)
             ' discards the key.
-            If DataGridView1.CurrentCell.ColumnIndex > 5 Then
+            If DataGridView4.CurrentCell.ColumnIndex > 5 Then
                 If Not ("0123456789." & ControlChars.Back & ControlChars.Cr).Contains(e.KeyChar) Then
                     e.KeyChar = Chr(0)
                 End If
             End If
 
-            If DataGridView1.CurrentCell.ColumnIndex = 5 Then
+            If DataGridView4.CurrentCell.ColumnIndex = 5 Then
                 If Not ("0123456789" & ControlChars.Back & ControlChars.Cr).Contains(e.KeyChar) Then
                     e.KeyChar = Chr(0)
                 End If
