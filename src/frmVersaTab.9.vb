@@ -95,6 +95,7 @@ Partial Public Class frmVersaTab
             iIndex = DataGridView1.CurrentRow.Index
         Else
             iIndex = -1
+            Exit Sub
         End If
 
         Dim sCurID As String = DataGridView1.CurrentRow.Cells("ID").Value.ToString
@@ -136,8 +137,9 @@ Partial Public Class frmVersaTab
 
                         Dim sEventMemberList As String = myArrayList2(0)
                         Dim sSavedPlayerMemberList As String = ""
-                        ' When the list is "NoData", this player's entry becomes the whole list.
-                        If sEventMemberList = "NoData" And CInt(sMemberNumber) > 0 Then
+                        ' When the list is "NoData" and the status is Yes, Early or Late, this
+                        ' player's entry becomes the whole list.
+                        If sEventMemberList = "NoData" And CInt(sMemberNumber) > 0 And (sStatus = "Yes" Or sStatus = "Early" Or sStatus = "Late") Then
                             sSavedPlayerMemberList = sMemberNumber & "_" & sTeeBox & "_" & sStatus
                         Else
                             ' First pass blanks out every entry for this member, duplicates
@@ -241,12 +243,13 @@ Partial Public Class frmVersaTab
     ''' </summary>
     Private Sub DataGridView4_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridView4.KeyUp
         If e.KeyCode = Keys.Enter Then
-            UpdateCellWithColumnTotal(DataGridView4.CurrentCell.ColumnIndex)
+            If DataGridView4.CurrentCell IsNot Nothing Then UpdateCellWithColumnTotal(DataGridView4.CurrentCell.ColumnIndex)
             If DataGridView4.CurrentCell IsNot Nothing AndAlso (DataGridView4.CurrentCell.ColumnIndex > 6 And DataGridView4.CurrentCell.RowIndex = DataGridView4.RowCount - 1) Then
                 For Idx As Integer = 1 To 5
                     If Idx + DataGridView4.CurrentCell.ColumnIndex < DataGridView4.ColumnCount AndAlso _
                         DataGridView4.Columns(DataGridView4.CurrentCell.ColumnIndex + Idx).Visible Then
                         DataGridView4.CurrentCell = DataGridView4.Item(DataGridView4.CurrentCell.ColumnIndex + Idx, 0)
+                        Exit For
                     End If
                 Next
             End If
