@@ -243,7 +243,6 @@ Public Class frmViewer
 
             If Not bGameSelected Then
                 frmSelectGame.bEditMode = False
-                iResult = frmSelectGame.ShowDialog()
                 If myFutureEvent.ID > -1 Then
                     If myFutureEvent.Note.Contains(":") And myFutureEvent.Note.Trim.ToLower.Contains("flight") Then
                         frmSelectGame.sGameTitle = myEventData.LeagueName & " " & myFutureEvent.Note.Substring(0, myFutureEvent.Note.IndexOf(":"))
@@ -253,6 +252,7 @@ Public Class frmViewer
                 Else
                     frmSelectGame.sGameTitle = myEventData.LeagueName
                 End If
+                iResult = frmSelectGame.ShowDialog()
                 iSizeOfTeam = frmSelectGame.iSelection
             Else
                 iResult = DialogResult.Yes
@@ -314,7 +314,7 @@ Public Class frmViewer
                     ' is appended here.
                     sNewHTML = sNewHTML & linesOfHtml(i) & vbCr
                     WebBrowser1.DocumentText = sNewHTML
-                    sText = WebBrowser1.DocumentText.ToString
+                    sText = sNewHTML
                     Application.DoEvents()
                     BufferUploadTextToFile("DataFiles/TeeTimes.html", sText, True)
 
@@ -1074,7 +1074,7 @@ Public Class frmViewer
         ' DocumentCompleted can fire more than once for one page. Only the event that finds the
         ' whole browser Complete marks the page ready and unhooks.
         If WebBrowser1.ReadyState = WebBrowserReadyState.Complete Then
-            pageready = 1
+            If pageready < 2 Then pageready = 1
             RemoveHandler WebBrowser1.DocumentCompleted, AddressOf PageWaiter
 
         End If
