@@ -270,7 +270,7 @@ Partial Module ReportRoutines
         For Each sTeeRow As String In sTees
             Dim sTeeFields() As String = Split(sTeeRow, ",")
             ' The same tee rows the sheet made a handicap for.
-            If UBound(sTeeFields) = 4 Or UBound(sTeeFields) = 6 Or UBound(sTeeFields) = 7 Then
+            If UBound(sTeeFields) = 7 Then
                 If LCase(Trim(sTeeFields(3))) = LCase(sTee) Then
                     If iTee <= UBound(sHdcps) Then sHdcp = sHdcps(iTee)
                     Exit Sub
