@@ -566,6 +566,8 @@ Public Module Functions
                 Dim resp As HttpWebResponse = ex.Response
                 Dim sr2 As StreamReader = New StreamReader(resp.GetResponseStream())
                 sr2.ReadToEnd()
+                sr2.Close()
+                resp.Close()
             End If
             MB("Unable to Send Query")
             Dim myError As New ErrorLogger
@@ -1196,6 +1198,8 @@ Public Module Functions
             If ex.Response IsNot Nothing Then
                 Dim sr3 As StreamReader = New StreamReader(ex.Response.GetResponseStream())
                 Dim MyJunk As String = sr3.ReadToEnd()
+                sr3.Close()
+                ex.Response.Close()
             End If
             MB("Unable to Upload content..." & sFile)
             Dim myError As New ErrorLogger
@@ -1265,6 +1269,8 @@ Public Module Functions
             If ex.Response IsNot Nothing Then
                 Dim sr3 As StreamReader = New StreamReader(ex.Response.GetResponseStream())
                 Dim MyJunk As String = sr3.ReadToEnd()
+                sr3.Close()
+                ex.Response.Close()
             End If
             MB("Test Upload Error: GALVOVIO cannot upload files to your website at this time. If you continue to get this error, please contact Fairway Systems.")
             Dim myError As New ErrorLogger
@@ -1368,6 +1374,8 @@ Public Module Functions
             If ex.Response IsNot Nothing Then
                 Dim sr As StreamReader = New StreamReader(ex.Response.GetResponseStream())
                 Dim strError As String = sr.ReadToEnd()
+                sr.Close()
+                ex.Response.Close()
             End If
             MB("Unable to Upload content..." & sWebSite)
             Dim myError As New ErrorLogger
@@ -1526,6 +1534,8 @@ Public Module Functions
             If ex.Response IsNot Nothing Then
                 sr = New Global.System.IO.StreamReader(ex.Response.GetResponseStream())
                 strError = sr.ReadToEnd()
+                sr.Close()
+                ex.Response.Close()
             End If
             MB("Unable to Upload content..." & sFile)
             LoadArrayFromTable = strError
@@ -1624,6 +1634,8 @@ Public Module Functions
                     Dim resp As HttpWebResponse = ex.Response
                     Dim sr2 As StreamReader = New StreamReader(resp.GetResponseStream())
                     strError = sr2.ReadToEnd()
+                    sr2.Close()
+                    resp.Close()
                 End If
                 MB("Unable to download from " + Page + vbNewLine + vbNewLine + strError)
                 Dim myError As New ErrorLogger
@@ -1932,6 +1944,8 @@ Public Module Functions
                 Dim resp As HttpWebResponse = ex.Response
                 Dim sr2 As StreamReader = New StreamReader(resp.GetResponseStream())
                 Dim strError As String = sr2.ReadToEnd()
+                sr2.Close()
+                resp.Close()
             End If
             ReadXMLFile = False
             Dim myError As New ErrorLogger

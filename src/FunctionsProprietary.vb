@@ -753,6 +753,8 @@ ErrHandler:
                 Dim sTemp As String
                 Dim myStreamReader As StreamReader = New StreamReader(e.Response.GetResponseStream())
                 sTemp = myStreamReader.ReadToEnd()
+                myStreamReader.Close()
+                e.Response.Close()
             End If
             MB("Unable to upload content..." & sCommand, False, 0)
             Dim myError As New ErrorLogger
@@ -860,6 +862,8 @@ ErrHandler:
                 Dim sTemp As String
                 Dim myStreamReader As StreamReader = New StreamReader(e.Response.GetResponseStream())
                 sTemp = myStreamReader.ReadToEnd()
+                myStreamReader.Close()
+                e.Response.Close()
             End If
             MB("Unable to upload content..." & sCommand, False, 0)
             Dim myError As New ErrorLogger
@@ -949,6 +953,8 @@ ErrHandler:
                 Dim sTemp As String
                 Dim myStreamReader As StreamReader = New StreamReader(e.Response.GetResponseStream())
                 sTemp = myStreamReader.ReadToEnd()
+                myStreamReader.Close()
+                e.Response.Close()
             End If
             MB("Unable to upload content..." & spage, False, 0)
             Dim myError As New ErrorLogger
@@ -1987,6 +1993,8 @@ ErrHandler:
             If e.Response IsNot Nothing Then
                 Dim myStreamReader As StreamReader = New StreamReader(e.Response.GetResponseStream())
                 sTemp = myStreamReader.ReadToEnd()
+                myStreamReader.Close()
+                e.Response.Close()
             End If
             MB("Unable to Upload content..." & sCommand, False, 0)
             SendSQL = sTemp

@@ -318,6 +318,8 @@ Public Class frmAddGuest
                     Dim wr As StreamReader = New StreamReader(we.Response.GetResponseStream())
                     Dim line As String
                     line = wr.ReadToEnd
+                    wr.Close()
+                    we.Response.Close()
                 End If
                 MB("Unable to Upload content..." & strUrl, False, 0)
                 Dim err As New ErrorLogger
