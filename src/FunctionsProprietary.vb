@@ -1111,7 +1111,7 @@ ErrHandler:
         Grid.Rows.Clear()
         bXTotal = False
         For y As Integer = 0 To 5
-            sStrings = Split(myPools.P(y).name & ",0,0,0", ",")
+            sStrings = New String() {myPools.P(y).name, "0", "0", "0"}
             Grid.Rows.Add(sStrings)
             If myPools.P(y).used = False Then
                 Grid.Rows(y).Visible = False
