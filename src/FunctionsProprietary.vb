@@ -1984,9 +1984,9 @@ ErrHandler:
             outStream.Close()
             Dim myWebResponse As WebResponse = myWebRequest.GetResponse() 'Gets the response
             Dim myResponseStream As Stream = myWebResponse.GetResponseStream() 'Creates the Stream based on the Response
-            Dim myStreamReader As StreamReader = New StreamReader(myResponseStream)
+            Using myStreamReader As StreamReader = New StreamReader(myResponseStream)
             SendSQL = Uri.UnescapeDataString(myStreamReader.ReadLine())
-            myStreamReader.Close()
+            End Using
 
         Catch e As WebException
             Dim sTemp As String = ""

@@ -379,12 +379,12 @@ Public Class frmAddEvent
             Dim oResponse As System.Net.WebResponse = oRequest.GetResponse()
 
             objStream = oResponse.GetResponseStream()
-            Dim objReader As New IO.StreamReader(objStream)
+            Using objReader As New IO.StreamReader(objStream)
 
             ' Shows the first line of the site's reply, unescaped.
             MB(System.Uri.UnescapeDataString(objReader.ReadLine()), False, 0)
             AddSpecialEvent = True
-            objReader.Close()
+            End Using
             ' Reloads from the site so the list includes the change, then reselects the event by
             ' name.
             UpdateEvents()

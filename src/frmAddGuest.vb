@@ -301,12 +301,12 @@ Public Class frmAddGuest
                     webStream = objResponse.GetResponseStream()
 
                     ' New stream reader
-                    Dim sr As New StreamReader(webStream)
+                    Using sr As New StreamReader(webStream)
                     ' Read the stream
                     Echo = sr.ReadLine()
                     ' Echo the stream
                     MB(Uri.UnescapeDataString(Echo), False, 0)
-                    sr.Close()
+                    End Using
 
                     bGuestAdded = True
                 End If
