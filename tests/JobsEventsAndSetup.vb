@@ -56,6 +56,15 @@ Public Class JobsEventsAndSetup
                                   End Sub
         f.FillEventsGrid()
         PickEvent()
+        Pick(c("DataGridView3"), "MemberNumber", "1303")      ' not playing: he stays out of the empty event
+        OnModal(Of frmAddTeeAndStatus)(Sub(d)
+                                           d.cmbTees.Text = "White"
+                                           d.cmbStatus.Text = "No"
+                                           d.btnOK.PerformClick()
+                                       End Sub)
+        c("ButtonAddMember").PerformClick()
+        r.Add(Col("SELECT EventData FROM FutureEvents WHERE ID = " & sID).Single())
+        PickEvent()
         Pick(c("DataGridView3"), "MemberNumber", "1302")
         OnModal(Of frmAddTeeAndStatus)(Sub(d)
                                            d.cmbTees.Text = "Blue"
@@ -102,8 +111,8 @@ Public Class JobsEventsAndSetup
                RunEvent(t, #8/1/2030#, t.DataGridView4, Function() t.tsGuestCbo.Text, v)
                ScheduledEvents(False, False)
            End Sub)
-        Assert.Equal({"1|5|Bring water|NoData", "3|Second tee", "1302_Blue_Yes", "Guest List (1)", "NoData", "Earlier;Bring hats", "NoData", "Earlier"}, r)
-        Assert.Equal({"1|5|Bring water|NoData", "3|Second tee", "1302_Blue_Yes", "Guest List (1)", "NoData", "Earlier;Bring hats", "NoData", "Earlier"}, v)
+        Assert.Equal({"1|5|Bring water|NoData", "3|Second tee", "NoData", "1302_Blue_Yes", "Guest List (1)", "NoData", "Earlier;Bring hats", "NoData", "Earlier"}, r)
+        Assert.Equal({"1|5|Bring water|NoData", "3|Second tee", "NoData", "1302_Blue_Yes", "Guest List (1)", "NoData", "Earlier;Bring hats", "NoData", "Earlier"}, v)
         Assert.Equal(CStr(iMails + 2), Outbox()(0))
         Assert.Matches("on 2030-07-04 .* There were 5 Tee Times", sMail)      ' not the first row's count
         Assert.Contains("There was a New Event at Home Course on 2030-08-01", Outbox()(1))
@@ -168,6 +177,11 @@ Public Class JobsEventsAndSetup
                                           f.cboFlights.SelectedItem = 2
                                           f.cboFlights.SelectedItem = 1       ' back to the new league's one flight
                                           r.Add(String.Join(";", g.Rows.Cast(Of DataGridViewRow).Select(Function(x) x.Cells("FlightName").Value)))
+                                          SendSQL(sCurrentLeague, "UPDATE Flights SET FlightNumber = 9 WHERE FlightNumber = 1")   ' one flight with no saved layout
+                                          f.cboFlights.SelectedItem = 2
+                                          f.cboFlights.SelectedItem = 1
+                                          r.Add(String.Join(";", g.Rows.Cast(Of DataGridViewRow).Select(Function(x) x.Cells("FlightName").Value)))
+                                          SendSQL(sCurrentLeague, "UPDATE Flights SET FlightNumber = 1 WHERE FlightNumber = 9")
                                           f.cboFlights.SelectedItem = 2
                                           g.Rows(0).Cells("FlightName").Value = "North"
                                           g.Rows(1).Cells("FlightName").Value = ""
@@ -198,7 +212,7 @@ Public Class JobsEventsAndSetup
                GetPools(myPools)
                WriteIniSetting(saved(2), sIniFileName, "Settings", "SortBy")
            End Sub)
-        Assert.Equal({"A", "0#2;1#1,A,1,8:00 AM;2#1,North,1," & #8:00:00 AM#.ToShortTimeString() & "|2,South,1," & #9:10:00 AM#.ToShortTimeString() & " 2",
+        Assert.Equal({"A", "A", "0#2;1#1,A,1,8:00 AM;2#1,North,1," & #8:00:00 AM#.ToShortTimeString() & "|2,South,1," & #9:10:00 AM#.ToShortTimeString() & " 2",
                       "1|Skins|0|Closest|Pool3|Pool 6 1 Skins 2", "Row 2 has a bad Value. It cannot be blank."}, r)
     End Sub
 

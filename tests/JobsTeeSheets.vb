@@ -70,7 +70,7 @@ Public Class JobsTeeSheets
 
     <Fact>
     Public Sub Job16_TeeSheetListsEverySignedUpPlayerInABCDGroupsAndByHandFromPairings()
-        Dim sSheet As String = "", sCards As String = "", sHand As String = "", sHandCards As String = ""
+        Dim sSheet As String = "", sCards As String = "", sHand As String = "", sHandCards As String = "", sGuests As String = ""
         Ui(Sub()
                Dim m As frmMain = Main()
                Dim v As frmViewer = CreateSheet(m)
@@ -89,7 +89,20 @@ Public Class JobsTeeSheets
                Pump(300)
                sHand = v.WebBrowser1.DocumentText
                sHandCards = sScoreCardText
+               ' Guests of Ash and of Birch, and between them one whose member does not play.
+               Dim sDay As String = CDate(myFutureEvent.EventDate).ToString("yyyy-MM-dd")
+               SendSQL("demoleague", "INSERT INTO Guests (MemberNumber, FirstName, LastName, RoundDate, FollowsMember) SELECT MemberNumber, 'Al', 'Aguest', '" & sDay & "', 1 FROM PersonalData WHERE LastName = 'Ash'")
+               SendSQL("demoleague", "INSERT INTO Guests (MemberNumber, FirstName, LastName, RoundDate, FollowsMember) VALUES (99999, 'Bo', 'Bguest', '" & sDay & "', 1)")
+               SendSQL("demoleague", "INSERT INTO Guests (MemberNumber, FirstName, LastName, RoundDate, FollowsMember) SELECT MemberNumber, 'Cy', 'Cguest', '" & sDay & "', 1 FROM PersonalData WHERE LastName = 'Birch'")
+               m.TabControl1.SelectTab("CreateTeeTimes")
+               Pump(300)
+               v.ToolStripButton4.PerformClick()
+               Pump(300)
+               sGuests = v.WebBrowser1.DocumentText
+               SendSQL("demoleague", "DELETE FROM Guests WHERE RoundDate = '" & sDay & "'")
            End Sub)
+        Assert.Contains("Aguest, Al", sGuests)
+        Assert.Contains("Cguest, Cy", sGuests)
         Dim groups() As String = Split(sSheet, ">Time ")
         Assert.Equal(3, groups.Length)                        ' two foursomes
         For Each g As String In groups.Skip(1)
