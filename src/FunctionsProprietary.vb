@@ -753,6 +753,8 @@ ErrHandler:
                 Dim sTemp As String
                 Dim myStreamReader As StreamReader = New StreamReader(e.Response.GetResponseStream())
                 sTemp = myStreamReader.ReadToEnd()
+                myStreamReader.Close()
+                e.Response.Close()
             End If
             MB("Unable to upload content..." & sCommand, False, 0)
             Dim myError As New ErrorLogger
@@ -860,6 +862,8 @@ ErrHandler:
                 Dim sTemp As String
                 Dim myStreamReader As StreamReader = New StreamReader(e.Response.GetResponseStream())
                 sTemp = myStreamReader.ReadToEnd()
+                myStreamReader.Close()
+                e.Response.Close()
             End If
             MB("Unable to upload content..." & sCommand, False, 0)
             Dim myError As New ErrorLogger
@@ -949,6 +953,8 @@ ErrHandler:
                 Dim sTemp As String
                 Dim myStreamReader As StreamReader = New StreamReader(e.Response.GetResponseStream())
                 sTemp = myStreamReader.ReadToEnd()
+                myStreamReader.Close()
+                e.Response.Close()
             End If
             MB("Unable to upload content..." & spage, False, 0)
             Dim myError As New ErrorLogger
@@ -1105,7 +1111,7 @@ ErrHandler:
         Grid.Rows.Clear()
         bXTotal = False
         For y As Integer = 0 To 5
-            sStrings = Split(myPools.P(y).name & ",0,0,0", ",")
+            sStrings = New String() {myPools.P(y).name, "0", "0", "0"}
             Grid.Rows.Add(sStrings)
             If myPools.P(y).used = False Then
                 Grid.Rows(y).Visible = False
@@ -1978,15 +1984,17 @@ ErrHandler:
             outStream.Close()
             Dim myWebResponse As WebResponse = myWebRequest.GetResponse() 'Gets the response
             Dim myResponseStream As Stream = myWebResponse.GetResponseStream() 'Creates the Stream based on the Response
-            Dim myStreamReader As StreamReader = New StreamReader(myResponseStream)
+            Using myStreamReader As StreamReader = New StreamReader(myResponseStream)
             SendSQL = Uri.UnescapeDataString(myStreamReader.ReadLine())
-            myStreamReader.Close()
+            End Using
 
         Catch e As WebException
             Dim sTemp As String = ""
             If e.Response IsNot Nothing Then
                 Dim myStreamReader As StreamReader = New StreamReader(e.Response.GetResponseStream())
                 sTemp = myStreamReader.ReadToEnd()
+                myStreamReader.Close()
+                e.Response.Close()
             End If
             MB("Unable to Upload content..." & sCommand, False, 0)
             SendSQL = sTemp

@@ -379,12 +379,12 @@ Public Class frmAddEvent
             Dim oResponse As System.Net.WebResponse = oRequest.GetResponse()
 
             objStream = oResponse.GetResponseStream()
-            Dim objReader As New IO.StreamReader(objStream)
+            Using objReader As New IO.StreamReader(objStream)
 
             ' Shows the first line of the site's reply, unescaped.
             MB(System.Uri.UnescapeDataString(objReader.ReadLine()), False, 0)
             AddSpecialEvent = True
-            objReader.Close()
+            End Using
             ' Reloads from the site so the list includes the change, then reselects the event by
             ' name.
             UpdateEvents()
@@ -395,6 +395,8 @@ Public Class frmAddEvent
                 ' The error body is read and discarded; the user sees a fixed message.
                 Dim responseReader As New System.IO.StreamReader(ex.Response.GetResponseStream())
                 responseReader.ReadToEnd()
+                responseReader.Close()
+                ex.Response.Close()
             End If
 
             MB("Unable to upload content", False, 0)

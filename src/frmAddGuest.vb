@@ -301,12 +301,12 @@ Public Class frmAddGuest
                     webStream = objResponse.GetResponseStream()
 
                     ' New stream reader
-                    Dim sr As New StreamReader(webStream)
+                    Using sr As New StreamReader(webStream)
                     ' Read the stream
                     Echo = sr.ReadLine()
                     ' Echo the stream
                     MB(Uri.UnescapeDataString(Echo), False, 0)
-                    sr.Close()
+                    End Using
 
                     bGuestAdded = True
                 End If
@@ -318,6 +318,8 @@ Public Class frmAddGuest
                     Dim wr As StreamReader = New StreamReader(we.Response.GetResponseStream())
                     Dim line As String
                     line = wr.ReadToEnd
+                    wr.Close()
+                    we.Response.Close()
                 End If
                 MB("Unable to Upload content..." & strUrl, False, 0)
                 Dim err As New ErrorLogger
