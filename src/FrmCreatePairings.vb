@@ -1540,16 +1540,16 @@ Public Class FrmCreatePairings
                 ' field 3 takes field 5, or field 6 with UsePersonalHdcp, and the token's second
                 ' and third parts fill the Tee and Status columns. A member matching several
                 ' tokens is added once per token.
-                Dim sPipes() As String = Split(myFutureEvent.EventData, "~")
+                Dim sEntries() As String = Split(myFutureEvent.EventData, "~")
                 Dim sRow() As String
                 For Each member As String In iRoster
                     sRow = Split(member, ",")
-                    For Each stuff As String In sPipes
-                        Dim myStuff() As String = Split(stuff, "_")
-                        If myStuff(0) = sRow(0) And myStuff.Length = 3 Then
+                    For Each sEntry As String In sEntries
+                        Dim sEntryParts() As String = Split(sEntry, "_")
+                        If sEntryParts(0) = sRow(0) And sEntryParts.Length = 3 Then
                             sRow(3) = sRow(5)
-                            sRow(4) = myStuff(1)
-                            sRow(5) = myStuff(2)
+                            sRow(4) = sEntryParts(1)
+                            sRow(5) = sEntryParts(2)
                             If myEventData.UsePersonalHdcp Then
                                 sRow(3) = sRow(6)
                             End If

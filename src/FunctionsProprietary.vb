@@ -647,7 +647,7 @@ ErrHandler:
         Dim iTest As Integer
 
         Dim bRet As Boolean = False
-        Dim sSrverType As Integer = myEventData.LeagueType
+        Dim iLeagueType As Integer = myEventData.LeagueType
         Dim sCommand As String = "/AddScores.asp?"
 
         Try
@@ -669,7 +669,7 @@ ErrHandler:
                     writer.WriteAttributeString("cr", CInt(Scores(r, 2)))
                     writer.WriteAttributeString("id", CInt(Scores(r, 3)))
                     writer.WriteAttributeString("sr", Val(Scores(r, 4)))
-                    If sSrverType = 1 Then
+                    If iLeagueType = 1 Then
                         writer.WriteAttributeString("rs", CInt(Val(Scores(r, iScoreRow))))
                         writer.WriteAttributeString("pt", 108 - CInt(Val(Scores(r, iScoreRow))))
                     Else
@@ -768,7 +768,7 @@ ErrHandler:
     Public Function PostScoresAndWinningsFromExisting(ByVal Scores(,) As String, ByVal iRows As Integer, ByVal sMemNum As Integer) As Boolean
 
         Dim bRet As Boolean = False
-        Dim sSrverType As Integer = myEventData.LeagueType
+        Dim iLeagueType As Integer = myEventData.LeagueType
         Dim sCommand As String = "/AddScores.asp?"
 
         Try
@@ -1033,9 +1033,9 @@ ErrHandler:
         Dim sTeeList As New ArrayList
         iCount = LoadArrayFromPage("/GetTees.asp?courseid=" & sCourseID, sTeeList, True)
         If iCount > 0 Then
-            Dim student As String() = DirectCast(sTeeList.ToArray(GetType(String)), String())
+            Dim sTeeRows As String() = DirectCast(sTeeList.ToArray(GetType(String)), String())
             Dim cnt As Integer = 0
-            For Each element As String In student
+            For Each element As String In sTeeRows
                 Dim list = element.Split(",")
                 If UBound(list) = 4 Or UBound(list) = 6 Or UBound(list) = 7 Then
                     myList.Add(list(3))
@@ -1056,8 +1056,8 @@ ErrHandler:
         myList.Clear()
         iCount = LoadArrayFromPage("/GetTees.asp?courseid=" & sCourseID, sTeeList, True)
         If iCount > 0 Then
-            Dim student As String() = DirectCast(sTeeList.ToArray(GetType(String)), String())
-            For Each element As String In student
+            Dim sTeeRows As String() = DirectCast(sTeeList.ToArray(GetType(String)), String())
+            For Each element As String In sTeeRows
                 myList.Add(element)
             Next
         End If

@@ -15,8 +15,8 @@ Public Class frmEditTeeTimes
         ' The saved list is reused only when its count equals the event's Times and Times is
         ' nonzero. Otherwise the times are rebuilt from FirstTime and the interval.
         If myTeeTimes.Count = myEventData.Times And myEventData.Times <> 0 Then
-            Dim foo() As String
-            Dim timeHasItem As Date
+            Dim sTeeTimeFields() As String
+            Dim dTeeTime As Date
             If DataGridView1.RowCount > 0 Then
                 DataGridView1.Rows.Clear()
             End If
@@ -26,11 +26,11 @@ Public Class frmEditTeeTimes
             For Each row In DataGridView1.Rows
                 ' Each entry holds number, time and note separated by commas, and only the first
                 ' three fields are read.
-                foo = Split(myTeeTimes(x), ",")
-                timeHasItem = Convert.ToDateTime(foo(1))
-                row.Cells(0).Value = foo(0)
-                row.Cells(1).Value = timeHasItem
-                row.Cells(2).Value = foo(2)
+                sTeeTimeFields = Split(myTeeTimes(x), ",")
+                dTeeTime = Convert.ToDateTime(sTeeTimeFields(1))
+                row.Cells(0).Value = sTeeTimeFields(0)
+                row.Cells(1).Value = dTeeTime
+                row.Cells(2).Value = sTeeTimeFields(2)
                 x += 1
             Next
         Else
@@ -71,14 +71,14 @@ Public Class frmEditTeeTimes
                 ' The rows must exist before this line, because selecting an item raises
                 ' SelectedIndexChanged, which fills their times.
                 ComboBox1.Text = myEventData.TeeTimeFrequency
-                Dim timeHasItem As Date = Convert.ToDateTime(myEventData.FirstTime)
+                Dim dTeeTime As Date = Convert.ToDateTime(myEventData.FirstTime)
                 Dim loopCount As Integer = 0
                 For Each row As DataGridViewRow In DataGridView1.Rows
                     row.Cells(0).Value = "Time " & loopCount + 1
 
                     ' For a first time of 8:00 and a 10-minute interval, the third row (loopCount
                     ' 2) gets 8:20.
-                    row.Cells(1).Value = timeHasItem.AddMinutes(loopCount * myEventData.TeeTimeFrequency)
+                    row.Cells(1).Value = dTeeTime.AddMinutes(loopCount * myEventData.TeeTimeFrequency)
                     row.Cells(2).Value = ""
                     loopCount += 1
                 Next
@@ -94,11 +94,11 @@ Public Class frmEditTeeTimes
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         ' The interval is written to the event data at once, not only on Update.
         myEventData.TeeTimeFrequency = Val(ComboBox1.Text)
-        Dim timeHasItem As Date = Convert.ToDateTime(myEventData.FirstTime)
+        Dim dTeeTime As Date = Convert.ToDateTime(myEventData.FirstTime)
         Dim loopCount As Integer = 0
         ' Recomputing from FirstTime overwrites any times edited by hand.
         For Each row In DataGridView1.Rows
-            row.Cells(1).Value = timeHasItem.AddMinutes(loopCount * myEventData.TeeTimeFrequency)
+            row.Cells(1).Value = dTeeTime.AddMinutes(loopCount * myEventData.TeeTimeFrequency)
             loopCount += 1
         Next
     End Sub
