@@ -1,4 +1,4 @@
-' The stand-in for the league web site that can't be had: its pages, answered as their callers read them (shared/notes/endpoints.md).
+' The stand-in for the league web site that can't be had: its pages, answered as their callers read them.
 
 Module Pages
     ' Read pages: name -> {delimiter, "H" when the callers skip the column-name and type-code lines, SQL}.

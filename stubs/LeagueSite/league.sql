@@ -1,5 +1,5 @@
 -- The stand-in for the league web site that can't be had: schema and first rows of one league's database.
--- Table names keep the client's exact case; SELECT * column order is the order the client reads (notes/endpoints.md §5).
+-- Table names keep the client's exact case; SELECT * column order is the order the client reads.
 CREATE TABLE PersonalData (
   MemberNumber INT NOT NULL DEFAULT 0, FirstName VARCHAR(100) NOT NULL DEFAULT '', LastName VARCHAR(100) NOT NULL DEFAULT '',
   PW VARCHAR(100) NOT NULL DEFAULT '', Clearance INT NOT NULL DEFAULT 1, PlayingStatus VARCHAR(10) NOT NULL DEFAULT 'No',
