@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>What every job rests on: the message box, the INI settings and the HTML helpers.</summary>
 Public Class BuildTests
 

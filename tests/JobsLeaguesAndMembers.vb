@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>Jobs 2-8: league settings, members and guests, from the main window against the stand-in.</summary>
 Public Class JobsLeaguesAndMembers
 

@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>Jobs 24-28: view, print and auto-print the league's documents, the admin message, the score graph and the photo.</summary>
 Public Class JobsViewing
 

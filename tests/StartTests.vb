@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>Job 1: the first run, through the welcome's quick setup, into the main window.</summary>
 Public Class StartTests
 

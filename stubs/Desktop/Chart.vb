@@ -2,7 +2,6 @@
 ' throws NotImplementedException. A source type of the same full name wins over the framework's, so the
 ' designer stays as it is. Only what frmGraph uses: named chart areas, legends and series, Points.AddY,
 ' ChartType and IsVisibleInLegend; every series is drawn as a line over its points.
-Imports System.Collections.ObjectModel
 
 Namespace Global.System.Windows.Forms.DataVisualization.Charting
 

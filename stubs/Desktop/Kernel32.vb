@@ -1,9 +1,6 @@
 ' Stand-in for the Windows kernel32 functions the program declares (INI files and the tick count),
 ' which do not exist under Mono. Same names and signatures, the work done in managed code; the
 ' returned string ends in a NUL as the Windows call leaves it, since GetIniSetting strips that.
-Imports System.Collections.Generic
-Imports System.IO
-Imports System.Text
 
 Public Module Kernel32
 

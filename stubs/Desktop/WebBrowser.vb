@@ -6,10 +6,6 @@
 ' the tags taken out. There is no printer here: Print and the print dialogs write the document they would
 ' print to print-0001.html, print-0002.html, ... in the folder named by GARRARO_PRINT_DIR, by default
 ' "GarraRo Printed" in My Documents. The zoom command (ActiveXInstance.ExecWB) has no effect.
-Imports System.Collections.Generic
-Imports System.IO
-Imports System.Net
-Imports System.Text.RegularExpressions
 
 Namespace Global.System.Windows.Forms
 
