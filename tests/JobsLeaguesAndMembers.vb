@@ -258,7 +258,7 @@ Public Class JobsLeaguesAndMembers
                                        End Sub)
                Main().AddGuestsToolStripMenuItem.PerformClick()
            End Sub)
-        Dim sDate As String = CDate(myEventData.NextDate).ToString("yyyy-MM-dd")
+        Dim sDate As String = myEventData.NextDate.ToString("yyyy-MM-dd")
         Assert.Contains("Required", Messages(0))
         Assert.Equal("Gus|801|" & sDate & "|18|White|0", stored(0))
         Assert.Equal("Gus|801|" & sDate & "|15.5|White|0", stored(1))

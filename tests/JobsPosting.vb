@@ -266,7 +266,7 @@ Public Class JobsPosting
         Ui(Sub()
                Dim f As frmMain = Main()
                AddMembers(f)
-               Dim sDay As String = CDate(myEventData.LastDate).ToString("yyyy-MM-dd")
+               Dim sDay As String = myEventData.LastDate.ToString("yyyy-MM-dd")
                SendSQL("demoleague", "INSERT INTO RoundData (MemberNumber, RoundDate, Score, Points, SlopeRating, CourseRating, CourseID, P1) SELECT MemberNumber, '" & sDay & "', 77, 31, 69.8, 118, 1, 12.5 FROM PersonalData WHERE LastName = 'Snead'")
                For Each pg In {"Handicaps", "Roster", "Results", "Standings"}
                    BufferUploadTextToFile("DataFiles/" & pg & ".html", "old", False)

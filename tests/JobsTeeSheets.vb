@@ -90,7 +90,7 @@ Public Class JobsTeeSheets
                sHand = v.WebBrowser1.DocumentText
                sHandCards = sScoreCardText
                ' Guests of Ash and of Birch, and between them one whose member does not play.
-               Dim sDay As String = CDate(myFutureEvent.EventDate).ToString("yyyy-MM-dd")
+               Dim sDay As String = myFutureEvent.EventDate.ToString("yyyy-MM-dd")
                SendSQL("demoleague", "INSERT INTO Guests (MemberNumber, FirstName, LastName, RoundDate, FollowsMember) SELECT MemberNumber, 'Al', 'Aguest', '" & sDay & "', 1 FROM PersonalData WHERE LastName = 'Ash'")
                SendSQL("demoleague", "INSERT INTO Guests (MemberNumber, FirstName, LastName, RoundDate, FollowsMember) VALUES (99999, 'Bo', 'Bguest', '" & sDay & "', 1)")
                SendSQL("demoleague", "INSERT INTO Guests (MemberNumber, FirstName, LastName, RoundDate, FollowsMember) SELECT MemberNumber, 'Cy', 'Cguest', '" & sDay & "', 1 FROM PersonalData WHERE LastName = 'Birch'")

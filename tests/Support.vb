@@ -162,13 +162,13 @@ Public Module Support
         ClickAt(g, New Drawing.Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
         If sText IsNot Nothing Then
             For Each ch As Char In sText
-                Dim t As Control = If(CType(g.EditingControl, Control), g)
+                Dim t As Control = If(g.EditingControl, g)
                 Dim m As Message = Message.Create(t.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero)    ' WM_CHAR
                 If Not t.PreProcessMessage(m) Then t.WindowTarget.OnMessage(m)
                 Pump(100)
             Next
             If Not bEnter Then Exit Sub
-            PressKey(If(CType(g.EditingControl, Control), g), Keys.Enter)
+            PressKey(If(g.EditingControl, g), Keys.Enter)
         End If
         Cursor.Position = g.PointToScreen(New Drawing.Point(r.X, -3))
         Pump(300)
