@@ -336,7 +336,7 @@ Module FunctionsProprietary
 
 
                     End If
-                    If iLeagueType = 2 Then
+                    If iLeagueType = LeagueTypes.Quota Then
                         iUseableScores = iMaxScores
                         If myScores.Count < iUseableScores Then
                             iUseableScores = myScores.Count
@@ -348,7 +348,7 @@ Module FunctionsProprietary
                     For j = 0 To iTempMaxScore - 1
                         sTemp = Split(myScores(j), ",")
                         If CInt(sTemp(0)) <> 0 Then
-                            If iLeagueType = 1 Then
+                            If iLeagueType = LeagueTypes.Slope Then
                                 If Not bUseGNewWorldHandicap Then
                                     aList(j) = ((CInt(sTemp(2)) - Val(sTemp(4))) * iAvgCourseRate) / CInt(sTemp(5))
                                 Else
@@ -385,7 +385,7 @@ Module FunctionsProprietary
                             iAdj = iAdj + aList(i)
                         End If
                     Next
-                    If iLeagueType = 1 Then
+                    If iLeagueType = LeagueTypes.Slope Then
                         If iUseableScores = 0 Then
                             iACR = 0
                         Else
@@ -536,7 +536,7 @@ ErrHandler:
 
 
                 End If
-                If iLeagueType = 2 Then
+                If iLeagueType = LeagueTypes.Quota Then
                     iUseableScores = iMaxScores
                     If myScores.Count < iUseableScores Then
                         iUseableScores = myScores.Count
@@ -548,7 +548,7 @@ ErrHandler:
                 For j = 0 To iTempMaxScore - 1
                     sTemp = Split(myScores(j), ",")
                     If CInt(sTemp(0)) <> 0 Then
-                        If iLeagueType = 1 Then
+                        If iLeagueType = LeagueTypes.Slope Then
                             If Not bUseGNewWorldHandicap Then
                                 aList(j) = ((CInt(sTemp(2)) - Val(sTemp(4))) * iAvgCourseRate) / CInt(sTemp(5))
                             Else
@@ -585,7 +585,7 @@ ErrHandler:
                         iAdj = iAdj + aList(i)
                     End If
                 Next
-                If iLeagueType = 1 Then
+                If iLeagueType = LeagueTypes.Slope Then
                     If iUseableScores = 0 Then
                         iACR = 0
                     Else
@@ -669,7 +669,7 @@ ErrHandler:
                     writer.WriteAttributeString("cr", CInt(Scores(r, 2)))
                     writer.WriteAttributeString("id", CInt(Scores(r, 3)))
                     writer.WriteAttributeString("sr", Val(Scores(r, 4)))
-                    If iLeagueType = 1 Then
+                    If iLeagueType = LeagueTypes.Slope Then
                         writer.WriteAttributeString("rs", CInt(Val(Scores(r, iScoreRow))))
                         writer.WriteAttributeString("pt", 108 - CInt(Val(Scores(r, iScoreRow))))
                     Else
@@ -1249,7 +1249,7 @@ ErrHandler:
         Dim sTemp As String()
         Dim dtemp As Double = 0
         sTemp = Split(sPlayer, "|")
-        If myEventData.LeagueType = 1 Then
+        If myEventData.LeagueType = LeagueTypes.Slope Then
             dtemp = Val(Trim(sTemp(1)))
             If sTemp.Length = 2 Then
                 sPlayer = sTemp(0) & "| " & Format(dtemp, "0.0")

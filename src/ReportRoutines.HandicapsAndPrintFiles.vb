@@ -180,7 +180,7 @@ Partial Module ReportRoutines
         End If
 
         ' Print Footer
-        If iLeagueType = 1 Then
+        If iLeagueType = LeagueTypes.Slope Then
             HandicapHTML &= HTMLFunctions.HTMLTextLine("c", "|* Used in League Handicap Index (" & iNewIndexUse & " of " & iNewIndexNum & ") --- *|* " & "Used In USGA Index (10 of 20) and League Handicap Index. Number after Course Number is Conditions Factor.")
         Else
             HandicapHTML &= HTMLFunctions.HTMLTextLine("c", "* Used in League Quota")
@@ -278,7 +278,7 @@ Partial Module ReportRoutines
 
                 ' A quota league averages every recent score up to the limit rather than only the
                 ' lowest ones.
-                If iLeagueType = 2 Then
+                If iLeagueType = LeagueTypes.Quota Then
                     iNewIndexUse = iMaxActualLastLimit
                     If PlayerData.Count < iNewIndexUse Then iNewIndexUse = PlayerData.Count
                 End If
@@ -294,7 +294,7 @@ Partial Module ReportRoutines
                     ' Grab valid dates only
                     If CInt(SFields(0)) <> 0 Then
 
-                        If iLeagueType = 1 Then
+                        If iLeagueType = LeagueTypes.Slope Then
                             'Use AVG Course Rate or GolfDigest diff....not World Handicap System
                             If GALVOVIOVariables.bUseGNewWorldHandicap = False Then
                                 ScoreArray(j) = ((CInt(SFields(2)) - Val(SFields(4))) * GALVOVIOVariables.iAvgCourseRate) / CInt(SFields(5))
@@ -324,7 +324,7 @@ Partial Module ReportRoutines
                     If CInt(SFields(0)) <> 0 Then
 
                         ' Compute Score
-                        If iLeagueType = 1 Then
+                        If iLeagueType = LeagueTypes.Slope Then
                             'Use AVG Course Rate or GolfDigest diff....not World Handicap System
                             If GALVOVIOVariables.bUseGNewWorldHandicap = False Then
                                 NewScoreArray(j) = ((CInt(SFields(2)) - Val(SFields(4))) * GALVOVIOVariables.iAvgCourseRate) / CInt(SFields(5))
@@ -397,7 +397,7 @@ Partial Module ReportRoutines
                 Next
 
 
-                If iLeagueType = 1 Then 'NOTE this Handicap computing
+                If iLeagueType = LeagueTypes.Slope Then 'NOTE this Handicap computing
                     If iNewIndexUse = 0 Then
                         NewHandicap = 0.0
                     Else
@@ -424,7 +424,7 @@ Partial Module ReportRoutines
                     End If
                 Next
                 Dim dLeagueQuotaHandicap As Double
-                If iLeagueType = 1 Then 'never use for quota
+                If iLeagueType = LeagueTypes.Slope Then 'never use for quota
                     If iGoWayBackTeeOff = 0 Then
                         dLeagueQuotaHandicap = 0.0
                     Else
@@ -449,7 +449,7 @@ Partial Module ReportRoutines
 
                         'Rather than Handi.. need to associate with actual index of ScoreArray passed.
                         If Val(SFields(2)) = (NewScoreArray(Q2) / 10) Then
-                            If Left(SFields(1), 1) <> "*" And iLeagueType = 1 Then
+                            If Left(SFields(1), 1) <> "*" And iLeagueType = LeagueTypes.Slope Then
                                 SFields(1) = "*" & SFields(1)
                                 HandicapArray(p) = SFields(0) & "," & SFields(1) & "," & SFields(2) & "," & SFields(3)
                                 ScoresUsed = ScoresUsed + 1
@@ -481,7 +481,7 @@ Partial Module ReportRoutines
 
                 HandicapHTML &= HTMLFunctions.HTMLDefineCellsWidthAndJust(PrintColumnDef)
 
-                If iLeagueType = 1 Then
+                If iLeagueType = LeagueTypes.Slope Then
                     HandicapHTML &= HTMLFunctions.HTMLCellSpan("21~l", drPlayers(0) & " - " & drPlayers(1) & ", " & drPlayers(2) & " - " & "League Handicap Index (" _
                    & iNewIndexUse & " of " & iMaxActualLastLimit & ") - " & Format((NewHandicap), "0.0") & " - USGA Handicap Index - (" _
                    & iGoWayBackTeeOff & " of " & iNewPlayerCount & ") " & Format((dLeagueQuotaHandicap), "0.0"), "15")
@@ -504,7 +504,7 @@ Partial Module ReportRoutines
                             ' In a quota league the differential row shows score minus the rounded
                             ' quota. Example: 33 - CInt(30.3) = 3. A score of zero or less shows
                             ' 0.
-                            If iLeagueType = 2 Then 'quota league: show the score minus the quota
+                            If iLeagueType = LeagueTypes.Quota Then 'quota league: show the score minus the quota
                                 If Val(SFields(1)) > 0 Then
                                     SFields(2) = CStr(CInt(Val(SFields(1))) - CInt(NewHandicap))
                                 Else

@@ -117,7 +117,7 @@ Partial Module ReportRoutines
                 End If
                 ' Both league types need at least one tee. Anything else falls to the no-tees
                 ' message below.
-                If (ary_teeinfo.Count > 0 And iLeagueType = 2) Or (ary_teeinfo.Count > 0 And iLeagueType = 1) Then
+                If (ary_teeinfo.Count > 0 And iLeagueType = LeagueTypes.Quota) Or (ary_teeinfo.Count > 0 And iLeagueType = LeagueTypes.Slope) Then
 
                     Dim sPlayerIDHeader As String = myEventData.TeeSheetPlayer
                     sPlayerIDHeader = AddJustificationToPlayerString(sPlayerIDHeader)
@@ -157,7 +157,7 @@ Partial Module ReportRoutines
                     ' page break is taken before the next group.
                     iRefreshHeaderIndex = iRefreshHeaderIndex + 1
 
-                    If iLeagueType = 1 Then   'We need to add some data in the second line of the header 
+                    If iLeagueType = LeagueTypes.Slope Then   'We need to add some data in the second line of the header 
                         sHTMLOutput = sHTMLOutput + HTMLStartRowOfCells(sStartTee + "~c", "0", 2)
                         If myEventData.LeagueName = "Fairway Club" Or myEventData.LeagueName = "Lakeside League" Then
                             sHTMLOutput = sHTMLOutput + HTMLAppendCells("SI~c", 0)
@@ -203,7 +203,7 @@ Partial Module ReportRoutines
                     Dim iAverageNewWorldHandicap As Integer = 1
                     Dim iOpAVG As Double = 1.0
                     For iCounterOne As Integer = 0 To MyList.Count - 1
-                        If iLeagueType = 1 Then
+                        If iLeagueType = LeagueTypes.Slope Then
                             sHandicaps = ""
 
 

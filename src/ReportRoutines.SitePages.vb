@@ -60,7 +60,7 @@ Partial Module ReportRoutines
         iRowCount += 1
         sText &= HTMLFunctions.HTMLCellSpan("7~c", "Roster as of " & myEventData.LastDate, "25", 0)
         iRowCount += 1
-        If myEventData.LeagueType = 1 Then
+        If myEventData.LeagueType = LeagueTypes.Slope Then
             sText &= HTMLFunctions.HTMLStartRowOfCells("Name~l|Hdcp~l|Address~l|Spouse~l|Cell~l|Home~l|Work~l", "25", 0)
             sText &= HTMLFunctions.HTMLEndRowOfCells()
         Else
@@ -103,7 +103,7 @@ Partial Module ReportRoutines
                     iRowCount += 1
                     sText &= HTMLFunctions.HTMLCellSpan("7~c", "Roster as of " & myEventData.LastDate, "25", 0)
                     iRowCount += 1
-                    If myEventData.LeagueType = 1 Then
+                    If myEventData.LeagueType = LeagueTypes.Slope Then
                         sText &= HTMLFunctions.HTMLStartRowOfCells("Name~l|Hdcp~l|Address~l|Spouse~l|Cell~l|Home~l|Work~l", "25", 0)
                     Else
                         sText &= HTMLFunctions.HTMLStartRowOfCells("Name~l|Quota~l|Address~l|Spouse~l|Cell~l|Home~l|Work~l", "25", 0)

@@ -129,7 +129,7 @@ Partial Module ReportRoutines
                     End If
                 Next
 
-                If iLeagueType = 1 Then
+                If iLeagueType = LeagueTypes.Slope Then
                     If MyCourseList.Count = 0 Then
                         MB("You have not added Course Ratings for the selected venue. Your Tee Sheets may not look correct." & vbCrLf & vbCrLf & "Please go to 'Add/Add Courses or Tees' in the menu and enter the data for at least 1 set of Tees to correct this issue.", False, 0)
                     End If
@@ -228,7 +228,7 @@ Partial Module ReportRoutines
 
                 For iIndex = 0 To MyList.Count - 1
 
-                    If iLeagueType = 1 Then
+                    If iLeagueType = LeagueTypes.Slope Then
 
                         sFormattedHeader = ""
                         If MyCourseList.Count > 0 And MyList(iIndex) <> "" Then

@@ -82,7 +82,7 @@ Public Class frmAddGuest
         btnDelete.Enabled = False
         btnAdd.Text = "Add"
 
-        If myEventData.LeagueType = 1 Then
+        If myEventData.LeagueType = LeagueTypes.Slope Then
             Label3.Text = "Handicap"
         Else
             Label3.Text = "Quota"

@@ -165,10 +165,10 @@ Public Class frmDataEditor
             Next
             ' LeagueType 1 labels the column "Slope Index" and LeagueType 2 labels it "Quota". Any
             ' other type keeps the field name.
-            If myEventData.LeagueType = 1 Then
+            If myEventData.LeagueType = LeagueTypes.Slope Then
                 DataGridView1.Columns("SlopeIndex").HeaderText = "Slope Index"
             End If
-            If myEventData.LeagueType = 2 Then
+            If myEventData.LeagueType = LeagueTypes.Quota Then
                 DataGridView1.Columns("SlopeIndex").HeaderText = "Quota"
             End If
             If Not DataGridView1.CurrentCell Is Nothing Then

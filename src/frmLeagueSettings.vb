@@ -126,9 +126,9 @@ Public Class frmLeagueSettings
             ' Fields not set below keep whatever GetEventData leaves in myEventData.
             GetEventData(myEventData)
             If RadioButton1.Checked Then
-                iLeagueType = 1
+                iLeagueType = LeagueTypes.Slope
             ElseIf RadioButton2.Checked Then
-                iLeagueType = 2
+                iLeagueType = LeagueTypes.Quota
             End If
             ' Slot 0 of the ACR array holds the handicap flag: 1.0 for on, 0.0 for off. MenuClick1
             ' reads it back and treats 0.0 as off.

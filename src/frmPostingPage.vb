@@ -227,7 +227,7 @@ Public Class frmPostingPage
             ' League type 1 enters strokes: 0 plus 25 to 100 for nine holes, or 55 to 200
             ' otherwise. Other leagues enter points, 0 to 40 or 0 to 80. The column is named Score
             ' either way; only the header differs.
-            If iLeagueType = 1 Then
+            If iLeagueType = LeagueTypes.Slope Then
                 tbx3.Items.Add("0")
                 If myEventData.NineHoleLeague Then
                     For iTee = 25 To 100
@@ -1559,7 +1559,7 @@ Public Class frmPostingPage
                                 ' 60. A score outside that range makes the row bad only when some
                                 ' column from 5 on holds a positive value. A score of 0 sets
                                 ' bZeroScores, and those scores are reported as not posted.
-                                If myEventData.LeagueType = 1 Then
+                                If myEventData.LeagueType = LeagueTypes.Slope Then
                                     ' check to be sure there is at least some score
                                     If Val(rowValues(6)) = 0 Or (Val(rowValues(6)) > 25 And Val(rowValues(6)) < 200) Then
                                         iBadRow = 0

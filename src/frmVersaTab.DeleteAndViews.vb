@@ -176,7 +176,7 @@ Partial Public Class frmVersaTab
                                 ' League type 1 accepts a score in column 6 of 0 or from 26 to
                                 ' 199, so 72 passes and 20 does not. Other league types accept 0
                                 ' or 1 to 59, so 36 passes and 60 does not.
-                                If GALVOVIOVariables.myEventData.LeagueType = 1 Then
+                                If GALVOVIOVariables.myEventData.LeagueType = LeagueTypes.Slope Then
                                     If (Val(rowA(6)) = 0) Or (Val(rowA(6)) > 25 And Val(rowA(6)) < 200) Then
                                         j = 0
                                         If Val(rowA(6)) = 0 Then
