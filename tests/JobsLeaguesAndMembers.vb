@@ -148,6 +148,8 @@ Public Class JobsLeaguesAndMembers
                SendSQL("twilightleague", "INSERT INTO PersonalData (MemberNumber, LastName, FirstName, Tee, City) VALUES (7, 'Transfer', 'Tom', 'Blue', 'Dayton')")
                SendSQL("twilightleague", "INSERT INTO RoundData (MemberNumber, RoundDate, Score, SlopeRating, CourseRating, CourseID) VALUES " &
                        "(7, '2026-05-01', 88, 71.6, 125, 1), (7, '2026-05-08', 84, 71.6, 125, 1)")
+               SendSQL("twilightleague", "INSERT INTO PersonalData (MemberNumber, LastName, FirstName, Tee, City) VALUES (8, 'Comma', 'Cal', 'Blue', 'Dayton, OH')")
+               SendSQL("twilightleague", "INSERT INTO RoundData (MemberNumber, RoundDate, Score, SlopeRating, CourseRating, CourseID) VALUES (8, '2026-05-01', 91, 71.6, 125, 1)")
                sWebsitePath = DemoSite
                Main().TabControl1.SelectTab("DataEditor")
                OnModal(Of frmDataTransfer)(Sub(f)
@@ -156,6 +158,11 @@ Public Class JobsLeaguesAndMembers
                                                f.chkScores.Checked = True
                                                AnswerMB("Yes")      ' transfer the scores to the first course
                                                AnswerMB("OK")       ' Transfer Complete.
+                                               f.Button1.PerformClick()
+                                               ' A member whose record the site splits into too many fields is not added, nor are his scores.
+                                               f.cmbOtherMembers.SelectedItem = f.cmbOtherMembers.Items.Cast(Of MemberNumName).First(Function(m) m.LastName = "Comma")
+                                               f.chkPersonal.Checked = True
+                                               f.chkScores.Checked = True
                                                f.Button1.PerformClick()
                                                f.btmClose.PerformClick()
                                            End Sub)
@@ -170,7 +177,8 @@ Public Class JobsLeaguesAndMembers
         Dim sNumber As String = Split(CStr(member(0)), "|")(0)
         Assert.Equal({"2026-05-01|88|1", "2026-05-08|84|1"},
                      Rows("SELECT RoundDate, Score, CourseID FROM RoundData WHERE MemberNumber = " & sNumber & " ORDER BY RoundDate").Cast(Of String).ToArray())
-        Assert.Contains(Messages, Function(m) m.Contains("Course '1'"))
+        Assert.Single(Messages, Function(m) m.Contains("Course '1'"))
+        Assert.Empty(Rows("SELECT Score FROM RoundData WHERE Score = 91 AND RoundDate = '2026-05-01'").Cast(Of String).Where(Function(s) s <> "NoData"))
     End Sub
 
     <Fact>

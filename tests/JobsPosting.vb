@@ -268,10 +268,12 @@ Public Class JobsPosting
                AddMembers(f)
                Dim sDay As String = myEventData.LastDate.ToString("yyyy-MM-dd")
                SendSQL("demoleague", "INSERT INTO RoundData (MemberNumber, RoundDate, Score, Points, SlopeRating, CourseRating, CourseID, P1) SELECT MemberNumber, '" & sDay & "', 77, 31, 69.8, 118, 1, 12.5 FROM PersonalData WHERE LastName = 'Snead'")
+               SendSQL("demoleague", "INSERT INTO RoundData (MemberNumber, RoundDate, Score, Points, SlopeRating, CourseRating, CourseID, P1) SELECT MemberNumber, '" & sDay & "', 79, 29, 60, 100, 1, 0 FROM PersonalData WHERE LastName = 'Palmer'")   ' from no known tee
                For Each pg In {"Handicaps", "Roster", "Results", "Standings"}
                    BufferUploadTextToFile("DataFiles/" & pg & ".html", "old", False)
                Next
                f.UpdateDocumentsToolStripMenuItem.PerformClick()
+               SendSQL("demoleague", "DELETE FROM RoundData WHERE Score = 79 AND CourseRating = 100")
            End Sub)
         For Each pg In {"Handicaps", "Roster", "Results", "Standings"}
             pages(pg) = ReadPageHTMLToString("/Datafiles/" & pg & ".html")
@@ -279,6 +281,7 @@ Public Class JobsPosting
         Next
         Assert.Contains("Palmer", pages("Roster"))
         Assert.Contains("77", pages("Results"))
+        Assert.Single(Split(pages("Results"), "White").Skip(1))     ' Snead's tee, not Palmer's too
         Assert.Contains("12.5", pages("Standings"))
     End Sub
 
