@@ -629,12 +629,8 @@ Public Class frmFutureEvents
                         Dim sEvent() As String
                         Dim sParticipant() As String
                         Dim sNewEvent As String = ""
-                        If EventData = "NoData" And CInt(iMemberNumber) > 0 Then
-                            If sStatus = "Yes" Or sStatus = "Early" Or sStatus = "Late" Then
-                                sNewEvent = iMemberNumber & "_" & sTee & "_" & sStatus
-                            Else
-                                sNewEvent = "NoData"
-                            End If
+                        If EventData = "NoData" And CInt(iMemberNumber) > 0 And (sStatus = "Yes" Or sStatus = "Early" Or sStatus = "Late") Then
+                            sNewEvent = iMemberNumber & "_" & sTee & "_" & sStatus
                         Else
                             sEvent = Split(EventData, "~")
                             '
