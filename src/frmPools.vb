@@ -65,9 +65,9 @@ Public Class frmPools
 
         For i As Integer = 0 To 5
             ' Each pool becomes three cells: number, name and used, e.g. "2,Skins,True".
-            sVal = CStr(i + 1) & "," & myPools.P(i).name & "," & CStr(myPools.P(i).used)
-            sOriginalPools = sOriginalPools & sVal
             strCol = New String() {CStr(i + 1), myPools.P(i).name, CStr(myPools.P(i).used)}
+            sVal = String.Join(",", strCol)
+            sOriginalPools = sOriginalPools & sVal
             ' Add the row of data for this pool
             DataGridView1.Rows.Add(strCol)
         Next i
