@@ -178,7 +178,7 @@ Public Class JobsLeaguesAndMembers
         Assert.Equal({"2026-05-01|88|1", "2026-05-08|84|1"},
                      Rows("SELECT RoundDate, Score, CourseID FROM RoundData WHERE MemberNumber = " & sNumber & " ORDER BY RoundDate").Cast(Of String).ToArray())
         Assert.Single(Messages, Function(m) m.Contains("Course '1'"))
-        Assert.Empty(Rows("SELECT Score FROM RoundData WHERE Score = 91 AND RoundDate = '2026-05-01'").Cast(Of String).Where(Function(s) s <> "NoData"))
+        Assert.Equal({"0"}, Col("SELECT COUNT(*) FROM RoundData WHERE Score = 91 AND RoundDate = '2026-05-01'"))
     End Sub
 
     <Fact>
