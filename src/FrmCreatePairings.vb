@@ -360,11 +360,19 @@ Public Class FrmCreatePairings
             bZeroDone = True
             ToolStripButton1.Enabled = False
             ToolStripButton1.DisplayStyle = ToolStripItemDisplayStyle.ImageAndText
+            ' Read before the boxes are cleared: their handlers write the cleared state back.
+            Dim sMatches As String = GetIniSetting("False", sIniFileName, "Settings", "Matches")
+            Dim s4Ball As String = GetIniSetting("False", sIniFileName, "Settings", "4Ball")
             CheckBox1.Checked = False
             CheckBox1.Enabled = False
             CheckBox2.Checked = False
             CheckBox2.Enabled = False
             '************Get Size of Tee Time Groupings last used
+            ' Cleared first, so the radio set below raises its CheckedChanged even when it was
+            ' already checked, and Options_CheckedChanged enables the boxes for that size.
+            RadioButton1.Checked = False
+            RadioButton2.Checked = False
+            RadioButton3.Checked = False
             Select Case CInt(GetIniSetting("4", sIniFileName, "Settings", "TeeGroupSize"))
                 Case 2
                     If RadioButton1 IsNot Nothing Then
@@ -381,8 +389,8 @@ Public Class FrmCreatePairings
             End Select
             ' CBool throws on a stored value that is not a Boolean or a number. The catch then
             ' skips the course, date and grid setup below.
-            CheckBox1.Checked = CBool(GetIniSetting("False", sIniFileName, "Settings", "Matches"))
-            CheckBox2.Checked = CBool(GetIniSetting("False", sIniFileName, "Settings", "4Ball"))
+            CheckBox1.Checked = CBool(sMatches)
+            CheckBox2.Checked = CBool(s4Ball)
 
             Call UpdateCourses(Me.cmbCourses, Me.cmbCourses.Text)
             DateTimePicker1.CustomFormat = "MM/dd/yyyy"
@@ -768,6 +776,7 @@ Public Class FrmCreatePairings
                         If row(5) <> "" Then
                             sTemp(4) = row(5)  'Tee
                         Else
+                            sTemp(4) = ""   ' not the previous guest's tee
                             'scan the master list for the tee
                             For i = 0 To myMasterList.Count - 1
                                 tArray = Split(myMasterList(i), "|")
@@ -1804,13 +1813,13 @@ Public Class FrmCreatePairings
         ' Row FlightNumber 0 holds the flight count in FlightData.
         strSql = "SELECT * FROM Flights WHERE FlightNumber = 0"
         LoadArrayFromTable(strSql, mylist)
-        If mylist.Count = 1 Then 'row already exists
+        If mylist.Count = 1 And mylist(0) <> "NoData" Then 'row already exists
             strSql = "UPDATE Flights Set FlightData = '" & myFlights.qty.ToString & "' WHERE FlightNumber = 0"
             ' The database argument is the league name lowercased with spaces removed, so "Tuesday
             ' Night League" becomes "tuesdaynightleague".
             SendSQL(myEventData.LeagueName.Replace(" ", "").ToLower, strSql)
         Else 'insert row in table
-            strSql = "INSERT INTO Flights (FlightNumber, FlightData) VALUES (" & myFlights.qty.ToString & ",'Flight Info')"
+            strSql = "INSERT INTO Flights (FlightNumber, FlightData) VALUES (0,'" & myFlights.qty.ToString & "')"
             SendSQL(myEventData.LeagueName.Replace(" ", "").ToLower, strSql)
         End If
     End Sub

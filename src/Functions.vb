@@ -616,7 +616,7 @@ Public Module Functions
     End Function
     Public Function WriteStringToFile(ByVal sFilePath As String, ByVal bAppend As Boolean, ByVal sText As String) As Boolean
         Try
-            If File.Exists(sFilePath) Then File.Delete(sFilePath)
+            If File.Exists(sFilePath) And Not bAppend Then File.Delete(sFilePath)
             Dim dir As New DirectoryInfo(GetFolderFromFileName(sFilePath))
             If Not dir.Exists Then dir.Create()
             Dim MyStreamWriter As New StreamWriter(sFilePath, bAppend, System.Text.Encoding.Default)
@@ -2018,7 +2018,7 @@ Public Module Functions
             End If
         Next
     End Sub
-    Public Function ISODate(ByVal dt As Date) As Date
+    Public Function ISODate(ByVal dt As Date) As String
         If Not IsDate(dt) Then
             Return ""
         Else

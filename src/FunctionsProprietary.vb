@@ -1199,7 +1199,7 @@ ErrHandler:
 
     End Sub
 
-    Public Sub UpdateLocally(ByVal SQL As String)
+    Public Sub UpdateLocally(ByVal SQL As String, ByVal ParamArray Values() As Object)
 
         Dim ConnetionString As String = ""
         Dim sPath As String = sWriteToPath & LCase(Replace(sCurrentLeague, " ", "")) & "\GarraRo.mdb"
@@ -1210,6 +1210,9 @@ ErrHandler:
         Try
 
             Dim cmd As New OdbcCommand(SQL, connection)
+            For Each v As Object In Values
+                cmd.Parameters.AddWithValue("?", v)
+            Next
             Dim retval As Integer = cmd.ExecuteNonQuery
 
         Catch ex As Exception
@@ -1731,7 +1734,7 @@ ErrHandler:
                 Dim sFiscal As String = Microsoft.VisualBasic.Mid(Page, ix, y - ix)
                 ix = InStr(Page, "mn=") + 3
                 Dim sMemberNumber As String = Microsoft.VisualBasic.Mid(Page, ix)
-                Sql = "SELECT P1, P2, P3, P4, P5 ,P6 From RoundData where MemberNumber = '" & sMemberNumber.Replace("'", "''") & "' And RoundDate >= " & CDate(sFiscal)
+                Sql = "SELECT P1, P2, P3, P4, P5 ,P6 From RoundData where MemberNumber = '" & sMemberNumber.Replace("'", "''") & "' And RoundDate >= #" & CDate(sFiscal) & "#"
                 GetArrayDataLocally = GetLocalData(myList, Sql, False, ",")
             Case "/GetPools.asp?"
                 Sql = "SELECT * From Pools Where ID = 1"

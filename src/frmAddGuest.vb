@@ -114,7 +114,7 @@ Public Class frmAddGuest
                 aStr = Split(myDateList(d), "|")
 
                 If aStr.Length = 6 Then
-                    myDateList(d) = myDateList(d) & "|"
+                    myDateList(d) = myDateList(d) & "||"
                 End If
                 If aStr.Length = 7 Then
                     myDateList(d) = myDateList(d) & "|"
@@ -271,7 +271,12 @@ Public Class frmAddGuest
                     SentToWebData = SentToWebData & "&id=" & Uri.EscapeDataString(Me.Label5.Text)
                 End If
                 If bLocalVersion Then
-                    UpdateLocally("UPDATE Guests SET FirstName = '" & txtFirst.Text.Replace("'", "''") & "', LastName = '" & txtLast.Text.Replace("'", "''") & "', MemberNumber = '" & CInt(Val(Trim(Mid(ComboBox1.Text, 45)))) & "', RoundDate = '" & txtDate.Text.Replace("'", "''") & "', Handicap = " & Val(txtHdcp.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ", Tee = '" & Me.cboTee.Text.Replace("'", "''") & "', FollowsMember = " & Me.CheckBox1.Checked & ",  EventID = " & eventid & " WHERE ID = " & CLng(Val(Me.Label5.Text)))
+                    ' A new guest is inserted; only an edited one has an ID to update.
+                    If strUrl = "/AddGuest.asp?" Then
+                        UpdateLocally("INSERT INTO Guests (FirstName, LastName, MemberNumber, RoundDate, Handicap, Tee, FollowsMember, EventID) VALUES (?, ?, ?, ?, ?, ?, ?, ?)", txtFirst.Text, txtLast.Text, CStr(CInt(Val(Trim(Mid(ComboBox1.Text, 45))))), txtDate.Text, Val(txtHdcp.Text), Me.cboTee.Text, Me.CheckBox1.Checked, eventid)
+                    Else
+                        UpdateLocally("UPDATE Guests SET FirstName = '" & txtFirst.Text.Replace("'", "''") & "', LastName = '" & txtLast.Text.Replace("'", "''") & "', MemberNumber = '" & CInt(Val(Trim(Mid(ComboBox1.Text, 45)))) & "', RoundDate = '" & txtDate.Text.Replace("'", "''") & "', Handicap = " & Val(txtHdcp.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ", Tee = '" & Me.cboTee.Text.Replace("'", "''") & "', FollowsMember = " & Me.CheckBox1.Checked & ",  EventID = " & eventid & " WHERE ID = " & CLng(Val(Me.Label5.Text)))
+                    End If
                     bGuestAdded = True
 
                 Else

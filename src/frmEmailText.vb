@@ -105,7 +105,7 @@ Public Class frmEmailText
             client.Credentials = New System.Net.NetworkCredential("league.sender@mail.example", "SMTP_PASSWORD_PLACEHOLDER")
             client.Port = 25
             client.Host = "smtp.server.com"
-            client.EnableSsl = False
+            client.EnableSsl = True
 
             ' Setup the message in the using block
             Using msg

@@ -360,7 +360,8 @@ Public Class frmLeagueSettings
                     If InStr(mylist(x), "=") > 0 Then
                         Dim strData() As String = Split(mylist(x), "=")
 
-                        If Trim(strData(0)) = CStr(i - 1) And Trim(strData(1)) = sCurrentLeague Then
+                        ' After the move the last entry holds the name of the league that was last.
+                        If Trim(strData(0)) = CStr(i - 1) And Trim(strData(1)) = Trim(GetIniSettingNoCreate(sBaseIniFileName, "Leagues", i - 1)) Then
                             iNum = x
                         End If
                     End If

@@ -289,6 +289,7 @@ Public Class frmPostingPage
             textbox.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             DataGridView2.Columns.Add(textbox)
             Dim iColumn As Integer
+            iColAdded = 0
             For iColumn = 0 To 5
                 combo(iColumn) = New DataGridViewComboBoxColumn
                 ' The "editable" tag marks pool columns for EditingControlShowing and
@@ -313,8 +314,8 @@ Public Class frmPostingPage
                 DataGridView1.Columns.Add(combo(iColumn))
             Next
 
-            ' The form widens by one pool column width per count in iColAdded. For example, a
-            ' 50-pixel column with iColAdded 5 adds 250 pixels.
+            ' The form widens by one pool column width per count in iColAdded. For example, six
+            ' 50-pixel columns add 300 pixels.
             Width = Width + combo(0).Width * iColAdded
             DataGridView2.Left = DataGridView1.Left + DataGridView1.Width + 10
             cmbCourses.Width = DataGridView1.Width
@@ -344,7 +345,7 @@ Public Class frmPostingPage
                 Next
 
                 For r As Integer = 0 To DataGridView1.Rows.Count - 1
-                    For c As Integer = 5 To DataGridView1.Columns.Count - 1
+                    For c As Integer = 6 To DataGridView1.Columns.Count - 1
                         DirectCast(DataGridView1.Rows(r).Cells(c), DataGridViewComboBoxCell).Value = "0"
                     Next
                 Next
@@ -1710,7 +1711,7 @@ Public Class frmPostingPage
                                             Else
                                                 ' this is misc posting which uses absent members
                                                 For r As Integer = 0 To DataGridView1.Rows.Count - 1
-                                                    For c As Integer = 5 To DataGridView1.Columns.Count - 1
+                                                    For c As Integer = 6 To DataGridView1.Columns.Count - 1
                                                         DataGridView1.Rows(r).Cells(c).Value = "0"
                                                         DirectCast(DataGridView1.Rows(r).Cells(c), DataGridViewComboBoxCell).Value = "0"
                                                     Next

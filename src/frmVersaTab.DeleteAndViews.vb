@@ -68,9 +68,9 @@ Partial Public Class frmVersaTab
 
                     For rr = 0 To r - 1
                         For cc = 0 To c - 1
-                            ' Value.ToString needs a non-Nothing cell value; if it is Nothing, the
-                            ' exception goes to the Catch below and is logged.
-                            If String.IsNullOrEmpty(DataGridView4.Rows(rr).Cells(cc).Value.ToString) Then
+                            ' Convert.ToString gives "" for a cell never filled in, whose value
+                            ' is Nothing.
+                            If String.IsNullOrEmpty(Convert.ToString(DataGridView4.Rows(rr).Cells(cc).Value)) Then
                                 ' Blanks from column 5 on become "0", meaning no score and no
                                 ' winnings. A blank in columns 0 to 4 aborts the whole posting
                                 ' with the "bad value" message.
@@ -701,11 +701,11 @@ Partial Public Class frmVersaTab
         Dim DefaultList As New ArrayList
         sBuffer = "SELECT * FROM Flights WHERE FlightNumber = 0"
         LoadArrayFromTable(sBuffer, DefaultList)
-        If DefaultList.Count = 1 Then
+        If DefaultList.Count = 1 And DefaultList(0) <> "NoData" Then
             sBuffer = "UPDATE Flights Set FlightData = '" & cboFlights.Text.Trim.Replace("'", "''") & "' WHERE FlightNumber = 0"
             SendSQL(GALVOVIOVariables.myEventData.LeagueName.Replace(" ", "").ToLower, sBuffer)
         Else
-            sBuffer = "INSERT INTO Flights (FlightNumber, FlightData) VALUES (" & CInt(cboFlights.Text.Trim).ToString & ",'Flight Info')"
+            sBuffer = "INSERT INTO Flights (FlightNumber, FlightData) VALUES (0,'" & CInt(cboFlights.Text.Trim).ToString & "')"
             SendSQL(GALVOVIOVariables.myEventData.LeagueName.Replace(" ", "").ToLower, sBuffer)
         End If
         GALVOVIOVariables.myFlights.qty = CInt(cboFlights.Text.ToString)

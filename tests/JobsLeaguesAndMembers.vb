@@ -43,8 +43,9 @@ Public Class JobsLeaguesAndMembers
                               End Sub)
                leagues.Add(sCurrentLeague & " " & sWebsitePath)
                pages.Add(String.Join(",", Main().TabControl1.TabPages.Cast(Of TabPage).Select(Function(p) p.Name)))
-               ' Switch back to Twilight and delete it, answering No first (nothing changes), then Yes: the Demo
-               ' League, league 1, becomes current.
+               ' Switch back to Twilight, league 2 of 3, and delete it, answering No first (nothing changes), then Yes: the
+               ' Demo League, league 1, becomes current, and the third moves up.
+               WriteIniSetting("Spare League", sBaseIniFileName, "Leagues", "3")
                LeagueSettings(Sub(s)
                                   MenuItem(s, "Leagues", "Twilight League").PerformClick()
                                   AnswerMB("No")
@@ -60,7 +61,7 @@ Public Class JobsLeaguesAndMembers
                       "Twilight League http://www.leaguehost.example/sites/twilight", "Demo League " & DemoSite}, leagues.ToArray())
         Assert.Contains(",FutureEvents,", pages(0))
         Assert.DoesNotContain("FutureEvents", pages(1))
-        Assert.Equal("NOT_FOUND", GetIniSettingNoCreate(sBaseIniFileName, "Leagues", "2"))
+        Assert.Equal({"Demo League", "Spare League", "NOT_FOUND"}, {1, 2, 3}.Select(Function(n) GetIniSettingNoCreate(sBaseIniFileName, "Leagues", n)).ToArray())
         Assert.False(File.Exists(sWriteToPath & "Twilight League.ini"))
         sWebsitePath = "http://www.leaguehost.example/sites/twilight"
         Dim info As ArrayList = Rows("SELECT TeeSheetHeader, MaxHdcp, UseFutureEvents FROM LeagueInfo")

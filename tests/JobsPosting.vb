@@ -226,8 +226,43 @@ Public Class JobsPosting
     End Sub
 
     <Fact>
+    Public Sub Job19_MiscellaneousPostingStoresTheRoundAndZeroesTheGridForMore()
+        Dim dDay As Date = Today.AddDays(-6), sAfter As String = "", sReloaded As String = ""
+        Ui(Sub()
+               Dim f As frmMain = Main()
+               Dim pp As frmPostingPage = PostingPage(f, dDay)
+               AnswerMB("OK")                  ' select the date and course for posting
+               OnModal(Of frmAddParticipant)(Sub(a)
+                                                 For i As Integer = 0 To a.ListBox1.Items.Count - 1
+                                                     a.ListBox1.SetSelected(i, {"Palmer", "Player"}.Contains(CStr(a.ListBox1.Items(i)).Split(","c)(0)))
+                                                 Next
+                                                 a.btnOK.PerformClick()
+                                             End Sub)
+               pp.MiscellaneousPostingToolStripMenuItem.PerformClick()
+               pp.DateTimePicker1.Value = dDay
+               pp.ToolStripDropDownButton1.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = "Set all Tees to Red").PerformClick()
+               Dim g As DataGridView = pp.DataGridView1
+               ClickCell(g, g.Rows(0).Cells("Score"), "87")
+               ClickCell(g, g.Rows(1).Cells("Score"), "91")
+               Messages.Clear()
+               AnswerMB("Yes")                 ' compute and update the site pages
+               pp.ToolStripButton4.PerformClick()
+               sAfter = String.Join("|", String.Join(" / ", Messages), GridText(g))
+               ' The playing-order box rebuilds the grid from the active members, every score and winnings at 0.
+               ClickAt(pp.chkPlayingOrder, New Drawing.Point(6, pp.chkPlayingOrder.Height \ 2))
+               sReloaded = String.Join(",", g.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell).Skip(6)).Select(Function(c) CStr(c.Value)).Distinct())
+               ClickAt(pp.chkPlayingOrder, New Drawing.Point(6, pp.chkPlayingOrder.Height \ 2))
+               pp.ToolStripMenuItem1.PerformClick()
+           End Sub)
+        Assert.Equal({"Palmer|87", "Player|91"}, Rows("SELECT p.LastName, r.Score FROM RoundData r JOIN PersonalData p ON p.MemberNumber = r.MemberNumber WHERE r.RoundDate = '" & dDay.ToString("yyyy-MM-dd") & "' ORDER BY p.LastName").ToArray())
+        Assert.Contains("Complete. You may continue to post other scores.", sAfter)
+        Assert.EndsWith("|Red|0|0|", sAfter)
+        Assert.Equal("0", sReloaded)
+    End Sub
+
+    <Fact>
     Public Sub Job20_SavedPostingGridIsRestoredAfterARestart()
-        Dim saved As String = "", restored As String = "", sPool As String = "", logs As String() = Nothing
+        Dim saved As String = "", restored As String = "", sPool As String = "", logs As String() = Nothing, sSixth As String = ""
         Ui(Sub()
                Dim f As frmMain = Main()
                Dim pp As frmPostingPage = PostingPage(f, Today.AddDays(-2))
@@ -247,7 +282,21 @@ Public Class JobsPosting
                pp = MyProject.Forms.frmPostingPage
                restored = GridText(pp.DataGridView1)
                sPool = CStr(pp.DataGridView2.Rows(0).Cells("PoolSize").Value)
+               ' Started again with a sixth pool and without the saved data: its total follows its amounts too.
+               myPools.P(5).used = True : myPools.P(5).name = "Birdies"
+               SavePools(myPools)
+               f.Close() : Pump(300)
+               AnswerMB("No")
+               f = Main()
+               f.TabControl1.SelectTab("PostResults")
+               pp = MyProject.Forms.frmPostingPage
+               FillGrid(pp, {"81/0", "82/0", "83/0", "84/0"}, "Red")
+               ClickCell(pp.DataGridView1, pp.DataGridView1.Rows(0).Cells(12), "2")
+               sSixth = CStr(pp.DataGridView2.Rows(5).Cells("Posted").Value)
+               myPools.P(5).used = False
+               SavePools(myPools)
            End Sub)
+        Assert.Equal("2", sSixth)               ' the sixth pool's total follows it too
         Assert.Contains(Messages, Function(m) m.Contains("You have Saved Data"))
         Assert.Contains("|81|4|", saved)
         Assert.Equal(saved, restored)

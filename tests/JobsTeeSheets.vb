@@ -70,7 +70,7 @@ Public Class JobsTeeSheets
 
     <Fact>
     Public Sub Job16_TeeSheetListsEverySignedUpPlayerInABCDGroupsAndByHandFromPairings()
-        Dim sSheet As String = "", sCards As String = "", sHand As String = "", sHandCards As String = "", sGuests As String = ""
+        Dim sSheet As String = "", sCards As String = "", sHand As String = "", sHandCards As String = "", sGuests As String = "", sMatches As String = ""
         Ui(Sub()
                Dim m As frmMain = Main()
                Dim v As frmViewer = CreateSheet(m)
@@ -100,7 +100,14 @@ Public Class JobsTeeSheets
                Pump(300)
                sGuests = v.WebBrowser1.DocumentText
                SendSQL("demoleague", "DELETE FROM Guests WHERE RoundDate = '" & sDay & "'")
+               ' Matches ticked for the foursomes, then the page reloaded from its toolbar: the option stays and can be changed.
+               m.TabControl1.SelectTab("NextEvent") : Pump(300)
+               ClickAt(p.CheckBox1, New Drawing.Point(6, p.CheckBox1.Height \ 2))
+               p.ToolStripButton2.PerformClick()
+               sMatches = p.CheckBox1.Checked & "|" & p.CheckBox1.Enabled & "|" & GetIniSetting("", sIniFileName, "Settings", "Matches")
+               p.CheckBox1.Checked = False
            End Sub)
+        Assert.Equal("True|True|True", sMatches)
         Assert.Contains("Aguest, Al", sGuests)
         Assert.Contains("Cguest, Cy", sGuests)
         Dim groups() As String = Split(sSheet, ">Time ")
@@ -122,7 +129,7 @@ Public Class JobsTeeSheets
 
     <Fact>
     Public Sub Job16_SetupEventsMakesOneSheetForTwoFlightsFromEventsOfOtherTeeTimeCounts()
-        Dim sSheet As String = "", sAsked As String = ""
+        Dim sSheet As String = "", sAsked As String = "", sCount As String = ""
         Ui(Sub()
                Dim m As frmMain = Main()
                SignUpEight(m)
@@ -134,7 +141,9 @@ Public Class JobsTeeSheets
                    Dim p As FrmCreatePairings = MyProject.Forms.FrmCreatePairings
                    ' The first flight's event picked in the toolbar's box, then two flights.
                    p.ToolStripComboBox1.SelectedIndex = p.ToolStripComboBox1.Items.Cast(Of EventInfo).ToList().FindIndex(Function(x) CStr(x.ID) = ids(0))
+                   SendSQL("demoleague", "DELETE FROM Flights WHERE FlightNumber = 0")     ' a league with no count row yet
                    p.cboFlights.SelectedIndex = p.cboFlights.FindStringExact("2")
+                   sCount = String.Join(" ", Col("SELECT CONCAT(FlightNumber, '=', FlightData) FROM Flights ORDER BY FlightNumber"))
                    For Each sID As String In ids
                        ' The second flight's event picked by a click on its row's header; each player placed with a double-click.
                        If sID <> ids(0) Then ClickRowHeader(p.DataGridView3, p.DataGridView3.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("ID").Value) = sID))
@@ -156,6 +165,7 @@ Public Class JobsTeeSheets
                    ScheduledEvents(False, False)
                End Try
            End Sub)
+        Assert.Equal("0=2 1=1,A,1,8:00 AM", sCount)    ' the count stored in the row for 0
         Assert.Contains("Flights Complete", sAsked)
         For Each s As String In sLast
             Assert.Contains(">" & s & ", Tom", sSheet)     ' both flights on the sheet
@@ -293,7 +303,7 @@ Public Class JobsTeeSheets
 
     <Fact>
     Public Sub Job16_VersaTabMakesOneSheetForTwoFlightsFromTheirScheduledEvents()
-        Dim sTeeTimes As String = "", sCards As String = "", orders As New ArrayList, ids As New ArrayList
+        Dim sTeeTimes As String = "", sCards As String = "", orders As New ArrayList, ids As New ArrayList, sCount As String = ""
         Ui(Sub()
                Main()
                Dim sFlights As String = CStr(myFlights.qty)
@@ -306,6 +316,9 @@ Public Class JobsTeeSheets
                                          sTeeTimes = ReadPageHTMLToString("/Datafiles/TeeTimes.html")
                                          sCards = ReadPageHTMLToString("/Datafiles/ScoreCards.html")
                                          orders = Rows("SELECT SavedOrder FROM FutureEvents WHERE EventDate = CURDATE() + INTERVAL 40 DAY ORDER BY ID")
+                                         SendSQL("demoleague", "DELETE FROM Flights WHERE FlightNumber = 0")     ' a league with no count row yet
+                                         vt.cboFlights.SelectedIndex = vt.cboFlights.FindStringExact("3")
+                                         sCount = String.Join(" ", Col("SELECT CONCAT(FlightNumber, '=', FlightData) FROM Flights ORDER BY FlightNumber"))
                                      End Sub)
                Finally
                    SendSQL("demoleague", "UPDATE Flights SET FlightData = '" & sFlights & "' WHERE FlightNumber = 0")
@@ -313,6 +326,7 @@ Public Class JobsTeeSheets
                End Try
            End Sub)
         Assert.Equal(2, ids.Count)
+        Assert.Equal("0=3 1=1,A,1,8:00 AM", sCount)    ' the count chosen stored in the row for 0
         For Each s As String In sLast
             Assert.Contains(">" & s & ", Tom", sTeeTimes)  ' both flights on the sheet sent
             Assert.Contains(">" & s & ", Tom", sCards)     ' and their cards
