@@ -356,12 +356,13 @@ Public Class frmLeagueSettings
 
                 Dim mylist As New ArrayList
                 mylist = ReadFileToArrayList(sBaseIniFileName)
+                ' After the move the last entry holds the name of the league that was last.
+                Dim sLastLeague As String = Trim(GetIniSettingNoCreate(sBaseIniFileName, "Leagues", i - 1))
                 For x As Integer = 0 To mylist.Count - 1
                     If InStr(mylist(x), "=") > 0 Then
                         Dim strData() As String = Split(mylist(x), "=")
 
-                        ' After the move the last entry holds the name of the league that was last.
-                        If Trim(strData(0)) = CStr(i - 1) And Trim(strData(1)) = Trim(GetIniSettingNoCreate(sBaseIniFileName, "Leagues", i - 1)) Then
+                        If Trim(strData(0)) = CStr(i - 1) And Trim(strData(1)) = sLastLeague Then
                             iNum = x
                         End If
                     End If
