@@ -183,6 +183,7 @@ Public Module Functions
             br = myClient.UploadFile(sPath, "PUT", sFile)
             sData = System.Text.Encoding.ASCII.GetString(br)
             MB(sData)
+            UploadFileToSite = True
         Catch ex As Exception
             MB(ex.Message)
             Dim myError As New ErrorLogger

@@ -27,7 +27,7 @@ Module FunctionsProprietary
             sRet = ""
             If mylist.Count >= 1 Then sRet = mylist(0)
         End If
-        If IsNumeric(sRet) AndAlso Int(sRet) > 4 And Int(sRet) < 26 Then
+        If IsNumeric(sRet) AndAlso Int(sRet) > 4 AndAlso Int(sRet) < 26 Then
             Return True
         Else
             Return False

@@ -422,7 +422,7 @@ Public Class frmMatchPlay
     Private Sub DataGridView1_CellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles DataGridView1.CellBeginEdit
         If Not DataGridView1.CurrentCell Is Nothing Then 'Check to see if the current cell is actually a cell
             ' The value is saved so CellEndEdit can tell whether the text really changed.
-            original_value = DataGridView1.CurrentCell.Value.ToString()
+            original_value = Convert.ToString(DataGridView1.CurrentCell.Value)
         End If
     End Sub
 

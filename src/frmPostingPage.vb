@@ -1729,12 +1729,12 @@ Public Class frmPostingPage
                                                 Application.DoEvents()
                                                 bHasPotDlgBeenDisplayed = False
                                             End If
+                                            ' The running pot grows by dPot once the scores are
+                                            ' posted, in both posting modes, and Label5 shows the
+                                            ' new total.
+                                            myEventData.Pot = myEventData.Pot + dPot
+                                            Label5.Text = "Total Pot to Date = " & Format(myEventData.Pot, "$0.00")
                                         End If
-                                        ' The running pot grows by dPot once the user has
-                                        ' confirmed the amount, in both posting modes, and Label5
-                                        ' shows the new total.
-                                        myEventData.Pot = myEventData.Pot + dPot
-                                        Label5.Text = "Total Pot to Date = " & Format(myEventData.Pot, "$0.00")
                                     End If
                                 End If
                             ElseIf iWarningRow > 0 Then
@@ -2188,7 +2188,7 @@ Public Class frmPostingPage
     Private Sub ToolStripComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripComboBox1.SelectedIndexChanged
         Dim item As New EventInfo
         item = ToolStripComboBox1.SelectedItem
-        ImportFutureEvent(item.ID)
+        If Not item Is Nothing Then ImportFutureEvent(item.ID)
     End Sub
 
     Private Sub ToolStripComboBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripComboBox1.Click

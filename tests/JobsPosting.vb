@@ -79,7 +79,7 @@ Public Class JobsPosting
     Public Sub Job19_PostingStoresScoresAndUpdatesThePages()
         Dim dDay As Date = Today.AddDays(-1)
         Dim pools As New List(Of String), tees As String = "", dPot As Double, sTab As String = "", sNext As String = "", sPosted As String = "", sEvent As String = ""
-        Dim sDay As String = dDay.ToString("yyyy-MM-dd"), sRounds As String = "SELECT COUNT(*) FROM RoundData WHERE RoundDate = '" & sDay & "'", bad As String = "", blank As String = ""
+        Dim sDay As String = dDay.ToString("yyyy-MM-dd"), sRounds As String = "SELECT COUNT(*) FROM RoundData WHERE RoundDate = '" & sDay & "'", bad As String = "", blank As String = "", zero As String = ""
         Ui(Sub()
                Dim f As frmMain = Main()
                Dim pp As frmPostingPage = PostingPage(f, dDay)
@@ -114,6 +114,14 @@ Public Class JobsPosting
                f.TabControl1.SelectTab("PostResults")
                AddParticipants(pp, {"Player", "Snead"})     ' the next round: only these two, none of the posted four
                sNext = String.Join(",", pp.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("LastName").Value))
+               pp.ToolStripDropDownButton1.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text.StartsWith("Set all Tees to")).PerformClick()
+               TypePoolSize(pp, 0, "20")       ' their scores left at 0: nothing is posted, and the pot keeps its total
+               Dim dZero As Double = myEventData.Pot
+               AnswerMB("Yes")                 ' post for the next event's date, a future one,
+               AnswerMB("Yes")                 ' and although the scores are zero
+               AnswerMB("OK")
+               pp.ToolStripButton4.PerformClick()
+               zero = String.Join("|", myEventData.Pot - dZero, Messages.Where(Function(m) m.StartsWith("No Scores to Post")).Count())
                pp.ToolStripButton6.PerformClick()
                ' With scheduled events the next event's one is attached as the page opens; the round is posted for a date that has none.
                SendSQL("demoleague", "INSERT INTO FutureEvents (EventDate, EventCourse) SELECT NextEventDate, NextEventCourse FROM EventData")
@@ -145,6 +153,7 @@ Public Class JobsPosting
         Assert.Equal({"Hogan|88|20|2", "Palmer|85|23|10", "Player|90|18|5", "Snead|102|6|0"},
                      Rows("SELECT p.LastName, r.Score, r.Points, r.P1 FROM RoundData r JOIN PersonalData p ON p.MemberNumber = r.MemberNumber JOIN Courses c ON c.ID = r.CourseID WHERE c.CourseName = 'Lake Course' AND r.RoundDate = '" & sDay & "' ORDER BY p.LastName").ToArray())
         Assert.Equal("Player,Snead", sNext)
+        Assert.Equal("0|1", zero)
         Assert.Equal(Today.AddDays(6), CDate(Rows("SELECT NextEventDate FROM EventData")(0)))
         Assert.Contains("Snead", ReadPageHTMLToString("/Datafiles/Handicaps.html"))
         Assert.Equal({"Player|90|Yellow", "Snead|102|Red"},      ' the blank tee set from the menu, the other kept
